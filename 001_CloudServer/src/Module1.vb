@@ -1,0 +1,5 @@
+Module Module1
+
+    Public DBFunction As iFunction = Nothing
+
+End Module

@@ -1,0 +1,8 @@
+''' <summary>
+''' Implemented by forms that receive an LorrilorAccession through SetRight.
+''' </summary>
+Public Interface IForm
+
+    Sub SetRight(ByVal Smc As LorrilorAccession)
+
+End Interface

@@ -1,0 +1,16 @@
+Namespace Entity
+Public Class QueryThatACardNoIsAlreadyAssignedEntity
+    Inherits TaldaLia.Entity.IEntity
+
+    ''' <summary>
+    ''' Stays False unless the reply sets it. ToMyString prints only this flag.
+    ''' </summary>
+    Public IsAssinged As Boolean = False
+
+    Public Overrides ReadOnly Property ToMyString() As String
+        Get
+            Return IsAssinged.ToString()
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,17 @@
+Namespace Entity
+Public Class QueryUserIDIsAssignedEntity
+    Inherits Entity.IEntity
+
+
+    ''' <summary>
+    ''' Stays False unless the reply sets it. ToMyString prints only this flag.
+    ''' </summary>
+    Public IsAssinged As Boolean = False
+
+    Public Overrides ReadOnly Property ToMyString() As String
+        Get
+            Return IsAssinged.ToString()
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,57 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnu_System As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_Terminal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_Configure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_TimeSet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_TimeZone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_Group As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_Holiday As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_System_Door As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lbl_MainInfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents pnl_Control As System.Windows.Forms.Panel
+    Friend WithEvents mnu_System_ConsoleCenter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Setting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Help As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Setting_Person As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Setting_Department As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_SystemLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Monitor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Monitor_Image As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Monitor_Text As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Monitor_Map As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lbl_ItemCount As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_CountOfProgress As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents pro_Main As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents lbl_LogonInfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_DatetimeInfo As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lbl_Total As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnu_System_MultiBagdeID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_EventControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_System_EmailAlarm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_System_Exit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report_EntryLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Tool_UserRoot As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_Option As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Report_CardHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Help_Content As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Help_HostPage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Help_About As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Tree_menu As System.Windows.Forms.TreeView
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Setting_AutoRegisterUser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Setting_Title As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_DatabaseConnection As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_LorrilorInformation As System.Windows.Forms.ToolStripMenuItem
+End Class

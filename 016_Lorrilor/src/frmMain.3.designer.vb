@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnu_Tool_ModifyPassword As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Tool_RoleManagement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_UserManagement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_Import As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_ImportPerson As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report_User_FirstAndLastRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Tool_ImportFromOldLorrilor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_ImportFromLorrilor1_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_BackupAndRestore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_BackupLorrilor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Tool_RestoreLorrilor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Tool_ImportFromLorrilor1_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone_ZoneDefine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Zone_InOutDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone_InOutCount As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Zone_CurrentInZone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Zone_NoRecordInZone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone_StayTimeDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Zone_Alarm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone_StayTimeSum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Tool_LorrilorAdvancedSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pic_LogoMenu As System.Windows.Forms.PictureBox
+    Friend WithEvents pnl_Menu As System.Windows.Forms.Panel
+    Friend WithEvents mnu_Tool_EmailAlarm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Lift As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Lift_GroupAccession As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Lift_ControlCenter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Zone_HaveRecordInZone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Report_Customize As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report_VisitorRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report_GuardtouringRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu_Report_DefenseCardRecord As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Report_AccountLogInOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnu_Report_Door_FirstAndLast As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,477 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frm_Door_EntrySettingWebpass
+    Inherits System.Windows.Forms.Form
+
+    'Form 重写 Dispose，以清理组件列表。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Windows 窗体设计器所必需的
+    Private components As System.ComponentModel.IContainer
+
+    '注意: 以下过程是 Windows 窗体设计器所必需的
+    '可以使用 Windows 窗体设计器修改它。
+    '不要使用代码编辑器修改它。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.nup_AntiPassBackOutLevel = New System.Windows.Forms.NumericUpDown
+        Me.nup_DoorOpenDelayTime = New System.Windows.Forms.NumericUpDown
+        Me.nup_LockReleaseTime = New System.Windows.Forms.NumericUpDown
+        Me.nup_AntiPassBackINLevel = New System.Windows.Forms.NumericUpDown
+        Me.lbl_DoorCloseDelayTime = New System.Windows.Forms.Label
+        Me.lbl_Password_TZ = New System.Windows.Forms.Label
+        Me.lbl_ExitButton_TZ = New System.Windows.Forms.Label
+        Me.lbl_DoorSensorMode = New System.Windows.Forms.Label
+        Me.lbl_CardAndPersonalPassword_TZ = New System.Windows.Forms.Label
+        Me.lbl_LockRelease_TZ = New System.Windows.Forms.Label
+        Me.lbl_EntryLogRecordable = New System.Windows.Forms.Label
+        Me.lbl_CardOrPassword_TZ = New System.Windows.Forms.Label
+        Me.lbl_DoorOpenDelayTime = New System.Windows.Forms.Label
+        Me.lbl_DoorOpenDelayTime_Unit = New System.Windows.Forms.Label
+        Me.lbl_DoorCloseDelayTime_Unit = New System.Windows.Forms.Label
+        Me.lbl_AntiPassBack_Level_Out = New System.Windows.Forms.Label
+        Me.lbl_AntiPassBack_Level_In = New System.Windows.Forms.Label
+        Me.lbl_AntiPassBack_Level = New System.Windows.Forms.Label
+        Me.lbl_Card_TZ = New System.Windows.Forms.Label
+        Me.cbo_AccessLogRecord = New System.Windows.Forms.ComboBox
+        Me.cbo_ExitButtonTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.cbo_CardOnlyTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.cbo_DoorSensorMode = New System.Windows.Forms.ComboBox
+        Me.cbo_LockReleaseTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.cbo_CommonPasswordTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex = New System.Windows.Forms.ComboBox
+        Me.btn_Write = New System.Windows.Forms.Button
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded = New System.Windows.Forms.ComboBox
+        Me.lbl_LockRelease_TZ_FirstCard = New System.Windows.Forms.Label
+        Me.btn_Cancel = New System.Windows.Forms.Button
+        Me.nup_DoorRelayDelayTime = New System.Windows.Forms.NumericUpDown
+        Me.lbl_DoorRelayDelayTime = New System.Windows.Forms.Label
+        Me.lblSec2 = New System.Windows.Forms.Label
+        CType(Me.nup_AntiPassBackOutLevel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nup_DoorOpenDelayTime, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nup_LockReleaseTime, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nup_AntiPassBackINLevel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.nup_DoorRelayDelayTime, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'nup_AntiPassBackOutLevel
+        '
+        Me.nup_AntiPassBackOutLevel.Location = New System.Drawing.Point(431, 178)
+        Me.nup_AntiPassBackOutLevel.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
+        Me.nup_AntiPassBackOutLevel.Name = "nup_AntiPassBackOutLevel"
+        Me.nup_AntiPassBackOutLevel.Size = New System.Drawing.Size(70, 21)
+        Me.nup_AntiPassBackOutLevel.TabIndex = 3
+        '
+        'nup_DoorOpenDelayTime
+        '
+        Me.nup_DoorOpenDelayTime.Location = New System.Drawing.Point(254, 232)
+        Me.nup_DoorOpenDelayTime.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.nup_DoorOpenDelayTime.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.nup_DoorOpenDelayTime.Name = "nup_DoorOpenDelayTime"
+        Me.nup_DoorOpenDelayTime.Size = New System.Drawing.Size(121, 21)
+        Me.nup_DoorOpenDelayTime.TabIndex = 3
+        Me.nup_DoorOpenDelayTime.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'nup_LockReleaseTime
+        '
+        Me.nup_LockReleaseTime.Location = New System.Drawing.Point(254, 205)
+        Me.nup_LockReleaseTime.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.nup_LockReleaseTime.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.nup_LockReleaseTime.Name = "nup_LockReleaseTime"
+        Me.nup_LockReleaseTime.Size = New System.Drawing.Size(121, 21)
+        Me.nup_LockReleaseTime.TabIndex = 3
+        Me.nup_LockReleaseTime.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'nup_AntiPassBackINLevel
+        '
+        Me.nup_AntiPassBackINLevel.Location = New System.Drawing.Point(309, 178)
+        Me.nup_AntiPassBackINLevel.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
+        Me.nup_AntiPassBackINLevel.Name = "nup_AntiPassBackINLevel"
+        Me.nup_AntiPassBackINLevel.Size = New System.Drawing.Size(66, 21)
+        Me.nup_AntiPassBackINLevel.TabIndex = 3
+        '
+        'lbl_DoorCloseDelayTime
+        '
+        Me.lbl_DoorCloseDelayTime.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorCloseDelayTime.Location = New System.Drawing.Point(25, 209)
+        Me.lbl_DoorCloseDelayTime.Name = "lbl_DoorCloseDelayTime"
+        Me.lbl_DoorCloseDelayTime.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_DoorCloseDelayTime.TabIndex = 1
+        Me.lbl_DoorCloseDelayTime.Text = "关门延迟时间"
+        Me.lbl_DoorCloseDelayTime.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_Password_TZ
+        '
+        Me.lbl_Password_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_Password_TZ.Location = New System.Drawing.Point(25, 50)
+        Me.lbl_Password_TZ.Name = "lbl_Password_TZ"
+        Me.lbl_Password_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_Password_TZ.TabIndex = 1
+        Me.lbl_Password_TZ.Text = "密码时区"
+        Me.lbl_Password_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_ExitButton_TZ
+        '
+        Me.lbl_ExitButton_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_ExitButton_TZ.Location = New System.Drawing.Point(25, 156)
+        Me.lbl_ExitButton_TZ.Name = "lbl_ExitButton_TZ"
+        Me.lbl_ExitButton_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_ExitButton_TZ.TabIndex = 1
+        Me.lbl_ExitButton_TZ.Text = "开门按钮时区"
+        Me.lbl_ExitButton_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_DoorSensorMode
+        '
+        Me.lbl_DoorSensorMode.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorSensorMode.Location = New System.Drawing.Point(25, 288)
+        Me.lbl_DoorSensorMode.Name = "lbl_DoorSensorMode"
+        Me.lbl_DoorSensorMode.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_DoorSensorMode.TabIndex = 1
+        Me.lbl_DoorSensorMode.Text = "门磁检测方式"
+        Me.lbl_DoorSensorMode.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_CardAndPersonalPassword_TZ
+        '
+        Me.lbl_CardAndPersonalPassword_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_CardAndPersonalPassword_TZ.Location = New System.Drawing.Point(25, 24)
+        Me.lbl_CardAndPersonalPassword_TZ.Name = "lbl_CardAndPersonalPassword_TZ"
+        Me.lbl_CardAndPersonalPassword_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_CardAndPersonalPassword_TZ.TabIndex = 1
+        Me.lbl_CardAndPersonalPassword_TZ.Text = "卡片及个人密码时区"
+        Me.lbl_CardAndPersonalPassword_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_LockRelease_TZ
+        '
+        Me.lbl_LockRelease_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_LockRelease_TZ.Location = New System.Drawing.Point(25, 130)
+        Me.lbl_LockRelease_TZ.Name = "lbl_LockRelease_TZ"
+        Me.lbl_LockRelease_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_LockRelease_TZ.TabIndex = 1
+        Me.lbl_LockRelease_TZ.Text = "无上锁时区"
+        Me.lbl_LockRelease_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_EntryLogRecordable
+        '
+        Me.lbl_EntryLogRecordable.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_EntryLogRecordable.Location = New System.Drawing.Point(25, 262)
+        Me.lbl_EntryLogRecordable.Name = "lbl_EntryLogRecordable"
+        Me.lbl_EntryLogRecordable.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_EntryLogRecordable.TabIndex = 1
+        Me.lbl_EntryLogRecordable.Text = "进出纪录"
+        Me.lbl_EntryLogRecordable.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_CardOrPassword_TZ
+        '
+        Me.lbl_CardOrPassword_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_CardOrPassword_TZ.Location = New System.Drawing.Point(25, 104)
+        Me.lbl_CardOrPassword_TZ.Name = "lbl_CardOrPassword_TZ"
+        Me.lbl_CardOrPassword_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_CardOrPassword_TZ.TabIndex = 1
+        Me.lbl_CardOrPassword_TZ.Text = "卡片或密码时区"
+        Me.lbl_CardOrPassword_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_DoorOpenDelayTime
+        '
+        Me.lbl_DoorOpenDelayTime.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorOpenDelayTime.Location = New System.Drawing.Point(25, 237)
+        Me.lbl_DoorOpenDelayTime.Name = "lbl_DoorOpenDelayTime"
+        Me.lbl_DoorOpenDelayTime.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_DoorOpenDelayTime.TabIndex = 1
+        Me.lbl_DoorOpenDelayTime.Text = "开门延迟时间"
+        Me.lbl_DoorOpenDelayTime.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_DoorOpenDelayTime_Unit
+        '
+        Me.lbl_DoorOpenDelayTime_Unit.AutoSize = True
+        Me.lbl_DoorOpenDelayTime_Unit.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorOpenDelayTime_Unit.Location = New System.Drawing.Point(381, 237)
+        Me.lbl_DoorOpenDelayTime_Unit.Name = "lbl_DoorOpenDelayTime_Unit"
+        Me.lbl_DoorOpenDelayTime_Unit.Size = New System.Drawing.Size(17, 12)
+        Me.lbl_DoorOpenDelayTime_Unit.TabIndex = 1
+        Me.lbl_DoorOpenDelayTime_Unit.Text = "秒"
+        '
+        'lbl_DoorCloseDelayTime_Unit
+        '
+        Me.lbl_DoorCloseDelayTime_Unit.AutoSize = True
+        Me.lbl_DoorCloseDelayTime_Unit.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorCloseDelayTime_Unit.Location = New System.Drawing.Point(381, 209)
+        Me.lbl_DoorCloseDelayTime_Unit.Name = "lbl_DoorCloseDelayTime_Unit"
+        Me.lbl_DoorCloseDelayTime_Unit.Size = New System.Drawing.Size(17, 12)
+        Me.lbl_DoorCloseDelayTime_Unit.TabIndex = 1
+        Me.lbl_DoorCloseDelayTime_Unit.Text = "秒"
+        '
+        'lbl_AntiPassBack_Level_Out
+        '
+        Me.lbl_AntiPassBack_Level_Out.AutoSize = True
+        Me.lbl_AntiPassBack_Level_Out.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_AntiPassBack_Level_Out.Location = New System.Drawing.Point(408, 183)
+        Me.lbl_AntiPassBack_Level_Out.Name = "lbl_AntiPassBack_Level_Out"
+        Me.lbl_AntiPassBack_Level_Out.Size = New System.Drawing.Size(17, 12)
+        Me.lbl_AntiPassBack_Level_Out.TabIndex = 1
+        Me.lbl_AntiPassBack_Level_Out.Text = "出"
+        '
+        'lbl_AntiPassBack_Level_In
+        '
+        Me.lbl_AntiPassBack_Level_In.AutoSize = True
+        Me.lbl_AntiPassBack_Level_In.Location = New System.Drawing.Point(284, 183)
+        Me.lbl_AntiPassBack_Level_In.Name = "lbl_AntiPassBack_Level_In"
+        Me.lbl_AntiPassBack_Level_In.Size = New System.Drawing.Size(17, 12)
+        Me.lbl_AntiPassBack_Level_In.TabIndex = 1
+        Me.lbl_AntiPassBack_Level_In.Text = "进"
+        '
+        'lbl_AntiPassBack_Level
+        '
+        Me.lbl_AntiPassBack_Level.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_AntiPassBack_Level.Location = New System.Drawing.Point(25, 182)
+        Me.lbl_AntiPassBack_Level.Name = "lbl_AntiPassBack_Level"
+        Me.lbl_AntiPassBack_Level.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_AntiPassBack_Level.TabIndex = 1
+        Me.lbl_AntiPassBack_Level.Text = "反潜回等级"
+        Me.lbl_AntiPassBack_Level.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lbl_Card_TZ
+        '
+        Me.lbl_Card_TZ.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_Card_TZ.Location = New System.Drawing.Point(25, 76)
+        Me.lbl_Card_TZ.Name = "lbl_Card_TZ"
+        Me.lbl_Card_TZ.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_Card_TZ.TabIndex = 1
+        Me.lbl_Card_TZ.Text = "卡片时区"
+        Me.lbl_Card_TZ.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cbo_AccessLogRecord
+        '
+        Me.cbo_AccessLogRecord.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_AccessLogRecord.FormattingEnabled = True
+        Me.cbo_AccessLogRecord.Location = New System.Drawing.Point(254, 259)
+        Me.cbo_AccessLogRecord.Name = "cbo_AccessLogRecord"
+        Me.cbo_AccessLogRecord.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_AccessLogRecord.TabIndex = 0
+        '
+        'cbo_ExitButtonTimeZoneIndex
+        '
+        Me.cbo_ExitButtonTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_ExitButtonTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_ExitButtonTimeZoneIndex.Location = New System.Drawing.Point(254, 152)
+        Me.cbo_ExitButtonTimeZoneIndex.Name = "cbo_ExitButtonTimeZoneIndex"
+        Me.cbo_ExitButtonTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_ExitButtonTimeZoneIndex.TabIndex = 0
+        '
+        'cbo_CardOnlyTimeZoneIndex
+        '
+        Me.cbo_CardOnlyTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_CardOnlyTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_CardOnlyTimeZoneIndex.Location = New System.Drawing.Point(254, 74)
+        Me.cbo_CardOnlyTimeZoneIndex.Name = "cbo_CardOnlyTimeZoneIndex"
+        Me.cbo_CardOnlyTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_CardOnlyTimeZoneIndex.TabIndex = 0
+        '
+        'cbo_DoorSensorMode
+        '
+        Me.cbo_DoorSensorMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_DoorSensorMode.FormattingEnabled = True
+        Me.cbo_DoorSensorMode.Location = New System.Drawing.Point(254, 285)
+        Me.cbo_DoorSensorMode.Name = "cbo_DoorSensorMode"
+        Me.cbo_DoorSensorMode.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_DoorSensorMode.TabIndex = 0
+        '
+        'cbo_LockReleaseTimeZoneIndex
+        '
+        Me.cbo_LockReleaseTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_LockReleaseTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_LockReleaseTimeZoneIndex.Location = New System.Drawing.Point(254, 126)
+        Me.cbo_LockReleaseTimeZoneIndex.Name = "cbo_LockReleaseTimeZoneIndex"
+        Me.cbo_LockReleaseTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_LockReleaseTimeZoneIndex.TabIndex = 0
+        '
+        'cbo_CommonPasswordTimeZoneIndex
+        '
+        Me.cbo_CommonPasswordTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_CommonPasswordTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_CommonPasswordTimeZoneIndex.Location = New System.Drawing.Point(254, 48)
+        Me.cbo_CommonPasswordTimeZoneIndex.Name = "cbo_CommonPasswordTimeZoneIndex"
+        Me.cbo_CommonPasswordTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_CommonPasswordTimeZoneIndex.TabIndex = 0
+        '
+        'cbo_CardOrCommonPasswordTimeZoneIndex
+        '
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.Location = New System.Drawing.Point(254, 100)
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.Name = "cbo_CardOrCommonPasswordTimeZoneIndex"
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_CardOrCommonPasswordTimeZoneIndex.TabIndex = 0
+        '
+        'cbo_CardAndPersonalPasswordTimeZoneIndex
+        '
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.FormattingEnabled = True
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.Location = New System.Drawing.Point(254, 22)
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.Name = "cbo_CardAndPersonalPasswordTimeZoneIndex"
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.Size = New System.Drawing.Size(121, 20)
+        Me.cbo_CardAndPersonalPasswordTimeZoneIndex.TabIndex = 0
+        '
+        'btn_Write
+        '
+        Me.btn_Write.Location = New System.Drawing.Point(187, 372)
+        Me.btn_Write.Name = "btn_Write"
+        Me.btn_Write.Size = New System.Drawing.Size(87, 28)
+        Me.btn_Write.TabIndex = 1
+        Me.btn_Write.Text = "OK"
+        Me.btn_Write.UseVisualStyleBackColor = True
+        '
+        'cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded
+        '
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.FormattingEnabled = True
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.Location = New System.Drawing.Point(431, 126)
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.Name = "cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded"
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.Size = New System.Drawing.Size(70, 20)
+        Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.TabIndex = 4
+        '
+        'lbl_LockRelease_TZ_FirstCard
+        '
+        Me.lbl_LockRelease_TZ_FirstCard.AutoSize = True
+        Me.lbl_LockRelease_TZ_FirstCard.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_LockRelease_TZ_FirstCard.Location = New System.Drawing.Point(396, 130)
+        Me.lbl_LockRelease_TZ_FirstCard.Name = "lbl_LockRelease_TZ_FirstCard"
+        Me.lbl_LockRelease_TZ_FirstCard.Size = New System.Drawing.Size(29, 12)
+        Me.lbl_LockRelease_TZ_FirstCard.TabIndex = 1
+        Me.lbl_LockRelease_TZ_FirstCard.Text = "首卡"
+        '
+        'btn_Cancel
+        '
+        Me.btn_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_Cancel.Location = New System.Drawing.Point(280, 372)
+        Me.btn_Cancel.Name = "btn_Cancel"
+        Me.btn_Cancel.Size = New System.Drawing.Size(87, 28)
+        Me.btn_Cancel.TabIndex = 1
+        Me.btn_Cancel.Text = "Cancel"
+        Me.btn_Cancel.UseVisualStyleBackColor = True
+        '
+        'nup_DoorRelayDelayTime
+        '
+        Me.nup_DoorRelayDelayTime.Location = New System.Drawing.Point(254, 311)
+        Me.nup_DoorRelayDelayTime.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
+        Me.nup_DoorRelayDelayTime.Name = "nup_DoorRelayDelayTime"
+        Me.nup_DoorRelayDelayTime.Size = New System.Drawing.Size(121, 21)
+        Me.nup_DoorRelayDelayTime.TabIndex = 25
+        '
+        'lbl_DoorRelayDelayTime
+        '
+        Me.lbl_DoorRelayDelayTime.BackColor = System.Drawing.Color.Transparent
+        Me.lbl_DoorRelayDelayTime.Location = New System.Drawing.Point(25, 315)
+        Me.lbl_DoorRelayDelayTime.Name = "lbl_DoorRelayDelayTime"
+        Me.lbl_DoorRelayDelayTime.Size = New System.Drawing.Size(220, 12)
+        Me.lbl_DoorRelayDelayTime.TabIndex = 24
+        Me.lbl_DoorRelayDelayTime.Text = "继电器延迟恢复时间"
+        Me.lbl_DoorRelayDelayTime.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'lblSec2
+        '
+        Me.lblSec2.AutoSize = True
+        Me.lblSec2.BackColor = System.Drawing.Color.Transparent
+        Me.lblSec2.Location = New System.Drawing.Point(381, 315)
+        Me.lblSec2.Name = "lblSec2"
+        Me.lblSec2.Size = New System.Drawing.Size(17, 12)
+        Me.lblSec2.TabIndex = 23
+        Me.lblSec2.Text = "秒"
+        '
+        'frm_Door_EntrySettingWebpass
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btn_Cancel
+        Me.ClientSize = New System.Drawing.Size(535, 422)
+        Me.Controls.Add(Me.nup_DoorRelayDelayTime)
+        Me.Controls.Add(Me.lbl_DoorRelayDelayTime)
+        Me.Controls.Add(Me.lblSec2)
+        Me.Controls.Add(Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded)
+        Me.Controls.Add(Me.btn_Cancel)
+        Me.Controls.Add(Me.btn_Write)
+        Me.Controls.Add(Me.nup_AntiPassBackOutLevel)
+        Me.Controls.Add(Me.cbo_CardAndPersonalPasswordTimeZoneIndex)
+        Me.Controls.Add(Me.nup_DoorOpenDelayTime)
+        Me.Controls.Add(Me.nup_LockReleaseTime)
+        Me.Controls.Add(Me.cbo_CardOrCommonPasswordTimeZoneIndex)
+        Me.Controls.Add(Me.nup_AntiPassBackINLevel)
+        Me.Controls.Add(Me.lbl_DoorCloseDelayTime)
+        Me.Controls.Add(Me.lbl_Password_TZ)
+        Me.Controls.Add(Me.cbo_CommonPasswordTimeZoneIndex)
+        Me.Controls.Add(Me.lbl_ExitButton_TZ)
+        Me.Controls.Add(Me.lbl_DoorSensorMode)
+        Me.Controls.Add(Me.cbo_LockReleaseTimeZoneIndex)
+        Me.Controls.Add(Me.cbo_DoorSensorMode)
+        Me.Controls.Add(Me.lbl_CardAndPersonalPassword_TZ)
+        Me.Controls.Add(Me.lbl_LockRelease_TZ)
+        Me.Controls.Add(Me.cbo_CardOnlyTimeZoneIndex)
+        Me.Controls.Add(Me.lbl_EntryLogRecordable)
+        Me.Controls.Add(Me.cbo_ExitButtonTimeZoneIndex)
+        Me.Controls.Add(Me.cbo_AccessLogRecord)
+        Me.Controls.Add(Me.lbl_CardOrPassword_TZ)
+        Me.Controls.Add(Me.lbl_Card_TZ)
+        Me.Controls.Add(Me.lbl_DoorOpenDelayTime)
+        Me.Controls.Add(Me.lbl_AntiPassBack_Level)
+        Me.Controls.Add(Me.lbl_DoorOpenDelayTime_Unit)
+        Me.Controls.Add(Me.lbl_AntiPassBack_Level_In)
+        Me.Controls.Add(Me.lbl_DoorCloseDelayTime_Unit)
+        Me.Controls.Add(Me.lbl_AntiPassBack_Level_Out)
+        Me.Controls.Add(Me.lbl_LockRelease_TZ_FirstCard)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frm_Door_EntrySettingWebpass"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Cofigure"
+        CType(Me.nup_AntiPassBackOutLevel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nup_DoorOpenDelayTime, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nup_LockReleaseTime, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nup_AntiPassBackINLevel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.nup_DoorRelayDelayTime, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents cbo_AccessLogRecord As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_ExitButtonTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_CardOnlyTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_LockReleaseTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_CommonPasswordTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_CardOrCommonPasswordTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_CardAndPersonalPasswordTimeZoneIndex As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_DoorSensorMode As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_DoorCloseDelayTime As System.Windows.Forms.Label
+    Friend WithEvents lbl_Password_TZ As System.Windows.Forms.Label
+    Friend WithEvents lbl_ExitButton_TZ As System.Windows.Forms.Label
+    Friend WithEvents lbl_DoorSensorMode As System.Windows.Forms.Label
+    Friend WithEvents lbl_CardAndPersonalPassword_TZ As System.Windows.Forms.Label
+    Friend WithEvents lbl_LockRelease_TZ As System.Windows.Forms.Label
+    Friend WithEvents lbl_EntryLogRecordable As System.Windows.Forms.Label
+    Friend WithEvents lbl_CardOrPassword_TZ As System.Windows.Forms.Label
+    Friend WithEvents lbl_DoorOpenDelayTime As System.Windows.Forms.Label
+    Friend WithEvents lbl_AntiPassBack_Level As System.Windows.Forms.Label
+    Friend WithEvents lbl_Card_TZ As System.Windows.Forms.Label
+    Friend WithEvents nup_AntiPassBackOutLevel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nup_AntiPassBackINLevel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_AntiPassBack_Level_Out As System.Windows.Forms.Label
+    Friend WithEvents lbl_AntiPassBack_Level_In As System.Windows.Forms.Label
+    Friend WithEvents nup_DoorOpenDelayTime As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nup_LockReleaseTime As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_DoorOpenDelayTime_Unit As System.Windows.Forms.Label
+    Friend WithEvents lbl_DoorCloseDelayTime_Unit As System.Windows.Forms.Label
+    Friend WithEvents btn_Write As System.Windows.Forms.Button
+    Friend WithEvents cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_LockRelease_TZ_FirstCard As System.Windows.Forms.Label
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents nup_DoorRelayDelayTime As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lbl_DoorRelayDelayTime As System.Windows.Forms.Label
+    Friend WithEvents lblSec2 As System.Windows.Forms.Label
+End Class
