@@ -237,6 +237,28 @@ Class HanvonCenter
         End Try
         Return False
     End Function
+    ''' <summary>
+    ''' 获取日期时间
+    ''' </summary>
+    Public Function GetTerminalDateTime(ByVal P As Entity.ExecutePara, ByRef ReturnDateTime As DateTime, ByRef Msg As String) As Boolean
+        Try
+            Using Fi As New Splash.FaceId(P.IPaddress, P.Port)
+                Dim RetStr As String = String.Empty
+                Dim ResultCode As Splash.FaceId_ErrorCode
+                ResultCode = Fi.Execute("GetDateTime()", RetStr, Me.DeviceCodePage)
+                If ResultCode = Splash.FaceId_ErrorCode.Success Then
+                    Me.UpdateIPTime(P.IPaddress, P.Port)
+                    ReturnDateTime = Date.ParseExact(Splash.FaceId_Item.GetKeyValue(RetStr, "date") & " " & Splash.FaceId_Item.GetKeyValue(RetStr, "time"), "yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+                    Return True
+                Else
+                    Msg = RetStr
+                End If
+            End Using
+        Catch ex As Exception
+            Msg = ex.Message
+        End Try
+        Return False
+    End Function
     Public Function GetOEMCode(ByVal P As Entity.ExecutePara, ByRef Result As String) As Boolean
         Dim ProcessName As String = "获取OEM编号"
         Try
