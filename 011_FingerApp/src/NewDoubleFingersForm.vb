@@ -63,7 +63,7 @@ Public Class NewDoubleFingersForm
         For i As Integer = 0 To Ctr.Length - 1
             Select Case Settings.FingerprintReader
                 Case Settings.FRType.Suprema
-                    Ctr(i) = New SingleSupremaControl(i + 1, False)
+                    Ctr(i) = New SingleFingerControl(i + 1, False)
                 Case Settings.FRType.FR202
                     Ctr(i) = New SingleFR202Control(i + 1, False)
                 Case Settings.FRType.Nitgen
@@ -160,11 +160,11 @@ Public Class NewDoubleFingersForm
 
             ' Posting is skipped once the handle is gone, because BeginInvoke needs a window
             ' handle.
-            If Me.IsHandleCreated Then Me.BeginInvoke(New EventHandler(AddressOf DisplayResult), result)
+            If Me.IsHandleCreated Then Me.BeginInvoke(New EventHandler(AddressOf DisplayResult), result, EventArgs.Empty)
         Catch ex As Exception
             ' The string "0" gives the same text as a failed Int64 result of 0, so an exception is
             ' shown as an initialize failure.
-            Me.BeginInvoke(New EventHandler(AddressOf DisplayResult), "0")
+            Me.BeginInvoke(New EventHandler(AddressOf DisplayResult), "0", EventArgs.Empty)
         End Try
     End Sub
 

@@ -100,7 +100,7 @@ Friend Class FrmManageMoreFingers
         For i As Integer = 0 To Ctr.Length - 1 Step 1
             Select Case Settings.FingerprintReader
                 Case Settings.FRType.Suprema
-                    Ctr(i) = New SingleSupremaControl(i + 3, IsDeviceConnected)
+                    Ctr(i) = New SingleFingerControl(i + 3, IsDeviceConnected)
                 Case Settings.FRType.FR202
                     Ctr(i) = New SingleFR202Control(i + 3, IsDeviceConnected)
                 Case Settings.FRType.NITGEN

@@ -9,7 +9,7 @@ Partial Public Class frm_Person_Add
     ''' <summary>
     ''' Releases the fingerprint reader; errors are swallowed so closing is never blocked.
     ''' </summary>
-    Private Sub frm_Person_Add_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_Person_Add_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             If Not IsNothing(FingerCtr) Then
                 FingerCtr.CloseDevice()
@@ -18,7 +18,7 @@ Partial Public Class frm_Person_Add
         End Try
     End Sub
 
-    Private Sub frm_Person_Add_Load(sender As Object, e As EventArgs)
+    Private Sub frm_Person_Add_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             If IsAdd Then
                 Me.Text = Pub.Lang.GetString("Form_Button_Add")
@@ -82,12 +82,12 @@ Partial Public Class frm_Person_Add
             Tab_Finger.Controls.Add(FingerTerminal)
         Else
             Select Case FingerStyle
-                Case GetFingerprintStyle.DP
-                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.digitalPersona_UareU
-                Case GetFingerprintStyle.ZAmerican
-                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.ZKFinger_AmericaChip
-                Case GetFingerprintStyle.ZC3400
-                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.ZKFinger_C3400
+                Case GetFingerprintStyle.Suprema
+                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.Suprema
+                Case GetFingerprintStyle.FR202
+                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.FR202
+                Case GetFingerprintStyle.ADST
+                    FingerApp.Settings.FingerprintReader = FingerApp.Settings.FRType.ADSST2200
                 ' Other styles leave the previously configured reader type in place.
                 Case Else
 
