@@ -1,7 +1,7 @@
 Public Class SendingQueue
 
     ''' <summary>
-    ''' Wraps one command for the socket client. Only ReplaceUserData has its payload reshaped
+    ''' Wraps one command for the socket client. Only RegisterModifyUserData has its payload reshaped
     ''' to fit the target terminal's model; every other command sends the request bytes
     ''' unchanged.
     ''' </summary>
@@ -12,7 +12,7 @@ Public Class SendingQueue
         En.TerminalID = Ea.TerminalID
 
         Select Case Ea.CommandType
-            Case TaldaLia.Define.CommandType.ReplaceUserData '更新员工数据包含员工和卡，员工和指纹，员工和人脸
+            Case TaldaLia.Define.CommandType.RegisterModifyUserData '更新员工数据包含员工和卡，员工和指纹，员工和人脸
                 Dim Tmp As TaldaLia.Request.RegisterModifyUserDataRequest
                 ' A terminal missing from the live list reports Unkown and falls to Case Else,
                 ' which sends the employee-ID format. The BF models go there too.
@@ -32,7 +32,7 @@ Public Class SendingQueue
                         En.BytesData = Req.GetBytesDataWithEmployeeIDAndFVein
                     Case Else
                         Tmp = Ea.Request
-                        En.BytesData = Tmp.GetBytesDataWithEmployeeID
+                        En.BytesData = Tmp.GetBytesDataWithEmployeeID(Terminals.GetModelID(Ea.TerminalID))
                 End Select
             Case Else
                 En.BytesData = Ea.Request.ByteData
@@ -167,6 +167,16 @@ Friend Class Terminals
             Else
                 Return ModelType.Unkown
             End If
+        End SyncLock
+    End Function
+
+    ''' <summary>
+    ''' The ModelID of the last terminal record seen for Tid, or 0 when there is none.
+    ''' </summary>
+    Public Shared Function GetModelID(ByVal Tid As Integer) As Integer
+        SyncLock TerCollection
+            If TerCollection.ContainsKey(Tid) Then Return TerCollection(Tid).ModelID
+            Return 0
         End SyncLock
     End Function
 

@@ -7,6 +7,15 @@ Public Class DBFactory
         Access = 1
         SQLExpress = 2
         SQLServer = 3
+        MySQL = 4
+        ' Other spellings callers use for the same types.
+        MSAccess = Access
+        ACCESS2007 = Access
+        MSSQLExpress = SQLExpress
+        SQLEpress = SQLExpress
+        SQLEXPRESS2005 = SQLExpress
+        MSSQL = SQLServer
+        SQLSever = SQLServer
     End Enum
 
     ''' <summary>
@@ -103,6 +112,25 @@ Public Class DBFactory
         End If
         Return DBConnectionStr
     End Function
+
+    ''' <summary>
+    ''' The connection string handed over by the server at logon; it replaces the one built from
+    ''' the Connection/* settings. The software access check then loads its tables from it.
+    ''' </summary>
+    Public Shared Sub SetConnectionString(ByVal ConnectionString As String)
+        _connStr = ConnectionString
+        SoftVerify.ini()
+    End Sub
+
+    Public Shared Sub SetDBType(ByVal DBType As DatabaseType)
+        _DBtype = DBType
+    End Sub
+
+    Friend Shared ReadOnly Property IsConnectionStringSet As Boolean
+        Get
+            Return Not String.IsNullOrEmpty(_connStr)
+        End Get
+    End Property
 
     Public Shared ReadOnly Property DBType As DatabaseType
         Get

@@ -41,7 +41,7 @@ Friend Class DB_MSSQL
                 En.EmployeeID = reader("EmployeeID")
                 ' A card number already on the log is kept. Only an empty one is filled from
                 ' Person.
-                If String.IsNullOrEmpty(En.CardNo) Then En.CardNo = reader("CardNo")
+                If String.IsNullOrEmpty(En.CardNo) Then En.CardNo = reader("CardNo").ToString
                 En.Department = reader("Department")
                 En.UserName = reader("Name")
                 En.PersonalPhone = reader("PersonalPhone").ToString.Trim
@@ -83,7 +83,7 @@ Friend Class DB_MSSQL
         reader = cmd.ExecuteReader
         While reader.Read()
             En.DoorID = reader("DoorID")
-            En.DoorName = reader("Name")
+            En.DoorName = reader("Name").ToString
         End While
 
         reader.Close()
@@ -102,7 +102,7 @@ Friend Class DB_MSSQL
         Dim R As System.Data.Common.DbDataReader = Cmd.ExecuteReader
         While R.Read()
             En.EmployeeID = R("EmployeeID")
-            If String.IsNullOrEmpty(En.CardNo) Then En.CardNo = R("CardNo")
+            If String.IsNullOrEmpty(En.CardNo) Then En.CardNo = R("CardNo").ToString
             En.Department = R("Department")
             En.UserName = R("Name")
             Exit While

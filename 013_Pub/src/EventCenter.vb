@@ -152,13 +152,13 @@ Public Class EventCenter
     ''' Forwards the event straight to the screens, with no string conversion and no database write.
     ''' </summary>
     Public Shared Sub RaiseIPCameraCapturedInJPEG(ByVal Ea As ExecuteArgz)
-        If Ea.CommandType = CommandType.CapturedIPCameraImage And Not IsNothing(Ea.CallbackEntity) Then
+        If Ea.CommandType = CommandType.IPCameraCapturedinJPEG And Not IsNothing(Ea.CallbackEntity) Then
             RaiseEvent OnIPCameraCapturedInIPEG(Ea)
         End If
     End Sub
 
     Public Shared Sub RaiseRealtimeDoorlog(ByVal Ea As ExecuteArgz)
-        If Ea.CommandType = CommandType.NewDoorlog And Not IsNothing(Ea.EntityList) Then
+        If Ea.CommandType = CommandType.RealtimeTransaction And Not IsNothing(Ea.EntityList) Then
             ' Goes through the full handler, so the entities are also stored.
             Handle_RealtimeTransaction(Ea)
         End If

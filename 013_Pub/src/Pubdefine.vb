@@ -6,6 +6,13 @@ Public Class PubDefine
         DecimalType
         HexType
         FacilityCodeAndID
+        ' Other names callers use for the same types.
+        [Decimal] = DecimalType
+        DEC = DecimalType
+        Hexadecimal = HexType
+        HEX = HexType
+        TWO_Decimal = FacilityCodeAndID
+        BCD = FacilityCodeAndID
     End Enum
 
     Public Enum ModelType

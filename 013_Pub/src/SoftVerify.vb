@@ -327,7 +327,7 @@ Public Class SoftVerify
                 .Data2 = Log.UserName
             End With
             Dim args As New TaldaLia.Service.ExecuteArgz(ChannelID, Request)
-            TaldaLia.Service.SendingQueue.Send(args)
+            Host.SendingQueue.Send(args)
             ' The answer has already been queued, so no separate acknowledgement is wanted.
             Log.NeedACK = False
         Catch ex As Exception

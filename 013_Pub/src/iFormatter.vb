@@ -17,6 +17,12 @@ Public Interface iFormatter
         ShortDate = 0
         LongDate = 1
         FullDateTime = 2
+        ' Other spellings callers use for the same formats.
+        DateOnly = ShortDate
+        yyyy_MM_dd = ShortDate
+        [Default] = ShortDate
+        DateTime = FullDateTime
+        Standard = FullDateTime
     End Enum
 
     Sub FormatForm(ByVal frm As Form)
@@ -31,7 +37,7 @@ Public Interface iFormatter
     ''' Display text and SQL text are produced separately from the same format type.
     ''' </summary>
     Function DateTimeToString(ByVal DT As DateTime, ByVal DTType As DateTimeFormatType) As String
-    Function DateTimeToSQLString(ByVal DT As DateTime, ByVal DTType As DateTimeFormatType) As String
+    Function DateTimeToSQLString(ByVal DT As DateTime, Optional ByVal DTType As DateTimeFormatType = DateTimeFormatType.ShortDate) As String
 
 
 End Interface

@@ -284,6 +284,18 @@ Public Class DortavoDefine
         End Get
     End Property
     ''' <summary>
+    ''' The event texts of codes 0 to 64; the index is the event code.
+    ''' </summary>
+    Public Shared ReadOnly Property EventAlarmCodeList() As List(Of String)
+        Get
+            Dim lst As New List(Of String)
+            For i As Integer = 0 To 64
+                lst.Add(GetEventAlarmCodeString(i))
+            Next
+            Return lst
+        End Get
+    End Property
+    ''' <summary>
     ''' Cached after the first successful build, so a later change to the configured language has no
     ''' effect while the process runs.
     ''' </summary>
@@ -342,6 +354,22 @@ Public Class LorrilorStatusBar
         MainInfoOfLoading
         MainInfoOfDeleting
         MainInfoOfUpdating
+
+        ' Other names callers use for the same items.
+        Info = MainInfo
+        Count = ItemCount
+        RecordCount = ItemCount
+        MainFormLastItem = ItemCount
+        Pro_Min = MinValue
+        Pro_Max = MaxValue
+        Pro_Value = CurrentValue
+        Value = CurrentValue
+        Show_Pro = ProgressVisible
+        Show_Count = ItemCountVisible
+        Info_Ready = MainInfoOfReady
+        Info_Loading = MainInfoOfLoading
+        Info_Deleting = MainInfoOfDeleting
+        Info_Updating = MainInfoOfUpdating
     End Enum
     ''' <summary>
     ''' Handlers run on the caller's thread, so a handler that touches form controls must marshal to

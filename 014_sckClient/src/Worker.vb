@@ -63,7 +63,7 @@ Friend Class Worker
                                     If Tmp Is Nothing Then GoTo BeginRead
                                     RecAmount = Tmp.Length
                                     ReDim RecBytes(RecAmount - 1)
-                                    Array.Copy(state.Buffer, RecBytes, RecAmount)
+                                    Array.Copy(Tmp, RecBytes, RecAmount)
                                 End If
                             Else
 
@@ -102,7 +102,7 @@ Friend Class Worker
                                 RecAmount = 0
                             Else
                                 RecAmount = Tmp.Length
-                                ReDim RecBytes(RecAmount)
+                                ReDim RecBytes(RecAmount - 1)
                                 Tmp.CopyTo(RecBytes, 0)
                             End If
                         ElseIf RecAmount < SendLength Then
@@ -160,7 +160,7 @@ BeginRead:      Array.Clear(state.Buffer, 0, state.Buffer.Length)
             Dim Ea As New ExecuteArgz
             Ea.RemoteIPEndPoint = Me.WorkSocket.RemoteEndPoint
             Ea.CommandType = CType(Tools.GetCommandType(B), Defpub.Define.CommandType)
-            If B(12) = 0 Then
+            If B(8) = 0 Then
                 Ea.IsCompleted = True
             Else
                 Ea.IsCompleted = False
@@ -276,7 +276,7 @@ BeginRead:      Array.Clear(state.Buffer, 0, state.Buffer.Length)
                 Case defpub.Define.CommandType.getServerSetting
                     Dim req = CType(GetEntity.GetOneEntity(B), Defpub.Entity.ServerSetting)
                     If req.IncludeTerminalGroupCanceled Then
-                        TaldaLia.Tools.GroupCanceled = req.TerminalGroupCanceled
+                        TaldaLia.Settings.GroupCanceled = req.TerminalGroupCanceled
                     End If
                     Exit Sub
                 Case Else

@@ -219,6 +219,10 @@ Public Class Define
         SystemInfo = &H56
         TerminalSysLog = &H57
         OffLineLogTransaction = &H59
+        ''' <summary>
+        ''' The code is not shown by any caller; &amp;H58 is free and both sides of this library use it.
+        ''' </summary>
+        AuthenticateMD5Passcode = &H58
 
         GetAllRingDefinition = &H5D
         SetAllRingDefinition = &H5E
@@ -242,6 +246,34 @@ Public Class Define
         ''' 10001 lies outside the 0–255 range that every other member uses.
         ''' </summary>
         ClearAdminPassword = 10001
+
+        ''' <summary>
+        ''' Commands of the other device families the client lists (the SFM1 and Hanvon screens and
+        ''' frm_ExecuteDownload). Like ClearAdminPassword they only name a job on the client side:
+        ''' they lie outside 0–255 and are never sent in a frame.
+        ''' </summary>
+        CancelDoorAlarm = 10002
+        GetDoorLogCount = 10003
+        GetDoorLog = 10004
+        GetDoorAlarmCount2 = 10005
+        GetDoorAlarmLog = 10006
+        CMD_LOAD_USER_DATA = 10007
+        CMD_LOAD_GROUP_DATA = 10008
+        CMD_LOAD_RESOURCE_DATA = 10009
+        CMD_LOAD_OPTION_DATA = 10010
+        CMD_LOAD_HOLIDAY_DATA = 10011
+        CMD_LOAD_SCHEDULE_DATA = 10012
+        GetEntityList = 10013
+        GetLogList = 10014
+        GetLogList_Special = 10015
+        GetLogListN = 10016
+        GetLogListN_Special = 10017
+        GetNextPage = 10018
+        GetDayOfWeekList = 10019
+        DOWNLOAD_DOORLOG = 10020
+        DOWNLOAD_ATTLOG = 10021
+        DOWNLOAD_OPERATION_LOG = 10022
+        DELETE_ATTLOG = 10023
 
         Unknown = -1
 
@@ -617,9 +649,33 @@ Public Class Define
         Return Result
     End Function
 
+    ''' <summary>
+    ''' The result code in byte 8 of every reply.
+    ''' </summary>
+    Public Enum ResultCode
+        Success = 0
+    End Enum
+
+    ''' <summary>
+    ''' Event/alarm codes of a door log (see GetEventAlarmCodeString).
+    ''' </summary>
+    Public Enum OPEventLogtype
+        Fire = &H12
+    End Enum
+
     Public Enum TypeOfDevice
         Undefined
         Hanvon
+        ''' <summary>
+        ''' The kinds below have no terminal of theirs in this library; they only sort the client's
+        ''' terminal rows and jobs. All is the chooser's filter entry.
+        ''' </summary>
+        SFM1
+        D1S6B
+        Lift
+        AccessControl
+        Light
+        All
     End Enum
 
     ''' <summary>

@@ -33,7 +33,7 @@ Public Class frm_AutoRegisterUser
     End Sub
 
     'in sub thread
-    Public Sub AnswerSync() Implements IForm.AnswerSync
+    Public Sub AnswerSync()
         ' Detaching first makes each Run Now click produce at most one completion message.
         RemoveHandler AutoRegisterUserControl.OnExecuteFinished, AddressOf AnswerSync
         If Me.IsHandleCreated Then

@@ -302,7 +302,7 @@ Public Class frm_Department
         Return True
     End Function
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_Department_Title")
         btn_Add.Text = Lang.GetString("Form_Button_Add")
         btn_AddChild.Text = Lang.GetString("Form_Department_Button_AddChild")

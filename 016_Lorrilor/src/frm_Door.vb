@@ -67,7 +67,7 @@ Public Class frm_Door
         AddHandler TaldaLia.Service.ServiceModel.OnDisconnected, AddressOf HandleTerminalDisConnected
     End Sub
 
-    Sub LoadData() Implements Pub.IForm.LoadData
+    Sub LoadData()
         Try
 
             SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfLoading)
@@ -507,7 +507,7 @@ Public Class frm_Door
     ''' gates add, modify and delete. OperateTerminal gates entry settings and the whole
     ''' remote-control menu.
     ''' </summary>
-    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession)
+    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession) Implements Pub.IForm.SetRight
         If Not Smc.Read Then
             Me.Enabled = False
             Exit Sub

@@ -154,7 +154,7 @@ Public Class frm_FunctionKeyTrigger
 
 
 #Region "Lang"
-    Private Sub SetLang()
+    Private Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Pub.Lang.GetString("Form_FunctionKeyTrigger_Title")
 
         Me.btn_Add.Text = Pub.Lang.GetString("Form_Button_Add")

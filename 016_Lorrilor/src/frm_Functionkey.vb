@@ -177,7 +177,7 @@ Public Class frm_FunctionKey
         End If
     End Sub
 
-    Private Sub SetLang()
+    Private Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_FunctionKey_Title")
         btn_Add.Text = Lang.GetString("Form_Button_Add")
         btn_Modify.Text = Lang.GetString("Form_Button_Modify")

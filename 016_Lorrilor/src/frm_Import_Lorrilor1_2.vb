@@ -76,7 +76,7 @@ Public Class frm_Import_Lorrilor1_2
     ''' Only one page ever sits in pnl_Middle, which is why btn_Next and btn_Cancel can read it as
     ''' Controls.Item(0) and cast it to the type that matches _Step.
     ''' </summary>
-    Public Sub AddControl(ByVal ctr As System.Windows.Forms.Control) Implements Pub.IForm.AddControl
+    Public Sub AddControl(ByVal ctr As System.Windows.Forms.Control)
         Me.pnl_Middle.Controls.Clear()
         ctr.Dock = DockStyle.Fill
         Me.pnl_Middle.Controls.Add(ctr)
@@ -197,7 +197,7 @@ Public Class frm_Import_Lorrilor1_2
     ''' The write control raises this when the write completes. Setting Finished turns Next into the
     ''' close action and locks Previous and Cancel.
     ''' </summary>
-    Public Sub HandleWriteComplete() Implements IForm.HandleWriteComplete
+    Public Sub HandleWriteComplete()
         Me.lbl_Caption.Text = Pub.Lang.GetString("Form_Database_Control_Description_Finished")
         Me.Cursor = Cursors.Default
         Me.btn_Next.Text = Lang.GetString("Form_Button_Finish")
@@ -215,7 +215,7 @@ Public Class frm_Import_Lorrilor1_2
         End Select
     End Sub
 
-    Public Sub AddSelectDatabaseTypeControl() Implements Pub.IForm.AddSelectDatabaseTypeControl
+    Public Sub AddSelectDatabaseTypeControl()
         Dim SelectDataTypeControl As New SelectDataTypeControl(Me.DBType)
         ' Access and Excel cannot be chosen as the source here.
         SelectDataTypeControl.rad_Access.Enabled = False
@@ -226,7 +226,7 @@ Public Class frm_Import_Lorrilor1_2
         Me.lbl_Caption.Text = SelectDataTypeControl.Description
     End Sub
 
-    Public Sub AddSelectConnectionControl() Implements Pub.IForm.AddSelectConnectionControl
+    Public Sub AddSelectConnectionControl()
         Select Case Me.DBType
             Case DataType.MSAccess2000, DataType.MSAccess2007, DataType.MSExcel97
                 Dim SelectVistaFileControl As New SelectLocalFilenameControl(Me.DBType)
@@ -255,7 +255,7 @@ Public Class frm_Import_Lorrilor1_2
         End Select
     End Sub
 
-    Public Sub AddSelectImportItemControl() Implements Pub.IForm.AddSelectImportItemControl
+    Public Sub AddSelectImportItemControl()
         ' A new page is built each time. Selections survive only through the form's Is* fields,
         ' which btn_Next fills from the page.
         Dim ctr As New SelectLorrilorItemToImportControl
@@ -272,7 +272,7 @@ Public Class frm_Import_Lorrilor1_2
         Me.lbl_Caption.Text = ctr.Description
     End Sub
 
-    Public Sub AddWritetoDatabaseControl() Implements Pub.IForm.AddWritetoDatabaseControl
+    Public Sub AddWritetoDatabaseControl()
         ' The chosen items are handed over now. They are not read again when DoWrite runs.
         Dim ctr As New WriteToDatabaseOfImportFromLorrilorControl
         ctr.IsTerminal = Me.IsTerminal

@@ -224,7 +224,7 @@ Public Class frm_LorrilorAdvancedSetting
         End If
     End Sub
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Pub.Lang.GetString("Form_LorrilorAdvanced_Title")
 
         Me.Tab_Network.Text = Pub.Lang.GetString("Form_Option_Item_Network")
@@ -252,7 +252,7 @@ Public Class frm_LorrilorAdvancedSetting
         Me.lbl_ServerPort.Text = Pub.Lang.GetString("Form_Option_Label_ServerPort")
     End Sub
 
-    Public Sub SetRight(ByVal Smc As LorrilorAccession)
+    Public Sub SetRight(ByVal Smc As LorrilorAccession) Implements Pub.IForm.SetRight
         ' Without Read, the whole form is disabled. Without WriteDatabase, the user can still view
         ' the settings but cannot save them or edit language files.
         If Not Smc.Read Then

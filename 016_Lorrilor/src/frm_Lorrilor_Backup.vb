@@ -197,7 +197,7 @@ Public Partial Class frm_Lorrilor_Backup
         Me.btn_Previous.Enabled = True
     End Sub
 
-    Public Sub HandleWriteComplete() Implements Pub.IForm.HandleWriteComplete
+    Public Sub HandleWriteComplete()
         lbl_Caption.Text = Pub.Lang.GetString("Form_LorrilorBackup_Step_Finished")
 
         Me.Cursor = Cursors.Default
@@ -216,7 +216,7 @@ Public Partial Class frm_Lorrilor_Backup
         Me.btn_Previous.Text = Pub.Lang.GetString("Form_Button_StepPrevious")
     End Sub
 
-    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession)
+    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession) Implements Pub.IForm.SetRight
         ' Without read access the whole form is disabled, Cancel included.
         If Smc.Read = False Then
             Me.Enabled = False

@@ -735,7 +735,7 @@ Public Class frm_Monitor_Map
             MyFunc.WriteLog("MonitorMap.ApplyTipBox", ex.Message)
         End Try
     End Sub
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_MonitorMap_Title")
 
         Me.btn_Add_Tool.Text = Lang.GetString("Form_Button_Add")

@@ -241,7 +241,7 @@ Public Class frm_Monitor_Text
         Pub.Export.ExportDGV(DataGridView1)
     End Sub
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Pub.Lang.GetString("Form_MonitorText_Title")
         EntryDate.HeaderText = Lang.GetString("DateTime_Date")
         EntryTime.HeaderText = Lang.GetString("DateTime_Time")

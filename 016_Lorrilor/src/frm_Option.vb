@@ -222,11 +222,11 @@ Public Class frm_Option
     End Try
   End Sub
 
-  Public Function Verify() As Boolean Implements Pub.IForm.Verify
+  Public Function Verify() As Boolean
     Return True
   End Function
 
-  Public Sub ApplySoft() Implements Pub.IForm.ApplySoft
+  Public Sub ApplySoft()
 
 
   End Sub

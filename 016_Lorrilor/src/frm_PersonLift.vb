@@ -298,7 +298,7 @@ Public Class frm_PersonLift
         FindFrm.Show()
     End Sub
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_Person_Title")
 
         Me.btn_Refresh.Text = Lang.GetString("Form_Button_Refresh")
@@ -313,7 +313,7 @@ Public Class frm_PersonLift
         Me.MultiPageDatagridviewControl1.Columns("Department").HeaderText = Lang.GetString("Form_Person_Department")
     End Sub
 
-    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession)
+    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession) Implements Pub.IForm.SetRight
         ' Without read rights the whole form is disabled and the other rights are not checked.
         If Smc.Read = False Then
             Me.Enabled = False

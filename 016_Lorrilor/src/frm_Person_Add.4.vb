@@ -365,7 +365,7 @@ Partial Public Class frm_Person_Add
         ' left unset.
         If Not IsNothing(Me.pic_Image.Image) Then
             If IsPhotoChanged Then
-                entity.Photo = Tools.ImageToBytesArray(Me.pic_Image.Image)
+                entity.Photo = Pub.Tools.ImageToBytesArray(Me.pic_Image.Image)
             End If
         End If
         ' Index 0 of the work status list means working and maps to "1". Any other index,
@@ -447,7 +447,7 @@ Partial Public Class frm_Person_Add
 
         If Not IsNothing(Me.pic_Image.Image) Then
             If IsPhotoChanged Then
-                entity.Photo = Tools.ImageToBytesArray(Me.pic_Image.Image)
+                entity.Photo = Pub.Tools.ImageToBytesArray(Me.pic_Image.Image)
             End If
         End If
         entity.WorkStatus = IIf(Me.cbo_WorkStatus.SelectedIndex = 0, "1", "0")

@@ -32,7 +32,7 @@ Public Class frm_Report_ErrorLog
             MyBox.Show(ex.Message)
         End Try
     End Sub
-    Public Sub ini() Implements Pub.IForm.ini
+    Public Sub ini()
         Application.DoEvents()
 
         ' ToString("d") drops the time, so both pickers hold midnight and the query bounds start

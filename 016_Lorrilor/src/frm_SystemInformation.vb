@@ -44,12 +44,12 @@ Public Class frm_SystemInformation
 
     End Sub
 
-    Public Sub LoadData() Implements Pub.IForm.LoadData
+    Public Sub LoadData()
 
 
     End Sub
 
-    Public Sub SendRequest() Implements Pub.IForm.SendRequest
+    Public Sub SendRequest()
 
         Try
             Dim channel As String = String.Empty

@@ -239,7 +239,7 @@ Public Class frm_TimeSet
         End Try
     End Sub
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_TimeSet_Title")
         btn_Add.Text = Lang.GetString("Form_Button_Add")
         btn_Modify.Text = Lang.GetString("Form_Button_Modify")
@@ -261,7 +261,7 @@ Public Class frm_TimeSet
     ''' This only ever disables controls and never re-enables them, so calling it again with wider
     ''' rights does not restore buttons.
     ''' </summary>
-    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession)
+    Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession) Implements Pub.IForm.SetRight
         ' In a single-line If, the colon-joined Return runs only with the condition, so without
         ' Read the permission checks below are skipped.
         If Not Smc.Read Then Me.Enabled = False : Return

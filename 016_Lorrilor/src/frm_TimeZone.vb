@@ -377,7 +377,7 @@ Public Class frm_TimeZone
 #End Region
 
 #Region "SetLanguage Function"
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_TimeZone_Title")
         Me.btn_Add.Text = Lang.GetString("Form_Button_Add")
         Me.btn_Modify.Text = Lang.GetString("Form_Button_Modify")

@@ -150,7 +150,7 @@ Public Class frm_Title
         Return SelectedNode
     End Function
 
-    Public Sub SetLang()
+    Public Sub SetLang() Implements Pub.IForm.SetLang
         Text = Lang.GetString("Form_WorkTitle_Title")
         btn_Add.Text = Lang.GetString("Form_Button_Add")
         btn_Modify.Text = Lang.GetString("Form_Button_Modify")

@@ -19,7 +19,7 @@ Public Class frm_Users
         LoadData()
     End Sub
 
-    Public Overloads Sub LoadData() Implements Pub.IForm.LoadData
+    Public Overloads Sub LoadData()
         Try
             Me.Cursor = Cursors.WaitCursor
             SetStatusBarOfMainForm("", frmMain.StatusItemType.MainInfoOfLoading)

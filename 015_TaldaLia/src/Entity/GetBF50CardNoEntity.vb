@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 
 Namespace Entity
 Public Class GetBF50CardNoEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     Private _CardNoList As New List(Of String)
     ''' <summary>

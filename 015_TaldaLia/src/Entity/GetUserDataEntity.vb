@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Namespace Entity
 Public Class GetUserDataEntity
-    Inherits Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     Public UserID As UInteger = 0
     Public CardNo As String = String.Empty

@@ -1,6 +1,6 @@
 Namespace Entity
 Public Class QueryThatACardNoIsAlreadyAssignedEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     ''' <summary>
     ''' Stays False unless the reply sets it. ToMyString prints only this flag.

@@ -1,6 +1,6 @@
 Namespace Entity
 Public Class QueryTheNumberOfAlreadyRegisteredUsersEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     ''' <summary>
     ''' All three counts default to 0. Nothing here checks Registered plus Available against

@@ -1,6 +1,6 @@
 Namespace Entity
 Public Class QueryUserIDIsAssignedEntity
-    Inherits Entity.IEntity
+    Inherits TaldaLia.IEntity
 
 
     ''' <summary>

@@ -3,7 +3,7 @@ Namespace Entity
 ''' Both counts stay 0 until the reply fills them in.
 ''' </summary>
 Public Class QueryingTheNumberOfLogEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     Public LogNumber As Integer = 0
     Public MaxLogCapacity As Integer = 0

@@ -1,7 +1,7 @@
 Imports System.Collections.Generic
 Namespace Entity
 Public Class RetrievingUserIDListEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
 
     Public Items As New List(Of UInteger)

@@ -1,6 +1,6 @@
 Namespace Entity
 Public Class ScanFingerprintTemplateFromTerminalEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     Public FPScore1 As Integer = 0
     Public FPScore2 As Integer = 0

@@ -1,6 +1,6 @@
 Namespace Entity
 Public Class SysLogEntity
-    Inherits TaldaLia.Entity.IEntity
+    Inherits TaldaLia.IEntity
 
     Public LogIndex As Integer = 0
     ''' <summary>

@@ -162,7 +162,7 @@ Namespace Request
         ''' <summary>
         ''' Fingerprints and face data are appended only for the models that handle them.
         ''' </summary>
-        Friend Function GetBytesDataWithEmployeeID(ByVal ModelID As Integer) As Byte()
+        Public Function GetBytesDataWithEmployeeID(ByVal ModelID As Integer) As Byte()
             Dim lByteData As Byte()
             Dim lIsHandlingFinger As Boolean = True
             Dim lIsHandlingFace As Boolean = False
@@ -323,7 +323,7 @@ Namespace Request
         ''' Same header as GetBytesDataWithEmployeeID, but it appends finger-vein records from
         ''' VeinList instead of fingerprints, each FingerSize bytes long.
         ''' </summary>
-        Friend Function GetBytesDataWithEmployeeIDAndFVein() As Byte()
+        Public Function GetBytesDataWithEmployeeIDAndFVein() As Byte()
             CheckFingerSize()
 
             Dim lFVeinAmount As Integer = 0
@@ -438,7 +438,7 @@ Namespace Request
         ''' Access-control form. Byte 76 carries TimeZoneID in place of groups or the door mask, and
         ''' Settings.GroupCanceled is not consulted.
         ''' </summary>
-        Friend Function GetBytesDataOfAC() As Byte()
+        Public Function GetBytesDataOfAC() As Byte()
             CheckFingerSize()
 
             Dim lFingerAmount As Integer = 0
@@ -534,7 +534,7 @@ Namespace Request
         ''' <summary>
         ''' Time-attendance form. User type, groups and time zone are all sent as zero.
         ''' </summary>
-        Friend Function GetBytesDataOfTA() As Byte()
+        Public Function GetBytesDataOfTA() As Byte()
             CheckFingerSize()
 
             Dim lFingerAmount As Integer = 0

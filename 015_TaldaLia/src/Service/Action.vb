@@ -1,4 +1,4 @@
-Imports TaldaLia.Service.Func
+Imports TaldaLia.Func
 
 Namespace Service
     ''' <summary>
@@ -112,6 +112,33 @@ Namespace Service
                 'lỗi Trong code xử lý báo lên, nhưng hãm phanh lại
                 WriteLog("Events.RaiseOnLogRetrievedResult", ex.Message)
             End Try
+        End Sub
+
+        ''' <summary>
+        ''' A realtime door log relayed by the server (sckClient): raised as a completed
+        ''' RealtimeTransaction carrying that one log.
+        ''' </summary>
+        Public Shared Sub RaiseDoorlogRealtimeTransaction(ByVal En As Entity.DoorLogEntity)
+            Dim Ea As New ExecuteArgz
+            Ea.CommandType = Define.CommandType.RealtimeTransaction
+            Ea.TerminalID = En.TerminalID
+            Ea.EntityList = New List(Of IEntity)
+            Ea.EntityList.Add(En)
+            Ea.IsCompleted = True
+            RaiseRealtimeEvents(Ea)
+        End Sub
+
+        ''' <summary>
+        ''' A camera image relayed by the server (sckClient): raised as a completed
+        ''' IPCameraCapturedinJPEG carrying that entity.
+        ''' </summary>
+        Public Shared Sub RaiseImagelogRealtimeTransaction(ByVal En As Entity.IPCameraCapturedInJPEGEntity)
+            Dim Ea As New ExecuteArgz
+            Ea.CommandType = Define.CommandType.IPCameraCapturedinJPEG
+            Ea.TerminalID = En.TerminalID
+            Ea.CallbackEntity = En
+            Ea.IsCompleted = True
+            RaiseIPCameraCapturedInJPEGEvent(Ea)
         End Sub
 
         Friend Overloads Shared Sub RaiseSyslog(ByVal Ea As ExecuteArgz)

@@ -373,6 +373,17 @@ Public Class ServiceModel
     End Sub
 #End Region
 
+#Region "Tunnel mode"
+    ''' <summary>A terminal the server reports connected (DataCarrier).</summary>
+    Friend Shared Sub RaiseConnected(ByVal Ter As TerminalEntity)
+        RaiseEvent OnConnectedEvent(Ter)
+    End Sub
+    ''' <summary>A terminal the server reports disconnected (DataCarrier).</summary>
+    Friend Shared Sub RaiseDisconnected(ByVal Ter As TerminalEntity)
+        RaiseEvent OnDisconnectedEvent(Ter)
+    End Sub
+#End Region
+
 #Region "Shut down Socket"
     Public Shared Sub ShutDown(ByVal ChannelID As String)
         If String.IsNullOrEmpty(ChannelID) Then Exit Sub

@@ -41,6 +41,28 @@ Namespace Service
             End If
             LastArrivalTime = Now
         End Sub
+
+        ''' <summary>
+        ''' Tunnel mode (DataCarrier): no socket and no keep-alive timer; the server relays each
+        ''' reply frame whole to DoArrival.
+        ''' </summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' A frame relayed by the server: checked like a received one (09 03, length, ETX,
+        ''' checksum, at least 18 bytes in GenerateEntity) and turned into its event. The model of
+        ''' the terminal comes from the host (DataCarrier.HostFunc), as there is no keep-alive here.
+        ''' </summary>
+        Public Sub DoArrival(ByVal B() As Byte)
+            If B Is Nothing OrElse B.Length < 6 OrElse B(0) <> &H9 OrElse B(1) <> &H3 Then Exit Sub
+            If Func.GetInt32FromBytes(B, 2, 4) <> B.Length OrElse B(B.Length - 1) <> &H4 OrElse Not Func.CheckSum(B) Then Exit Sub
+            If B.Length >= 8 AndAlso DataCarrier.HostFunc IsNot Nothing Then
+                ModelType = DataCarrier.HostFunc.GetModelType(Func.GetTerminalIDFromBytes(B))
+                SysInfo.ModelType = ModelType
+            End If
+            GenerateEntity(B)
+        End Sub
 #End Region
 
 
@@ -226,7 +248,7 @@ Norm:
                     Exit Sub
                 End If
                 Dim exargz As New ExecuteArgz
-                exargz.RemoteIPEndPoint = CType(WorkSocket.RemoteEndPoint, System.Net.IPEndPoint)
+                If WorkSocket IsNot Nothing Then exargz.RemoteIPEndPoint = CType(WorkSocket.RemoteEndPoint, System.Net.IPEndPoint)
                 exargz.TerminalID = Func.GetTerminalIDFromBytes(B)
                 exargz.MacAddress = Func.GetMacAddressFromBytes(B)
                 exargz.CommandType = Func.GetCommandType(B)

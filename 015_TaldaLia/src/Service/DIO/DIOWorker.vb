@@ -1,8 +1,8 @@
 Imports System.Net.Sockets
 Imports System.Threading
-Imports TaldaLia.Protocol
+Imports TaldaLia.Func, TaldaLia.Define
 Imports TaldaLia.Entity
-Imports TaldaLia.Event
+Imports TaldaLia.Service.Events
 Imports TaldaLia.Request
 
 Namespace Service.DIO

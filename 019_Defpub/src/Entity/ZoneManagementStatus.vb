@@ -1,0 +1,10 @@
+Namespace Entity
+''' <summary>
+''' Whether zone management is enabled.
+''' </summary>
+Public Class ZoneManagementStatus
+    Implements iEntity
+
+    Public IsZoneEnabled As Boolean
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+''' <summary>
+''' Base of every entity carried between the client and the server.
+''' </summary>
+Public Interface iEntity
+End Interface
