@@ -1,7 +1,7 @@
 ' Stands in for Microsoft SQL Server's query engine: one session of a client, running the T-SQL the
 ' project sends on the SQLite file of its catalog (Mono.Data.Sqlite). Only the T-SQL the project uses
 ' is rewritten: brackets, N'', TOP, GETDATE, ISNULL, LEN, IF [NOT] EXISTS ... BEGIN ... END [ELSE],
-' sysobjects/syscolumns/object_id/OBJECTPROPERTY, T-SQL column types with ON [PRIMARY]-style clauses,
+' sysobjects/syscolumns/sysfiles/object_id/OBJECTPROPERTY, T-SQL column types with ON [PRIMARY]-style clauses,
 ' IDENTITY with SCOPE_IDENTITY()/@@IDENTITY, multi-column ALTER TABLE ADD, SET NOCOUNT, transactions,
 ' and BACKUP/RESTORE DATABASE as copies of the database file.
 ' A column keeps its declared T-SQL type in the SQLite schema, and results are sent with that type.
@@ -703,10 +703,12 @@ Friend Class Session
                 Continue While
             End If
             If (c.Kind = "W"c OrElse c.Kind = "Q"c) AndAlso Not nx.IsOp(".") AndAlso i > 0 AndAlso (t(i - 1).IsWord("FROM", "JOIN") OrElse t(i - 1).IsOp(",")) AndAlso
-               (c.Text.Equals("sysobjects", StringComparison.OrdinalIgnoreCase) OrElse c.Text.Equals("syscolumns", StringComparison.OrdinalIgnoreCase)) Then
+               (c.Text.Equals("sysobjects", StringComparison.OrdinalIgnoreCase) OrElse c.Text.Equals("syscolumns", StringComparison.OrdinalIgnoreCase) OrElse c.Text.Equals("sysfiles", StringComparison.OrdinalIgnoreCase)) Then
                 Dim aliasText As String = If(nx.Kind = "E"c OrElse nx.Kind = "O"c OrElse nx.IsWord("WHERE", "INNER", "LEFT", "RIGHT", "JOIN", "ON", "GROUP", "ORDER", "UNION", "CROSS"), " " & c.Text, "")
                 If c.Text.Equals("sysobjects", StringComparison.OrdinalIgnoreCase) Then
                     o.Add("(SELECT name AS id, name COLLATE NOCASE AS name, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'trigger' THEN 'TR' ELSE 'K' END AS xtype FROM sqlite_master)" & aliasText)
+                ElseIf c.Text.Equals("sysfiles", StringComparison.OrdinalIgnoreCase) Then
+                    o.Add("(SELECT c.page_count * s.page_size / 8192 AS size FROM pragma_page_count() c, pragma_page_size() s)" & aliasText)
                 Else
                     o.Add("(SELECT m.name AS id, p.name COLLATE NOCASE AS name, p.type AS type, p.cid+1 AS colid FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type='table')" & aliasText)
                 End If

@@ -138,5 +138,6 @@ Public Class DataStoreOperatorsTests
         Dim dt As DataTable = Store.LoadHoliday("")
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal("Kept", dt.Rows(0)("Name"))
+        Assert.Matches("^[0-9.]+[MG]B$", Store.Get_DatabaseSpaceUsed())
     End Sub
 End Class
