@@ -61,8 +61,11 @@ Public Class DataStoreOperatorsTests
     End Sub
 
     <Fact>
-    Public Sub OperatorWithTerminalLimit_SeesOnlyItsTerminalsLogs()
-        Dim r As New DBData.RoleEntity With {.RoleID = 8, .RoleName = "Site", .IsTerminalEnabled = True}
+    Public Sub OperatorWithLimits_SeesOnlyItsTerminalsLogsAndItsDepartmentsPersons()
+        Dim r As New DBData.RoleEntity With {.RoleID = 8, .RoleName = "Site", .IsTerminalEnabled = True, .IsDepartmentEnabled = True, .DepartmentName = "Sales"}
+        For Each dep As String In {"Sales", "Sales\East", "Salesman", "Works"}
+            Store.AddPerson(New DBData.PersonEntity With {.EmployeeID = dep, .Department = dep})
+        Next
         r.TerminalList.Add(6)
         Store.AddRole(r)
         Store.AddUser(New DBData.UserEntity With {.UserName = "site", .Password = "", .RoleID = 8})
@@ -73,10 +76,13 @@ Public Class DataStoreOperatorsTests
         Next
         Pub.Func.UserName = "site"
         Try
-            Assert.Equal(1, Store.ini_Dep_Ter_FindStr())
+            Assert.Equal(2, Store.ini_Dep_Ter_FindStr())
             Dim dt As DataTable = Store.LoadDoorLog("")
             Assert.Equal(1, dt.Rows.Count)
             Assert.Equal(6, CInt(dt.Rows(0)("TerminalID")))
+            Dim total As Integer
+            dt = Store.LoadPersonPage(1, 10, "", total, "")
+            Assert.Equal({"Sales", "Sales\East"}, dt.Rows.Cast(Of DataRow).Select(Function(x) CStr(x("EmployeeID"))).ToArray())
         Finally
             Pub.Func.UserName = String.Empty
         End Try

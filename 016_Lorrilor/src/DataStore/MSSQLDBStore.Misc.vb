@@ -6,6 +6,7 @@ Partial Public Class MSSQLDBStore
     ' Set by ini_Dep_Ter_FindStr from the logged-on operator's role: " AND ..." fragments that
     ' limit person loads to the role's department and log loads to its terminals.
     Private _DepartmentFindStr As String = String.Empty
+    Private _DepartmentName As String = String.Empty
     Private _TerminalFindStr As String = String.Empty
 
     Public Sub ini() Implements iDBStore.ini
@@ -71,8 +72,8 @@ Partial Public Class MSSQLDBStore
         Dim Role As DBData.RoleEntity = Get_RoleEntityByID(User.RoleID)
         Dim n As Integer = 0
         If Role.IsDepartmentEnabled AndAlso Not String.IsNullOrEmpty(Role.DepartmentName) Then
-            Dim dep As String = Role.DepartmentName.Replace("'", "''")
-            _DepartmentFindStr = " AND (Person.Department=N'" & dep & "' OR Person.Department LIKE N'" & dep & "\%')"
+            _DepartmentName = Role.DepartmentName
+            _DepartmentFindStr = " AND (Person.Department=@RoleDepartment OR Person.Department LIKE @RoleDepartment + N'\%')"
             n += 1
         End If
         If Role.IsTerminalEnabled Then

@@ -166,7 +166,7 @@ Partial Public Class MSSQLDBStore
     End Function
 
     Public Function LoadPersonPage(ByVal CurrentPage As Integer, ByVal PageSize As Integer, ByVal FindStr As String, ByRef TotalCount As Integer, ByVal Note As String) As DataTable Implements iDBStore.LoadPersonPage
-        Return GetDataTablePage("SELECT * FROM Person WHERE IsDeleted=0" & FindStr, "ID", CurrentPage, PageSize, TotalCount)
+        Return GetDataTablePage("SELECT * FROM Person WHERE IsDeleted=0" & _DepartmentFindStr & FindStr, "ID", CurrentPage, PageSize, TotalCount, P("@RoleDepartment", _DepartmentName))
     End Function
 
     Public Function LoadPersonIDAndPhoto(Optional ByVal FindStr As String = "") As DataTable Implements iDBStore.LoadPersonIDAndPhoto

@@ -19,7 +19,7 @@
 ' CardHistory, AutoRegisterUser, Department, PersonGroup, Title, Update/GetFloorAccession).
 ' After logon, ini_Dep_Ter_FindStr (Misc) sets _DepartmentFindStr (" AND (Person.Department=...)")
 ' and _TerminalFindStr (" AND DoorLog.TerminalID IN (...)") from the operator's role; the door log
-' loads append _TerminalFindStr, the person loads are to append _DepartmentFindStr.
+' loads append _TerminalFindStr, the person page load _DepartmentFindStr (parameter @RoleDepartment).
 Imports System.Data.Common
 
 Partial Public Class MSSQLDBStore
