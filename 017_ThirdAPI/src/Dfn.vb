@@ -12,6 +12,7 @@ Public Class Dfn
       GetTerminalInfo = 1
       GetOEMCode = 2
       ClearAdminPassword = 3
+      GetTerminalDateTime = 4
    End Enum
 
    Public Enum Direction

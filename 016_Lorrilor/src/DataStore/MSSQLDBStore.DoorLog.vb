@@ -77,17 +77,18 @@ Partial Public Class MSSQLDBStore
     End Function
 
     ''' <summary>
-    ''' Adds the Date (yyyy-MM-dd, or the whole time when FullDate) and Time (HH:mm:ss) text of the
-    ''' DateTime column.
+    ''' Adds the Date and Time columns of the DateTime column: the whole time in both, which the grids
+    ''' format yyyy-MM-dd and HH:mm:ss (the export reads every part from Date); with FullDate, texts
+    ''' (yyyy-MM-dd HH:mm:ss and HH:mm:ss).
     ''' </summary>
     Private Shared Function AddDateAndTime(ByVal dt As DataTable, ByVal FullDate As Boolean) As DataTable
-        dt.Columns.Add("Date", GetType(String))
-        dt.Columns.Add("Time", GetType(String))
+        dt.Columns.Add("Date", If(FullDate, GetType(String), GetType(DateTime)))
+        dt.Columns.Add("Time", If(FullDate, GetType(String), GetType(DateTime)))
         For Each row As DataRow In dt.Rows
             If row("DateTime") Is DBNull.Value Then Continue For
             Dim d As DateTime = CDate(row("DateTime"))
-            row("Date") = d.ToString(If(FullDate, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd"))
-            row("Time") = d.ToString("HH:mm:ss")
+            row("Date") = If(FullDate, CObj(d.ToString("yyyy-MM-dd HH:mm:ss")), d)
+            row("Time") = If(FullDate, CObj(d.ToString("HH:mm:ss")), d)
         Next
         Return dt
     End Function
