@@ -63,8 +63,10 @@ Public Class Current
             Try
                 If Not IsNothing(listenThread) Then
                     ' Aborting an older attempt lands in ConnectTo's catch, which skips
-                    ' OnConnectError for ThreadAbortException.
+                    ' OnConnectError for ThreadAbortException; it is waited for, so that catch
+                    ' cannot close the socket of the attempt started next.
                     listenThread.Abort()
+                    listenThread.Join(3000)
                     listenThread = Nothing
                 End If
             Catch ex As Exception
@@ -289,6 +291,7 @@ Public Class Current
         Try
             If Not IsNothing(listenThread) Then
                 listenThread.Abort()
+                listenThread.Join(3000)
                 listenThread = Nothing
             End If
         Catch ex As Exception

@@ -31,7 +31,7 @@ Public Class AsyncExecuteControl
         End If
         _TerminalID = TerminalID
         pro_Status.Maximum = _CmdList.Count
-        lbl_Terminal.Text = "[" & TerminalID.ToString & "]:" & GetTerminalName(TerminalID)
+        lbl_Terminal.Text = "[" & TerminalID.ToString & "]:" & Terminal.GetTerminalName(TerminalID)
 
         DoRelease()
         AddHandler frm_AsyncExecuteCommand.OnStopWorkEvent, AddressOf DoRelease
@@ -92,7 +92,7 @@ Public Class AsyncExecuteControl
                 Return
             End If
             Select Case exec.CommandType
-                Case TaldaLia.Define.CommandType.RetrievingUserPasswordList
+                Case TaldaLia.Define.CommandType.RetrievingUserIDList
 
                     ' The ID list reply replaces the queue with one GetUserData request per ID.
                     ' Resetting to -1 makes the DoSend below start at the first of them.
@@ -100,7 +100,7 @@ Public Class AsyncExecuteControl
                     _CurrentIndex = -1
                     ' Changing the type sends the final DoSend through the SavePerson branch.
                     _CmdType = TaldaLia.Define.CommandType.GetUserData
-                    Dim ChannelID As String = GetChannelID(_TerminalID)
+                    Dim ChannelID As String = Terminal.GetChannelID(_TerminalID)
                     ' The list is already cleared here, so DoFinished writes no finish log for
                     ' this error.
                     If String.IsNullOrEmpty(ChannelID) Then Throw New Exception("Not Connected!")
@@ -137,16 +137,16 @@ Public Class AsyncExecuteControl
             Dim CommMsg As TaldaLia.Request.CommonRequest
             Dim exec As TaldaLia.Service.ExecuteArgz
             Select Case Ea.CommandType
-                Case TaldaLia.Define.CommandType.GetDoorLogCount, TaldaLia.Define.CommandType.GetDoorLog, TaldaLia.Define.CommandType.GetDoorAlarmCount2, TaldaLia.Define.CommandType.GetDoorAlarmLog
+                Case TaldaLia.Define.CommandType.GetDoorLogCount, TaldaLia.Define.CommandType.GetDoorLog, TaldaLia.Define.CommandType.GetDoorAlarmCount2, TaldaLia.Define.CommandType.GetDoorAlarmLog, TaldaLia.Define.CommandType.RetrievingAllEntryExitLog, TaldaLia.Define.CommandType.RetrievingAllNoneRetrievedLogsOnTheDORTAVO
                     SetProgressMaxValue(_EntityList.Count.ToString, Nothing)
-                    UpdateLogInfo(_EntityList)
+                    LorrilorEventCenter.UpdateLogInfo(_EntityList)
                     DBStore.SaveDoorLog(Ea)
-                    WriteLog("Download Logs From Terminal", "Success.TerminalID:" & _TerminalID.ToString & ",Amount:" & _EntityList.Count)
+                    MyFunc.WriteLog("Download Logs From Terminal", "Success.TerminalID:" & _TerminalID.ToString & ",Amount:" & _EntityList.Count)
                     Select Case _CmdType
                         Case TaldaLia.Define.CommandType.GetDoorAlarmLog
                             If _EntityList.Count > 0 Then
 
-                                ChannelID = GetChannelID(_TerminalID)
+                                ChannelID = Terminal.GetChannelID(_TerminalID)
                                 ' Exit Select leaves only the inner Select. The alarm stays
                                 ' uncleared, but the row still moves on to DoSend.
                                 If String.IsNullOrEmpty(ChannelID) Then Exit Select
@@ -165,7 +165,7 @@ Public Class AsyncExecuteControl
 
                     End Select
 
-                Case TaldaLia.Define.CommandType.GetHoliday
+                Case TaldaLia.Define.CommandType.GetAllHoliday
                     _EntityList = Ea.EntityList
                     'Save Holiday
                     DBStore.AddHoliday(_EntityList)
@@ -185,7 +185,7 @@ Public Class AsyncExecuteControl
         DoRelease()
         InvokeFinished(Nothing, Nothing)
         If _CmdList.Count > 0 Then
-            WriteLog("Execute Command", "Finished.Command:" & _CmdList(0).CommandType.ToString _
+            MyFunc.WriteLog("Execute Command", "Finished.Command:" & _CmdList(0).CommandType.ToString _
             & ",TerminalID:" & _TerminalID.ToString)
         End If
 
@@ -202,7 +202,7 @@ Public Class AsyncExecuteControl
     Public Sub InvokeNoteString(ByVal sender As Object, ByVal e As System.EventArgs)
         If Me.InvokeRequired Then
             ' The single argument comes back as sender, so the text travels in that position.
-            Me.BeginInvoke(New EventHandler(AddressOf InvokeNoteString), sender.ToString)
+            Me.BeginInvoke(New EventHandler(AddressOf InvokeNoteString), sender.ToString, EventArgs.Empty)
         Else
             SetNoteString(sender.ToString)
         End If
@@ -220,7 +220,7 @@ Public Class AsyncExecuteControl
     Public Sub InvokeProgressValue(ByVal sender As Object, ByVal e As System.EventArgs)
         If Me.InvokeRequired Then
             ' The value crosses threads as a string and converts back to Integer in SetProgress.
-            Me.BeginInvoke(New EventHandler(AddressOf InvokeProgressValue), sender.ToString)
+            Me.BeginInvoke(New EventHandler(AddressOf InvokeProgressValue), sender.ToString, EventArgs.Empty)
         Else
             SetProgress(sender)
 
@@ -261,7 +261,7 @@ Public Class AsyncExecuteControl
     Public Sub SetProgressMaxValue(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New EventHandler(AddressOf SetProgressMaxValue), sender)
+            Me.BeginInvoke(New EventHandler(AddressOf SetProgressMaxValue), sender, EventArgs.Empty)
         Else
             Dim strValue As String = sender.ToString
             ' A non-numeric text leaves the maximum unchanged.

@@ -239,7 +239,7 @@ Public Class AsyncExecuteControlOfHanvon
     Public Sub InvokeNoteString(sender As Object, e As EventArgs)
         If Me.InvokeRequired Then
             ' The text goes along as the sender so the posted call can show it.
-            Me.BeginInvoke(New EventHandler(AddressOf InvokeNoteString), sender.ToString)
+            Me.BeginInvoke(New EventHandler(AddressOf InvokeNoteString), sender.ToString, EventArgs.Empty)
         Else
             Me.SetNoteString(sender.ToString)
         End If
@@ -261,7 +261,7 @@ Public Class AsyncExecuteControlOfHanvon
     Public Sub InvokeProgressValue(sender As Object, e As EventArgs)
         If Me.InvokeRequired Then
             ' The value travels as a string; CInt turns it back into a number on the UI thread.
-            Me.BeginInvoke(New EventHandler(AddressOf InvokeProgressValue), sender.ToString)
+            Me.BeginInvoke(New EventHandler(AddressOf InvokeProgressValue), sender.ToString, EventArgs.Empty)
         Else
             Me.SetProgress(CInt(sender))
         End If
@@ -300,7 +300,7 @@ Public Class AsyncExecuteControlOfHanvon
     End Sub
     Public Sub SetProgressMaxValue(sender As Object, e As EventArgs)
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New EventHandler(AddressOf SetProgressMaxValue), sender)
+            Me.BeginInvoke(New EventHandler(AddressOf SetProgressMaxValue), sender, EventArgs.Empty)
         Else
             Dim str As String = sender.ToString
             ' Non-numeric text leaves the maximum unchanged.

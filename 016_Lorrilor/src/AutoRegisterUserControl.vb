@@ -197,13 +197,13 @@ Public Class AutoRegisterUserControl
         ' Waiting means no run is active, so arrivals from other commands are ignored.
         If CurrentStep = DoWorkType.Waiting Then Exit Sub
         Select Case Ea.CommandType
-            Case Define.CommandType.CardlessRegisterUserResponse, Define.CommandType.UserDeletionResponse
+            Case Define.CommandType.RegisterModifyUserData, Define.CommandType.UserDeletion
                 Try
                     Select Case CurrentStep
                         Case DoWorkType.RegisterOrModifyUser
                             ' Only the response type of the current step advances the sequence.
                             ' Any other arrival is ignored, and the timeout keeps running.
-                            If Ea.CommandType <> Define.CommandType.CardlessRegisterUserResponse Then Exit Sub
+                            If Ea.CommandType <> Define.CommandType.RegisterModifyUserData Then Exit Sub
                             If Ea.IsCompleted Then
                                 OKList.Add(EmployeeIDList(_CurrentCount))
                                 WriteLog("Auto Register User", "Success." & "Step:RegisterOrModifyUser. " & DesList(_CurrentCount))
@@ -215,7 +215,7 @@ Public Class AutoRegisterUserControl
                             _CurrentCount += 1
                             SendRequest()
                         Case DoWorkType.UserDeletion
-                            If Ea.CommandType <> Define.CommandType.UserDeletionResponse Then Exit Sub
+                            If Ea.CommandType <> Define.CommandType.UserDeletion Then Exit Sub
                             If Ea.IsCompleted Then
                                 OKList.Add(EmployeeIDList(_CurrentCount))
                                 WriteLog("Auto Register User", "Success." & "Step:UserDeletion. " & DesList(_CurrentCount))
@@ -320,19 +320,19 @@ Public Class AutoRegisterUserControl
                         PersonEntity.Group04 = myRow("Group04")
 
                         SetGroup(PersonEntity)
-                        PersonEntity.WorkStatus = WorkingState.Working
+                        PersonEntity.WorkStatus = "1"
 
                         Dim blnIsExisted As Boolean = False
                         ' Add is skipped when the EmployeeID or CardNo is already used. Add_Modify
                         ' needs an existing EmployeeID whose CardNo is not used by someone else.
                         Select Case myRow("Action")
-                            Case DBData.ActionType.Add
+                            Case iDBStore.AutoRegisterUserAction.Add
                                 If DBStore.IsExistPersonEmployeeIDOrCardNoInUse(PersonEntity) Then
                                     DBStore.UpdateAutoRegisterUserNote(myTable.Rows(index)("ID"), "Skipped.EmployeeID or CardNo already existed.")
                                     WriteLog("Auto Register User", "Skipped.Action=1,EmployeeID:" & PersonEntity.EmployeeID & ",EmployeeID or CardNo already existed.")
                                     Continue For
                                 End If
-                            Case DBData.ActionType.Add_Modify
+                            Case iDBStore.AutoRegisterUserAction.Modify
                                 If Not DBStore.IsExistPersonEmployeeIDAndCardNoNotInUse(PersonEntity) Then
                                     DBStore.UpdateAutoRegisterUserNote(myTable.Rows(index)("ID"), "Skipped.EmployeeID not existed or CardNo in use")
                                     WriteLog("Auto Register User", "Skipped.Action=3,EmployeeID:" & PersonEntity.EmployeeID & ",EmployeeID not existed or CardNo in use.")
@@ -477,7 +477,7 @@ Public Class AutoRegisterUserControl
 
                     For Each Row As DataRow In CType(myTable.Rows, System.Collections.IEnumerable)
                         '-----Deletion Record Step 1
-                        If Row.Item("Action") = DBData.ActionType.Delete_Only_In_Terminal Then
+                        If Row.Item("Action") = iDBStore.AutoRegisterUserAction.DeleteOnTerminal Then
                             OnlyTerminalDeletionList.Add(Row.Item("ID"))
                         End If
                         '-----

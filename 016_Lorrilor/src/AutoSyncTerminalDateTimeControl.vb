@@ -15,7 +15,7 @@ Public Class AutoSyncTerminalDateTimeControl
         Me.Visible = False
         Call LoadData()
         ' Reloads whenever the settings form signals a change.
-        AddHandler frm_ControlCenter_AutoSyncDateTimeSetting.OnRefresh, AddressOf LoadData
+        AddHandler frm_ControlCenter_AutoSyncDateTimeSetting.OnRefreshEvent, AddressOf LoadData
     End Sub
 
     Public Sub LoadData()

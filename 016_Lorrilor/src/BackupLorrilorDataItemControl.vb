@@ -105,7 +105,7 @@ Public Class BackupLorrilorDataItemControl
     End Sub
     Private Sub DoRaise()
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New EventHandler(AddressOf DoRaiseInvoke), Nothing)
+            Me.BeginInvoke(New EventHandler(AddressOf DoRaiseInvoke), Nothing, EventArgs.Empty)
         Else
             RaiseEvent OnWriteCompleteEvent()
             If _IsTerminal Then

@@ -93,6 +93,92 @@ Public Class DBStoreImportLorrilor1_2
 
     End Sub
 
+    ''' <summary>
+    ''' Time sets and time zones come first, then doors, then groups with their door accessions,
+    ''' which name doors and time zones. Records whose IDs are already present are skipped, as in
+    ''' the other imports.
+    ''' </summary>
+    Public Sub ImportTimeSetTimeZoneDoorGroup()
+        Dim da As System.Data.SqlClient.SqlDataAdapter
+        Dim Conn As System.Data.SqlClient.SqlConnection = DatabaseApp.CreateSqlConnection
+        Dim dt As New System.Data.DataTable
+        da = New System.Data.SqlClient.SqlDataAdapter("Select * from TimeSet", Conn)
+        da.Fill(dt)
+        Dim ts As DBData.TimeSetEntity
+        For Each dr As System.Data.DataRow In dt.Rows
+            ts = New DBData.TimeSetEntity
+            ts.TimeSetID = dr("TimeSetId")
+            ts.Name = dr("Name")
+            ts.StartTime = dr("StartTime")
+            ts.EndTime = dr("EndTime")
+            ts.Note = dr("Description").ToString
+            If Not DBStore.IsExistTimeSetID(ts) Then
+                DBStore.AddTimeSet(ts)
+            End If
+        Next
+
+        dt = New System.Data.DataTable
+        da = New System.Data.SqlClient.SqlDataAdapter("Select * from TimeZone", Conn)
+        da.Fill(dt)
+        Dim tz As DBData.TimeZoneEntity
+        For Each dr As System.Data.DataRow In dt.Rows
+            tz = New DBData.TimeZoneEntity
+            tz.TimeZoneID = dr("TimeZoneId")
+            tz.Name = dr("Name")
+            tz.Note = dr("Description").ToString
+            ' A time zone without slot data keeps the new entity's empty slots.
+            If Not dr("ZoneData") Is System.DBNull.Value Then
+                tz.ZoneData = dr("ZoneData")
+            End If
+            If Not DBStore.IsExistTimeZoneID(tz) Then
+                DBStore.AddTimeZone(tz)
+            End If
+        Next
+
+        dt = New System.Data.DataTable
+        da = New System.Data.SqlClient.SqlDataAdapter("Select * from Door", Conn)
+        da.Fill(dt)
+        Dim d As DBData.DoorEntity
+        For Each dr As System.Data.DataRow In dt.Rows
+            d = New DBData.DoorEntity
+            d.DoorID = dr("DoorId")
+            d.Name = dr("Name")
+            d.TerminalID = dr("TerminalId")
+            d.DoorIndex = dr("DoorIndex")
+            d.Note = dr("Description").ToString
+            If Not DBStore.IsExistDoorID_or_TIDandDoorIndex(d) Then
+                DBStore.AddDoor(d)
+            End If
+        Next
+
+        dt = New System.Data.DataTable
+        da = New System.Data.SqlClient.SqlDataAdapter("Select * from [Group]", Conn)
+        da.Fill(dt)
+        Dim dtAccession As New System.Data.DataTable
+        da = New System.Data.SqlClient.SqlDataAdapter("Select * from GroupAccession", Conn)
+        da.Fill(dtAccession)
+        Dim g As DBData.GroupEntity
+        For Each dr As System.Data.DataRow In dt.Rows
+            g = New DBData.GroupEntity
+            g.GroupID = dr("GroupId")
+            g.Name = dr("Name")
+            g.Note = dr("Description").ToString
+            For Each dra As System.Data.DataRow In dtAccession.Rows
+                If dra("GroupId") <> g.GroupID Then Continue For
+                Dim ga As New DBData.GroupEntity.GroupAccession
+                ga.GroupID = g.GroupID
+                ga.DoorID = dra("DoorId")
+                ga.TimeZoneID = dra("TimeZoneId")
+                ga.Accessible = dra("Accessible")
+                g.AccessionList.Add(ga)
+            Next
+            ' A group is added with all of its accessions, or not at all when its ID exists.
+            If Not DBStore.IsExistGroupID(g) Then
+                DBStore.AddGroup(g)
+            End If
+        Next
+    End Sub
+
     Public Sub ImportMap()
         Dim da As System.Data.SqlClient.SqlDataAdapter
         Dim Conn As System.Data.SqlClient.SqlConnection = DatabaseApp.CreateSqlConnection
@@ -200,25 +286,25 @@ Public Class DBStoreImportLorrilor1_2
             If obj = "None" Then
                 e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.None
             ElseIf obj = "Lv1" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv1
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level1
             ElseIf obj = "Lv2" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv2
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level2
             ElseIf obj = "Lv3" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv3
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level3
             ElseIf obj = "Lv4" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv4
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level4
             ElseIf obj = "Lv5" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv5
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level5
             ElseIf obj = "Lv6" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv6
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level6
             ElseIf obj = "Lv7" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv7
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level7
             ElseIf obj = "Lv8" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv8
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level8
             ElseIf obj = "Lv9" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv9
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level9
             ElseIf obj = "Lv10" Then
-                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Lv10
+                e.BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level10
             End If
 
             ' An unrecognised type string leaves UserType at the new entity's value.
@@ -258,7 +344,7 @@ Public Class DBStoreImportLorrilor1_2
                 ' EmployeeId always equals UserId here.
                 sql = "Select [User].UserId,[User].UserId as EmployeeId,CardNo,Department,UserName,Designation,PersonalPassword,CardExpiredState,CardExpiredStartDateTime,CardExpiredEndDateTime,ActivateStatus,Group01,Group02,Group03," &
                     "Group04,BypassTimeZoneLevel,UserType,'' as UserEnglishName,PhotoImage from [User] left join UserPhoto on [User].UserId=UserPhoto.UserId"
-            Case frm_Import_Lorrilor1_2.LorrilorVersionType.Lorrilor4_0
+            Case frm_Import_Lorrilor1_2.LorrilorVersionType.Lorrilor1_1
                 ' In this schema the photo is keyed by LorrilorUserId rather than UserId.
                 sql = "Select UserId,EmployeeId,CardNo,Department,UserName,Designation,PersonalPassword,CardExpiredState,CardExpiredStartDateTime,CardExpiredEndDateTime,ActivateStatus,Group01,Group02,Group03," &
                      "Group04,BypassTimeZoneLevel,UserType,UserEnglishName,PhotoImage from [User] left join UserPhoto on [User].LorrilorUserId=UserPhoto.LorrilorUserId"

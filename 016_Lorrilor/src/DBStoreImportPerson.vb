@@ -145,7 +145,7 @@ Public Class DBStoreImportPerson
                 Conn.Dispose()
                 Conn = Nothing
 
-            Case LorrilorDefine.DataType.MSSQL, LorrilorDefine.DataType.MSSQLSeverName
+            Case LorrilorDefine.DataType.MSSQLExpress, LorrilorDefine.DataType.MSSQLServer
                 Dim Conn As SqlConnection = DatabaseApp.CreateSqlConnection
                 Conn.Open()
                 Dim Cmnd As New SqlClient.SqlCommand
@@ -227,7 +227,7 @@ Public Class DBStoreImportPerson
                 DA.Fill(DT)
                 Conn.Dispose()
                 Conn = Nothing
-            Case LorrilorDefine.DataType.MSSQL, LorrilorDefine.DataType.MSSQLSeverName
+            Case LorrilorDefine.DataType.MSSQLExpress, LorrilorDefine.DataType.MSSQLServer
                 Dim Conn As SqlConnection = DatabaseApp.CreateSqlConnection
                 Dim cmnd As New SqlCommand
                 cmnd.Connection = Conn

@@ -91,6 +91,7 @@ Public Class DBStoreRestoreLorrilor
             ' Set when at least one finger template is present. The finger image update runs only
             ' then, and only for a newly added person.
             Dim ret As Boolean = False
+            pe.FPList = New List(Of Byte())(New Byte(9)() {}) : pe.FPImagelist = New List(Of Byte())(New Byte(9)() {})
             For i As Integer = 0 To pe.FPList.Count - 1
                 ' Slot names are two-digit and 1-based: i = 0 reads Finger01/Image01, i = 9 reads
                 ' Finger10/Image10. The slot count comes from pe.FPList.Count, not from the file.
@@ -168,7 +169,11 @@ Public Class DBStoreRestoreLorrilor
         End If
     End Function
     Public Sub RestoreDepartment()
-
+        DBStore.ClearDepartment()
+        Dim el As Xml.XmlElement = Pub.Func.GetXMLElement(_FileName, "Detail/Department")
+        For Each ele As Xml.XmlElement In el.ChildNodes
+            DBStore.AddDepartment(GetNodeValue(ele, "Department"))
+        Next
     End Sub
     Public Sub RestoreWorkTitle()
         DBStore.ClearTitle()
@@ -252,7 +257,7 @@ Public Class DBStoreRestoreLorrilor
             If String.IsNullOrEmpty(str) Then
                 tz.ZoneData = Nothing
             Else
-                ReDim bytes(CType(str.Length / 2, Integer))
+                ReDim bytes(CType(str.Length / 2, Integer) - 1)
                 ' Each pair of hex digits becomes one byte, so "0A1B" puts 10 in bytes(0) and 27
                 ' in bytes(1). A non-hex pair throws a FormatException.
                 For i As Integer = 0 To CType((str.Length / 2 - 1), Integer)

@@ -40,7 +40,7 @@ Public Class DatabaseApp
                     ac.Close()
                     ac.Dispose()
                     ac = Nothing
-                Case LorrilorDefine.DataType.MSSQLExpress, LorrilorDefine.DataType.MSSQL
+                Case LorrilorDefine.DataType.MSSQLExpress, LorrilorDefine.DataType.MSSQLServer
                     Dim connection As SqlConnection
                     connection = New SqlConnection(ConnectionString)
                     connection.Open()
@@ -65,7 +65,7 @@ Public Class DatabaseApp
                 tempcs += ";Persist Security Info=False;Jet OLEDB:Database Password=" & DatabaseApp.Password
             Case LorrilorDefine.DataType.MSSQLExpress
                 tempcs = "Data Source=.\SQLEXPRESS;AttachDbFilename=" & DatabaseApp.FileName & ";Integrated Security=True;Connect Timeout=30;User Instance=True"
-            Case LorrilorDefine.DataType.MSSQL
+            Case LorrilorDefine.DataType.MSSQLServer
                 If DatabaseApp.IsNTIntegrated Then
                     ' With SSPI the Windows login is used, and the User ID is ignored.
                     tempcs = "Integrated Security=SSPI;Persist Security Info=False;User ID=sa" & ";Initial Catalog=" & DatabaseApp.DatabaseName & ";Data Source=" & DatabaseApp.ServerName

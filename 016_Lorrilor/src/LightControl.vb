@@ -140,7 +140,7 @@ Public Class LightControl
             ' This posts the (sender, e) Blink overload to the UI thread, so it can touch
             ' pic_Image. BeginInvoke throws if the control has no window handle or is disposed,
             ' and that tick is then dropped.
-            Me.BeginInvoke(New EventHandler(AddressOf Blink), Nothing)
+            Me.BeginInvoke(New EventHandler(AddressOf Blink), Nothing, EventArgs.Empty)
         Catch ex As Exception
 
         End Try
@@ -199,13 +199,13 @@ Public Class LightControl
 
     End Sub
     Private Sub btn_ForceOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForceOpen.Click
-        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.Open)
+        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceOpen)
     End Sub
     Private Sub btn_ForceClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ForceClose.Click
-        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.Close)
+        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceClose)
     End Sub
     Private Sub btn_BackToNormalStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_BackToNormalStatus.Click
-        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.BackToNormalState)
+        RemoteControl(TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.Normal)
     End Sub
 
     Public Sub RemoteControl(ByVal ActionType As TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState)
@@ -230,6 +230,11 @@ Public Class LightControl
 
     Private Sub pic_Image_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pic_Image.MouseEnter
         ToolTip1.Show("[" & CStr(DoorID) & "]:" & DoorName, pic_Image, 2000)
+    End Sub
+
+    Private Sub pic_Image_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The grab point that pic_Image_MouseMove keeps under the cursor while the marker is dragged.
+        If e.Button = Windows.Forms.MouseButtons.Left Then _startPoint = e.Location
     End Sub
 
     Private Sub pic_Image_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pic_Image.MouseMove

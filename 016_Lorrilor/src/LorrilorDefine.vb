@@ -27,6 +27,16 @@ Public Class LorrilorDefine
     [BiosenseCOMBO] = 11
     [DortavoS3] = 12
     [BiosenseT] = 13
+    [sw150] = 14
+    [sw300] = 15
+    [C3_Integrated] = 16
+    [C3_Standard] = 17
+    [Iclock_60D] = 18
+    [Iclock_60] = 19
+    [FT100] = 20
+    [ASS100] = 21
+    [ZDF100] = 22
+    [ENH100] = 23
   End Enum
 
   Public Enum GetFingerprintStyle
@@ -39,6 +49,7 @@ Public Class LorrilorDefine
   Public Enum TerminalDisplayType
     None = 0
     Elevator = 1
+    TimeTable = 2
   End Enum
 
   Public Enum DataType

@@ -86,7 +86,7 @@ Public Class MailCenter
         Select Case Ea.CommandType
             ' Only realtime and download-all batches are mailed. Logs fetched by the oldest-log
             ' download are not.
-            Case TaldaLia.Define.CommandType.DownloadAllCurrentRealTimeTransaction, TaldaLia.Define.CommandType.RealtimeLog
+            Case TaldaLia.Define.CommandType.RetrievingAllLatestLogsOnTheDORTAVO, TaldaLia.Define.CommandType.RealtimeTransaction
             Case Else
                 Exit Sub
         End Select

@@ -236,8 +236,8 @@ Public Class FuncInst
     End Structure
 
     Sub SetDoorAccession(ByVal Terminalid As Integer, ByRef Re As TaldaLia.Request.RegisterModifyUserDataRequest)
-        ' Nothing in Re is changed unless Tools.GroupCanceled is True.
-        If Not TaldaLia.Tools.GroupCanceled Then Exit Sub
+        ' Nothing in Re is changed unless Settings.GroupCanceled is True.
+        If Not TaldaLia.Settings.GroupCanceled Then Exit Sub
         ' Any of the four group slots equal to 1 grants all eight doors with time zone 1, and the
         ' group table is not consulted.
         If (Re.Group01 = 1 OrElse Re.Group02 = 1 OrElse Re.Group03 = 1 OrElse Re.Group04 = 1) Then

@@ -54,7 +54,7 @@ Partial Public Class MainInitialize
                 frm.Tree_menu.Nodes(0).EnsureVisible()
             End If
             frm.Tree_menu.Dock = DockStyle.Fill
-            AddHandler frmMain.Tree_menu.NodeMouseClick, AddressOf Tree_menu_NodeMouseClick
+            AddHandler frm.Tree_menu.NodeMouseClick, AddressOf Tree_menu_NodeMouseClick
         Else
             Dim iconSizeOption As String = Func.GetNodeValue("Option/LeftBar_Icon_SizeType")
 
@@ -113,7 +113,7 @@ Partial Public Class MainInitialize
         ' nothing.
         Select Case e.Node.Name
             Case "Terminal"
-                frmMain.mnu_System_Terminal_Click(sender, e)
+                frm.mnu_System_Terminal_Click(sender, e)
             Case "TimeSet"
                 frm.mnu_System_TimeSet_Click(sender, e)
             Case "TimeZone"

@@ -203,6 +203,7 @@ Public Class Para
     Public Enum UserIDCreationType
         Automatic = 0
         Manual = 1
+        None = 2
     End Enum
     Public Enum ConsumeMachine
         CHIYU = 0

@@ -88,7 +88,7 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
                 SendRequest()
             Else
 
-                Dim req As New CommonRequest(TerminalList(_CurrentCount), CommandType.DownloadOldestNonRetrievedLogs)
+                Dim req As New CommonRequest(TerminalList(_CurrentCount), CommandType.RetrievingTheOldestNoneRetrievedLogsOnTheDORTAVO)
                 Dim ea As New ExecuteArgz(chid, req)
 
                 Host.SendingQueue.Send(ea)
@@ -100,7 +100,7 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
 
 
     Public Sub handleEntityList(ByVal TopEa As ExecuteArgz)
-        If TopEa.CommandType <> CommandType.DownloadOldestNonRetrievedLogs Then
+        If TopEa.CommandType <> CommandType.RetrievingTheOldestNoneRetrievedLogsOnTheDORTAVO Then
             Exit Sub
         End If
         If IsEnabled = False Then

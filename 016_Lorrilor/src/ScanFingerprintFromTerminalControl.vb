@@ -316,7 +316,7 @@ Public Class ScanFingerprintFromTerminalControl
         If Me.IsHandleCreated Then
             ' Windows Forms calls an EventHandler with the first argument as sender and empty
             ' EventArgs, which is how DoIn gets the reply back by casting Sender.
-            Me.BeginInvoke(New EventHandler(AddressOf Me.DoIn), New Object() {Ea})
+            Me.BeginInvoke(New EventHandler(AddressOf Me.DoIn), New Object() {Ea, EventArgs.Empty})
         End If
 
     End Sub

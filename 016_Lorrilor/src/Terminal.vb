@@ -165,10 +165,10 @@ Public Class Terminal
             For Each dr As DataRow In dt.Rows
                 Dim Ter1 As TaldaLia.Define.TypeOfDevice = CType(dr("TerminalType"), TaldaLia.Define.TypeOfDevice)
                 Select Case Ter1
-                    Case TaldaLia.Define.TypeOfDevice.TCPDevice
+                    Case TaldaLia.Define.TypeOfDevice.Hanvon
                         Dim Ter2 As New TerminalEntity
                         With Ter2
-                            .DeviceType = TaldaLia.Define.TypeOfDevice.TCPDevice
+                            .DeviceType = TaldaLia.Define.TypeOfDevice.Hanvon
                             .IPAddress = dr("IP")
                             .SerialNo = dr("SerialNo")
                             .TerminalID = dr("TerminalID")
@@ -239,7 +239,7 @@ Public Class Terminal
                     dr("IsTA") = Ter.IsTA
                     dr("Department") = Ter.Department
 
-                    If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.TCPDevice Then
+                    If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.Hanvon Then
                         dr("IPAddress") = Ter.IPAddress
                         dr("TerminalType") = Ter.DeviceType
                         dr("SerialNo") = Ter.SerialNo
@@ -330,7 +330,7 @@ Public Class Terminal
 
                 dr("TerminalType") = Ter.DeviceType
                 dr("Department") = Ter.Department
-                If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.USBDevice Then
+                If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.Undefined Then
                     dr("IPAddress") = Ter.IPAddress
                     dr("SerialNo") = Ter.SerialNo
                 Else
@@ -383,7 +383,7 @@ Public Class Terminal
                     r("ModelID") = Ter.ModelID
                     r("FPSize") = Ter.FPSize
 
-                    If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.USBDevice Then
+                    If Ter.DeviceType = TaldaLia.Define.TypeOfDevice.Undefined Then
                         r("IPAddress") = Ter.IPAddress
                         r("SerialNo") = Ter.SerialNo
                     Else
@@ -498,9 +498,10 @@ Public Class Terminal
                     dr1("FirmwareVersion") = t.FirmwareVersion
                     dr1("Note") = t.Note
                     dr1("ModelID") = t.ModelID
+                    dr1("TerminalType") = TaldaLia.Define.TypeOfDevice.Undefined
 
-                    ' Rows added here leave Port, TerminalType, IsTA, FPSize and Department as
-                    ' DBNull, unlike rows loaded from the database.
+                    ' Rows added here leave Port, IsTA, FPSize and Department as DBNull, unlike
+                    ' rows loaded from the database.
                     _TerminalTable.Rows.Add(dr1)
                 End If
             Next
@@ -786,8 +787,8 @@ Public Class Terminal
                 End If
             Next
         End SyncLock
-        ' USBDevice is the result for an unknown TerminalID.
-        Return TaldaLia.Define.TypeOfDevice.USBDevice
+        ' Undefined is the result for an unknown TerminalID.
+        Return TaldaLia.Define.TypeOfDevice.Undefined
     End Function
 #End Region
 

@@ -58,7 +58,7 @@ Public Class TerminalListControl
         ' BeginInvoke needs a window handle, so calls before creation or after disposal are
         ' dropped.
         If Not Me.IsHandleCreated Then Return
-        Me.BeginInvoke(New EventHandler(AddressOf ReBindTerminal), New Object() {""})
+        Me.BeginInvoke(New EventHandler(AddressOf ReBindTerminal), New Object() {"", EventArgs.Empty})
     End Sub
 
     Public Sub ReBindTerminal(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -84,7 +84,7 @@ Public Class TerminalListControl
             End Select
             ReCount(sender, e)
         Catch ex As Exception
-            WriteLog("TerminalListControl.ReBindTerminal", ex.Message)
+            MyFunc.WriteLog("TerminalListControl.ReBindTerminal", ex.Message)
         End Try
     End Sub
 
@@ -149,8 +149,8 @@ Public Class TerminalListControl
                     dr.Item("Status") = Ter.Status
                     dr.Item("Protocol") = Ter.ProtocolType.ToString
                     dr.Item("MacAddress") = Ter.MacAddress
-                    ' Address, serial number and port change only for TypeOfDevice.Device.
-                    If Ter.DeviceType = TypeOfDevice.Device Then
+                    ' Address, serial number and port change only for TypeOfDevice.Undefined.
+                    If Ter.DeviceType = TypeOfDevice.Undefined Then
                         dr.Item("IPAddress") = Ter.IPAddress
                         dr.Item("SerialNo") = Ter.SerialNo
                         dr.Item("Port") = Ter.Port
@@ -165,7 +165,7 @@ Public Class TerminalListControl
             Next
 
             ' The count is posted to the UI thread.
-            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {""})
+            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
         Catch ex As Exception
         End Try
     End Sub
@@ -189,7 +189,7 @@ Public Class TerminalListControl
                     Exit For
                 End If
             Next
-            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {""})
+            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
         Catch ex As Exception
         End Try
     End Sub
@@ -205,8 +205,8 @@ Public Class TerminalListControl
             ' reads "5, " plus the online label, then ":  3".
             If Not String.IsNullOrEmpty(dgv1.Rows(i).Cells("ChannelIDColumn").Value) Then OnLineCount += 1
         Next
-        SetStatusBarOfMainForm("True", frmMain.StatusItemType.ItemCountVisible)
-        SetStatusBarOfMainForm(dgv1.RowCount & ", " & Pub.Lang.GetString("Form_Terminal_Status_OnLine") & ":  " & OnLineCount, frmMain.StatusItemType.ItemCount)
+        MyFunc.SetStatusBarOfMainForm("True", frmMain.StatusItemType.ItemCountVisible)
+        MyFunc.SetStatusBarOfMainForm(dgv1.RowCount & ", " & Pub.Lang.GetString("Form_Terminal_Status_OnLine") & ":  " & OnLineCount, frmMain.StatusItemType.ItemCount)
     End Sub
 
     Public Sub DoRefresh()

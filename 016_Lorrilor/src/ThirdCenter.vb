@@ -41,7 +41,7 @@ Public Class ThirdCenter
       End With
 
       Dim Msg As String = String.Empty
-      If Not ThirdAPI.DataCenter.StartListen(LP, ThirdAPI.Dfn.TypeOfTerminalDevice.HKV1, Msg) Then
+      If Not ThirdAPI.DataCenter.StartListen(LP, ThirdAPI.Dfn.TypeOfTerminalDevice.Hanvon, Msg) Then
         Throw New Exception(Msg)
       End If
 
@@ -110,7 +110,7 @@ Public Class ThirdCenter
 
       Select Case Ea.CommandType
 
-        Case CommandType.RegisterModifyUserData
+        Case Define.CommandType.RegisterModifyUserData
 
           Dim Req As RegisterModifyUserDataRequest = CType(Ea.Request, RegisterModifyUserDataRequest)
 
@@ -226,7 +226,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.UserDeletion
+        Case Define.CommandType.UserDeletion
           Dim Req As TaldaLia.Request.UserDeletionRequest = CType(Ea.Request, TaldaLia.Request.UserDeletionRequest)
           EP.Para1 = CStr(Req.UserID)
           If ThirdAPI.DataCenter.DeleteOneEmployee(EP, Msg) Then
@@ -236,7 +236,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.ClearUserDatas
+        Case Define.CommandType.AllUsersDeletion
 
           If ThirdAPI.DataCenter.ClearAllEmployees(EP, Msg) Then
             Ea.IsCompleted = True
@@ -245,7 +245,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.GetAllUserDatas
+        Case Define.CommandType.RetrievingUserIDList
 
           Dim lst As List(Of UserData) = ThirdAPI.DataCenter.GetAllEmployees(EP, Msg)
           If Not IsNothing(lst) Then
@@ -274,7 +274,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.GetTerminalDateTime
+        Case Define.CommandType.AskingCurrentTimeAndDate
 
           Dim d As DateTime
           If ThirdAPI.DataCenter.GetTerminalDateTime(EP, d, Msg) Then
@@ -285,7 +285,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.SetTerminalDateTime
+        Case Define.CommandType.SetNewTimeAndDate
 
           ' Sends the host's local time as text in the current culture's format.
           EP.Para1 = Now.ToString()
@@ -296,7 +296,7 @@ Public Class ThirdCenter
             Ea.ErrorMessage = Msg
           End If
 
-        Case CommandType.ClearAdmin
+        Case Define.CommandType.ClearAdminPassword
 
           If ThirdAPI.DataCenter.ClearAdmin(EP, Msg) Then
             Ea.IsCompleted = True
@@ -306,7 +306,7 @@ Public Class ThirdCenter
           End If
 
 
-        Case CommandType.GetDoorLogs
+        Case Define.CommandType.RetrievingAllEntryExitLog
 
           Dim lst As List(Of RecordLog) = ThirdAPI.DataCenter.GetDoorLogs(EP, Msg)
           ' On Nothing, IsCompleted stays False from the reset on entry.
@@ -332,11 +332,11 @@ Public Class ThirdCenter
             With Ea
               .EntityList = lst2
               .IsCompleted = True
-              .DeviceType = TypeOfDevice.HKV1
+              .DeviceType = TypeOfDevice.Hanvon
             End With
           End If
 
-        Case CommandType.ClearAllDoorLogs
+        Case Define.CommandType.DeletingAllEntryExitLog
 
           If ThirdAPI.DataCenter.ClearAllDoorLogs(EP, Msg) Then
             Ea.IsCompleted = True
@@ -377,7 +377,7 @@ Public Class ThirdCenter
           ' On success the text left in Msg is itself the returned value.
           If ThirdAPI.DataCenter.GetOEMCode(P, Msg) Then Return Msg Else Return Nothing
 
-        Case ThirdAPI.Dfn.CommandType.ClearAdmin
+        Case ThirdAPI.Dfn.CommandType.ClearAdminPassword
           If ThirdAPI.DataCenter.ClearAdmin(P, Msg) Then Return True Else Return Nothing
 
         Case Else
@@ -413,12 +413,12 @@ Public Class ThirdCenter
       If En.IsOnline Then
         T.Status = "On Line"
         ' ModelName is filled in only for HKV1 terminals.
-        If En.DeviceType = ThirdAPI.Dfn.TypeOfTerminalDevice.HKV1 Then
+        If En.DeviceType = ThirdAPI.Dfn.TypeOfTerminalDevice.Hanvon Then
           T.ModelName = "FA1"
         End If
         RaiseEvent OnTerminalConnected(T)
       Else
-        T.SerialNo = "Off Line"
+        T.Status = "Off Line"
         RaiseEvent OnTerminalDisconnected(T)
       End If
 
@@ -447,10 +447,10 @@ Public Class ThirdCenter
       With Ea
         .EntityList = New List(Of IEntity)
         .EntityList.Add(Itm)
-        .CommandType = CommandType.GetRealtimeDoorLogs
+        .CommandType = Define.CommandType.RealtimeTransaction
         .TerminalID = Itm.TerminalID
         .IsCompleted = True
-        .DeviceType = TypeOfDevice.HKV1
+        .DeviceType = TypeOfDevice.Hanvon
       End With
 
       Pub.EventCenter.RaiseRealtimeDoorlog(Ea)

@@ -44,7 +44,7 @@ Public Class UserDetailControl
         Me.chk_UserEnabled.Checked = En.Status
         Me.chk_CheckExpire.Checked = En.CheckExpire
 
-        Me.dtp_ExpireFrom.Value = En.ExpireFrom()
+        Me.dtp_ExpireFrom.Value = En.ExpireFrom
         Me.dtp_ExpireTo.Value = En.ExpireTo
 
         ' CheckedChanged fires only when the value changes, so the handler is called directly to

@@ -187,12 +187,12 @@ Partial Public Class frmMain
                 Case Para.LogoDisplay.None
                     Me.pic_LogoMenu.Visible = False
                     pnl_Menu.AutoSize = True
-                Case Para.LogoDisplay.Image
+                Case Para.LogoDisplay.Customized
                     pnl_Menu.AutoSize = False
                     Me.pic_LogoMenu.Visible = True
                     Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(Para.LogoDisplay_ImagePath)
                     Me.pic_LogoMenu.Image = img
-                Case Para.LogoDisplay.Default
+                Case Para.LogoDisplay.UnDefined
                     pnl_Menu.AutoSize = False
                     Me.pic_LogoMenu.Visible = True
                     Try
@@ -222,6 +222,7 @@ Partial Public Class frmMain
         SplitContainer1.Panel1.Controls.Add(New AutoSyncTerminalDateTimeControl)
         SplitContainer1.Panel1.Controls.Add(New AutoExportEntryLogControl)
         SplitContainer1.Panel1.Controls.Add(New DatabaseSizeCheckControl(True))
+        SplitContainer1.Panel1.Controls.Add(New AutoRegisterUserControl)
     End Sub
 
     Sub GetDatetimeInfo(ByVal obj As Object)

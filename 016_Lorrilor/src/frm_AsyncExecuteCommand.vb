@@ -7,7 +7,7 @@ Public Class frm_AsyncExecuteCommand
     Private _CmdList As List(Of ExecuteArgz)
     Private TIDList As New List(Of Integer)
 
-    Public Shared Event OnStopWork()
+    Public Shared Event OnStopWorkEvent()
 
     ''' <summary>
     ''' Read by AddControl during Load, so a new value must be set before the form is shown.
@@ -33,15 +33,15 @@ Public Class frm_AsyncExecuteCommand
     Private Sub frm_AsyncExecuteCommand_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Both finish events are shared, so removing first keeps one subscription if Load runs
         ' again. DoClose must remove them, or a closed form would keep receiving calls.
-        RemoveHandler AsyncExecuteControl.OnExecuteFinished, AddressOf handleItemFinished
-        AddHandler AsyncExecuteControl.OnExecuteFinished, AddressOf handleItemFinished
-        RemoveHandler AsyncExecuteControlOfHanvon.OnExecuteFinished, AddressOf handleItemFinished
-        AddHandler AsyncExecuteControlOfHanvon.OnExecuteFinished, AddressOf handleItemFinished
+        RemoveHandler AsyncExecuteControl.OnExecuteFinishedEvent, AddressOf handleItemFinished
+        AddHandler AsyncExecuteControl.OnExecuteFinishedEvent, AddressOf handleItemFinished
+        RemoveHandler AsyncExecuteControlOfHanvon.OnExecuteFinishedEvent, AddressOf handleItemFinished
+        AddHandler AsyncExecuteControlOfHanvon.OnExecuteFinishedEvent, AddressOf handleItemFinished
 
         Para.IsBuse = True
         If AutoRegisterUserControl.IsRunning Then
             MyBox.Show(Lang.GetString("Message_AutoRegUser_IsRunning_Tip"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ' Set before closing so DoClose does not raise OnStopWork when no work started.
+            ' Set before closing so DoClose does not raise OnStopWorkEvent when no work started.
             IsCompleted = True
             handleItemFinished(Nothing, Nothing)
             Me.Close()
@@ -79,7 +79,7 @@ Public Class frm_AsyncExecuteCommand
             For Each Item As KeyValuePair(Of Integer, List(Of ExecuteArgz)) In CmdPar
                 ' The first command's device type picks the panel type for the whole group.
                 Select Case Item.Value(0).DeviceType
-                    Case TaldaLia.Define.TypeOfDevice.SFM1
+                    Case TaldaLia.Define.TypeOfDevice.SFM1, TaldaLia.Define.TypeOfDevice.Undefined
                         Dim ad As New AsyncExecuteControl(Item.Value, Item.Key)
                         ad.PersonGroupID = Me.PersonGroupID
                         ad.TimeoutMinisecond = _intTimeOut
@@ -116,7 +116,7 @@ Public Class frm_AsyncExecuteCommand
         If Not Me.IsHandleCreated Then Exit Sub
         If Me.InvokeRequired Then
             ' Marshals to the UI thread without blocking the worker.
-            Me.BeginInvoke(New EventHandler(AddressOf handleItemFinished), Nothing)
+            Me.BeginInvoke(New EventHandler(AddressOf handleItemFinished), Nothing, EventArgs.Empty)
         Else
             btn_Cancel.Text = Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished")
             Me.Text = btn_Cancel.Text
@@ -136,11 +136,11 @@ Public Class frm_AsyncExecuteCommand
     Sub DoClose()
         ' Raised only when the user closes before every terminal reports. The event is shared, so
         ' every listener hears it.
-        If Not IsCompleted Then RaiseEvent OnStopWork()
+        If Not IsCompleted Then RaiseEvent OnStopWorkEvent()
         ' Resets the busy flag set in Load.
         Para.IsBuse = False
-        RemoveHandler AsyncExecuteControl.OnExecuteFinished, AddressOf handleItemFinished
-        RemoveHandler AsyncExecuteControlOfHanvon.OnExecuteFinished, AddressOf handleItemFinished
+        RemoveHandler AsyncExecuteControl.OnExecuteFinishedEvent, AddressOf handleItemFinished
+        RemoveHandler AsyncExecuteControlOfHanvon.OnExecuteFinishedEvent, AddressOf handleItemFinished
     End Sub
 
     Public Property TimeOutMiniSecond() As Integer

@@ -85,7 +85,7 @@ Public Class frm_ChooseTerminal
                         ' An empty Case keeps D1S6B rows; VB does not fall through into the None
                         ' case.
                         Case TaldaLia.Define.TypeOfDevice.D1S6B
-                        Case TaldaLia.Define.TypeOfDevice.None
+                        Case TaldaLia.Define.TypeOfDevice.Undefined
                             dt.Rows.RemoveAt(i)
                             ' Skip the remaining filters, because dr is already removed and a
                             ' second RemoveAt(i) would delete a different row.
@@ -99,7 +99,7 @@ Public Class frm_ChooseTerminal
             End If
 
             Select Case _DisplayType
-                Case LorrilorDefine.TerminalDisplayType.S3
+                Case LorrilorDefine.TerminalDisplayType.TimeTable
                     If Not dr("ModelName").ToString.Contains("S3") Then
                         dt.Rows.RemoveAt(i)
                         GoTo itemLoopContinue

@@ -6,7 +6,7 @@ Imports TaldaLia.Define
 Imports TaldaLia.Entity
 Imports TaldaLia.Request
 Imports TaldaLia.Service
-Imports LorrilorDefine
+Imports Lorrilor.LorrilorDefine
 Imports Tunnel
 Imports Pub
 Imports DAL = TaldaLia.Dal
@@ -85,7 +85,7 @@ Public Class frm_ControlCenter
             If String.IsNullOrEmpty(Row.Cells("ChannelIDColumn").Value) Then
                 If Not TerminalInfoControl1.IsEmpty Then TerminalInfoControl1.SetVaue(Nothing)
             Else
-                Dim newCommand As New CommonRequest(Row.Cells("TerminalIDColumn").Value, CommandType.GetTerminalInfo)
+                Dim newCommand As New CommonRequest(Row.Cells("TerminalIDColumn").Value, CommandType.GetSystemInformation)
                 Dim NewArgz As New ExecuteArgz(Row.Cells("ChannelIDColumn").Value, newCommand)
                 Dim newExecutor As New ExecuteOneCommand(NewArgz)
                 newExecutor.Send()
@@ -169,8 +169,8 @@ Public Class frm_ControlCenter
                         Select Case Ea.CommandType
                             ' A completed ShutDown also ends the terminal on the service side.
                             ' Other command types only produce the log row.
-                            Case TaldaLia.Define.CommandType.ShutDown
-                                ServiceModel.ShutDown(Ea.TerminalID)
+                            Case TaldaLia.Define.CommandType.RebootSystem
+                                ServiceModel.ShutDown(Ea.ChannelID)
                         End Select
                     Else
                         information.SubItems.Add("Fail。" & Ea.ErrorMessage)
@@ -187,7 +187,7 @@ Public Class frm_ControlCenter
                 Me.BeginInvoke(New AddRunInfoHandler(AddressOf InvokeRunInfo), New Object() {information})
 
                 Select Case Ea.CommandType
-                    Case TaldaLia.Define.CommandType.GetTerminalInfo
+                    Case TaldaLia.Define.CommandType.GetSystemInformation
                         ' The AddEntityInfoHandler delegate binds this call to the IEntity
                         ' overload of InvokeRunInfo, which fills the info panel. The ListViewItem
                         ' overload only appends a log row.
@@ -367,7 +367,7 @@ Public Class frm_ControlCenter
     End Sub
 
     Private Sub btn_SearchBF50BF20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SearchBF50BF20.Click
-        SendCommandOnWindow(CommandType.SearchBF50BF20)
+        SendCommandOnWindow(CommandType.AutoSearchBF50BF20)
 
     End Sub
 
@@ -386,7 +386,7 @@ Public Class frm_ControlCenter
                     Select Case t
                         Case TypeOfDevice.Lift
                             Select Case cmdType
-                                Case CommandType.GetDateTime, CommandType.SetNewTimeAndDate, CommandType.ClearTransaction
+                                Case CommandType.AskingCurrentTimeAndDate, CommandType.SetNewTimeAndDate, CommandType.DeletingAllEntryExitLog
                                 Case Else
                                     Dim para As String = Row.Cells("ModelNameColumn").Value.ToString
                                     Message.Show(para & " " & Lang.GetString("Message_NoSupport"), Me.Text)
@@ -466,15 +466,15 @@ Public Class frm_ControlCenter
 
     End Sub
     Private Sub btn_DownloadRecord_All_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_GetRecord_All.Click
-        ExecuteDownload(CommandType.DownloadAllTransaction_Version_3_0)
+        ExecuteDownload(CommandType.RetrievingAllEntryExitLog)
 
     End Sub
     Private Sub btn_GetEntryLogAmount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GetEntryLogAmount.Click
-        SendCommandOnWindow(CommandType.GetEntryLogAmount)
+        SendCommandOnWindow(CommandType.QueryingTheNumberOfLog)
 
     End Sub
     Private Sub btn_GetAllNonRetreivedLogs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_GetAllNonRetreivedLogs.Click
-        ExecuteDownload(CommandType.GetMissingLogs)
+        ExecuteDownload(CommandType.RetrievingAllNoneRetrievedLogsOnTheDORTAVO)
 
     End Sub
 
@@ -489,7 +489,7 @@ Public Class frm_ControlCenter
                     Select Case t
                         Case TypeOfDevice.Lift
                             Select Case cmdType
-                                Case CommandType.DownloadAllTransaction_Version_3_0
+                                Case CommandType.RetrievingAllEntryExitLog
                                 Case Else
                                     Dim para As String = Row.Cells("ModelNameColumn").Value.ToString
                                     Message.Show(para & " " & Lang.GetString("Message_NoSupport"), Me.Text)
@@ -538,14 +538,14 @@ Public Class frm_ControlCenter
             & Lang.GetString("Message_SelectedAmount") & count.ToString, Lang.GetString("Message_Confirm"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) _
             = Windows.Forms.DialogResult.No Then Exit Sub
             ' ExecuteCommand refuses lift terminals, so this clear applies only to door terminals.
-            ExecuteCommand(CommandType.ClearTransaction)
+            ExecuteCommand(CommandType.DeletingAllEntryExitLog)
 
         Else
             Exit Sub
         End If
     End Sub
     Private Sub btn_RebootTerminal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_RebootTerminal.Click
-        SendCommandOnWindow(CommandType.ShutDown)
+        SendCommandOnWindow(CommandType.RebootSystem)
 
     End Sub
 
@@ -579,7 +579,7 @@ Public Class frm_ControlCenter
         End Try
     End Sub
     Private Sub btn_GetDateTime_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_GetTerminalDatetime.Click, btn_GetDateTime.Click
-        SendCommandOnWindow(CommandType.GetDateTime)
+        SendCommandOnWindow(CommandType.AskingCurrentTimeAndDate)
 
     End Sub
     Private Sub btn_AutoSyncDateTimeSetting_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_AutoSyncDateTimeSetting.Click
@@ -590,7 +590,7 @@ Public Class frm_ControlCenter
         If Not Verify.IsRowsSelected(TerminalListControl.dgv1) Then Exit Sub
         Dim list As List(Of Integer) = New List(Of Integer)()
         For Each Row As DataGridViewRow In TerminalListControl.SelectedRows
-            Dim model As LorrilorDefine.ModelType = TerminalListControl.Item(Row)
+            Dim model As LorrilorDefine.ModelType = TerminalListControl.ModelType(Row)
             If model <> LorrilorDefine.ModelType.DORTAVO Then
                 MyBox.Show(Row.Cells("ModelNameColumn").Value.ToString() + " " + Lang.GetString("Message_NoSupport"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
@@ -611,7 +611,7 @@ Public Class frm_ControlCenter
         Next
         ' The model is taken from the grid's current row, not from each selected row, and it is
         ' applied to the whole list.
-        Dim model As LorrilorDefine.ModelType = TerminalListControl.Item(TerminalListControl.CurrentRow)
+        Dim model As LorrilorDefine.ModelType = TerminalListControl.ModelType(TerminalListControl.CurrentRow)
         Dim frm As New frm_IPCameraConfig(list, model)
         frm.ShowDialog()
 
@@ -678,7 +678,7 @@ Public Class frm_ControlCenter
         If TerminalListControl.SelectedRows.Count > 0 Then
             If MyBox.Show(btn_Lift_ClearSetting.Text & "?", btn_Elevator.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = _
                 Windows.Forms.DialogResult.Yes Then
-                ExecuteCommandForm(CommandType.LiftReset)
+                ExecuteCommandForm(CommandType.ClearAllFloorInfo)
             End If
         Else
             Exit Sub

@@ -36,10 +36,10 @@ Public Class frm_Door
     ''' be removed here.
     ''' </summary>
     Private Sub frm_Door_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        RemoveHandler frm_Door_Add.OnRefresh, AddressOf LoadData
+        RemoveHandler frm_Door_Add.OnRefreshEvent, AddressOf LoadData
         RemoveHandler sckClient.Events.OnServerDisconnected, AddressOf HandleServerDisconnected
         RemoveHandler sckClient.Events.OnDoorStatusChanged, AddressOf HandleDoorStatusChanged
-        RemoveHandler TaldaLia.Service.ServiceModel.OnDisconnected, AddressOf HandleTerminalDisConnected
+        RemoveHandler TaldaLia.Service.ServiceModel.OnDisconnectedEvent, AddressOf HandleTerminalDisConnected
     End Sub
 
     Private Sub frm_Door_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -48,14 +48,14 @@ Public Class frm_Door
         ' BF50Status columns.
         DataGridView1.AutoGenerateColumns = False
 
-        SetStatusBarOfMainForm("True", frmMain.StatusItemType.ItemCountVisible)
+        MyFunc.SetStatusBarOfMainForm("True", frmMain.StatusItemType.ItemCountVisible)
 
         LoadData()
 
         ' Removing before adding keeps a single subscription if Load runs more than once.
         ' RemoveHandler on a handler that is not attached does nothing.
-        RemoveHandler frm_Door_Add.OnRefresh, AddressOf LoadData
-        AddHandler frm_Door_Add.OnRefresh, AddressOf LoadData
+        RemoveHandler frm_Door_Add.OnRefreshEvent, AddressOf LoadData
+        AddHandler frm_Door_Add.OnRefreshEvent, AddressOf LoadData
 
         RemoveHandler sckClient.Events.OnDoorStatusChanged, AddressOf HandleDoorStatusChanged
         AddHandler sckClient.Events.OnDoorStatusChanged, AddressOf HandleDoorStatusChanged
@@ -63,14 +63,14 @@ Public Class frm_Door
         RemoveHandler sckClient.Events.OnServerDisconnected, AddressOf HandleServerDisconnected
         AddHandler sckClient.Events.OnServerDisconnected, AddressOf HandleServerDisconnected
 
-        RemoveHandler TaldaLia.Service.ServiceModel.OnDisconnected, AddressOf HandleTerminalDisConnected
-        AddHandler TaldaLia.Service.ServiceModel.OnDisconnected, AddressOf HandleTerminalDisConnected
+        RemoveHandler TaldaLia.Service.ServiceModel.OnDisconnectedEvent, AddressOf HandleTerminalDisConnected
+        AddHandler TaldaLia.Service.ServiceModel.OnDisconnectedEvent, AddressOf HandleTerminalDisConnected
     End Sub
 
     Sub LoadData()
         Try
 
-            SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfLoading)
+            MyFunc.SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfLoading)
             ' Lets the loading message paint before the blocking database read.
             Application.DoEvents()
 
@@ -83,13 +83,13 @@ Public Class frm_Door
             ' state.
             ApplyAllDoorStatus(myTable)
             DataGridView1.DataSource = myTable
-            SetStatusBarOfMainForm(DataGridView1.RowCount, frmMain.StatusItemType.ItemCount)
+            MyFunc.SetStatusBarOfMainForm(DataGridView1.RowCount, frmMain.StatusItemType.ItemCount)
 
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         Finally
             ' Ready is shown even when loading failed.
-            SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfReady)
+            MyFunc.SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfReady)
         End Try
     End Sub
 
@@ -327,31 +327,31 @@ Public Class frm_Door
             ' to frm_Door_EntrySettingBF.
             Dim tp As LorrilorDefine.ModelType = Terminal.GetModelType(TerminalID)
             Select Case tp
-                Case LorrilorDefine.ModelType.Easy_Mifare_126
+                Case LorrilorDefine.ModelType.DORTAVO
                     Dim frm As New frm_Door_EntrySetting(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
                 Case LorrilorDefine.ModelType.WebPass
                     Dim frm As New frm_Door_EntrySettingWebpass(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.S3
+                Case LorrilorDefine.ModelType.DortavoS3
                     Dim frm As New frm_Door_EntrySettingS3(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.Blue_Face, LorrilorDefine.ModelType.Blue_Face2, LorrilorDefine.ModelType.Blue_Face3
+                Case LorrilorDefine.ModelType.BF830W, LorrilorDefine.ModelType.BF630W, LorrilorDefine.ModelType.BioSense
                     Dim frm As New frm_Door_EntrySettingB(TerminalID, dgvr.Cells("DoorIndex").Value, tp) 'tp就是本机类型
                     frm.ShowDialog()
                 Case LorrilorDefine.ModelType.BF670W
                     Dim frm As New frm_Door_EntrySettingBF670W(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.AC
+                Case LorrilorDefine.ModelType.BiosenseAC
                     Dim frm As New frm_Door_EntrySettingAC(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.D
+                Case LorrilorDefine.ModelType.DortavoD
                     Dim frm As New frm_Door_EntrySettingD(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.BS_COMBO
+                Case LorrilorDefine.ModelType.BiosenseCOMBO
                     Dim frm As New frm_Door_EntrySettingBiosenseCOMBO(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
-                Case LorrilorDefine.ModelType.BS_T
+                Case LorrilorDefine.ModelType.BiosenseT
                     Dim frm As New frm_Door_EntrySettingBiosenseT(TerminalID, dgvr.Cells("DoorIndex").Value)
                     frm.ShowDialog()
                 Case Else
@@ -393,27 +393,27 @@ Public Class frm_Door
     Private Sub btn_CloseDoor_Force_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_CloseDoor_Force.Click
         ' Force close sends LockState.ON, force open sends OFF, and return to normal sends REVOKE.
         ' The All variants below use the same mapping.
-        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ON)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceClose)
     End Sub
 
     Private Sub btn_Door_BackToNormalStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Door_BackToNormalStatus.Click
-        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.REVOKE)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.Normal)
     End Sub
 
     Private Sub btn_OpenDoor_Force_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OpenDoor_Force.Click
-        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.OFF)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.SingleDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceOpen)
     End Sub
 
     Private Sub btn_OpenDoor_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OpenDoor_All.Click
-        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.OFF)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceOpen)
     End Sub
 
     Private Sub btn_CloseDoor_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_CloseDoor_All.Click
-        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ON)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.ForceClose)
     End Sub
 
     Private Sub btn_Door_BackNormalStatus_All_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Door_BackNormalStatus_All.Click
-        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.REVOKE)
+        RemoteControl(RemoteControlClass.RelayControlDoorType.AllDoor, TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState.Normal)
     End Sub
 
     Sub RemoteControl(ByVal RowType As RemoteControlClass.RelayControlDoorType, ByVal ActionType As TaldaLia.Request.RelayRemoteControlForDoorLockRequest.LockState)

@@ -20,7 +20,7 @@ Public Class frm_Door_EntrySetting
         _DoorNo = DoorNo
         Module1.Formator.FormatForm(Me)
         SetLang()
-        Dim MT As LorrilorDefine.ModelType = GetModelType(TerminalID)
+        Dim MT As LorrilorDefine.ModelType = Terminal.GetModelType(TerminalID)
         ' Disabled panels are still filled by Read, and their values are still sent by Write.
         If MT = LorrilorDefine.ModelType.Webpass Then
             Panel1.Enabled = False
@@ -132,7 +132,7 @@ Public Class frm_Door_EntrySetting
         Application.DoEvents()
         Dim ChannelID As String = String.Empty
         ' Without a channel the Write button is disabled, since there is nothing to send to.
-        If Not GetChannelID(ChannelID, _TerminalID) Then
+        If Not Terminal.GetChannelID(ChannelID, _TerminalID) Then
             Me.btn_Write.Enabled = False
             MyBox.Show(Pub.Lang.GetString("Message_Terminal_NotConnected"), Me.Text, MessageBoxButtons.OK, _
                        MessageBoxIcon.Information)
@@ -170,7 +170,7 @@ Public Class frm_Door_EntrySetting
                 ' For an EventHandler, WinForms passes args(0) as sender and EventArgs.Empty as e.
                 ' DisplayAsync therefore receives the reply as its sender, on the UI thread. If
                 ' the handle is not yet created, the reply is dropped.
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Disposing the timer once the reply arrives keeps the time-out message from appearing
             ' afterwards.
@@ -276,7 +276,7 @@ Public Class frm_Door_EntrySetting
     Private Sub btn_Write_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Write.Click
         Try
             Dim ChannelID As String = String.Empty
-            If Not GetChannelID(ChannelID, _TerminalID) Then
+            If Not Terminal.GetChannelID(ChannelID, _TerminalID) Then
                 MyBox.Show(Pub.Lang.GetString("Message_Terminal_NotConnected"), Me.Text, MessageBoxButtons.OK, _
                            MessageBoxIcon.Information)
                 Exit Sub
@@ -300,12 +300,12 @@ Public Class frm_Door_EntrySetting
             ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.ExitButtonTimeZoneIndex, Zonelst(Me.cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
             ' The anti-passback in level and out level are sent together in one parameter.
             ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.AntipassBackLevel, Convert.ToInt32(Me.nup_AntiPassBackINLevel.Value), Convert.ToInt32(Me.nup_AntiPassBackOutLevel.Value)))
-            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.Dual_Interlocking_Checking, Me.cbo_DualInterlockingChecking.SelectedIndex, 0))
-            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.Remote_Grant_Needed, Me.cbo_RemoteGrantNeeded.SelectedIndex, 0))
+            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.DualInterlockingChecking, Me.cbo_DualInterlockingChecking.SelectedIndex, 0))
+            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.RemoteGrantNeeded, Me.cbo_RemoteGrantNeeded.SelectedIndex, 0))
             ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.LockReleaseTime, Convert.ToInt32(Me.nup_LockReleaseTime.Value), 0))
             ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.DoorOpenDelayTime, Convert.ToInt32(Me.nup_DoorOpenDelayTime.Value), 0))
-            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.Access_Log_Record, Me.cbo_AccessLogRecord.SelectedIndex, 0))
-            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.Door_Sensor_Mode, Me.cbo_DoorSensorMode.SelectedIndex, 0))
+            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.AccessLogRecord, Me.cbo_AccessLogRecord.SelectedIndex, 0))
+            ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.DoorSensorMode, Me.cbo_DoorSensorMode.SelectedIndex, 0))
             ParaLst.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.StillOpenDelayTime, Convert.ToInt32(Me.nup_DoorRelayDelayTime.Value), 0))
             Dim req As New DoorSettingRequest(_TerminalID, _DoorNo, ParaLst)
             Dim Ea As New TaldaLia.Service.ExecuteArgz(ChannelID, req)

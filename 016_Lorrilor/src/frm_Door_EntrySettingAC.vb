@@ -165,12 +165,12 @@ Public Class frm_Door_EntrySettingAC
         Try
             ' Replies to other commands are ignored, and the subscription stays in place for this
             ' command's reply.
-            If Ea.CommandType <> Pub.CommandType.GetDoorSettingForBF Then Exit Sub
+            If Ea.CommandType <> Define.CommandType.GetDoorSettingForBF Then Exit Sub
             RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             If Me.IsHandleCreated Then
                 ' The reply is handed to the UI thread, with Ea as the sender. If the window
                 ' handle does not exist yet, the reply is dropped.
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' The timer is disposed once the reply arrives, so the time-out message does not
             ' follow a successful read.

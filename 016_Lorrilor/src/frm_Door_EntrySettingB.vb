@@ -3,7 +3,7 @@ Imports System.Threading
 Imports TaldaLia.Entity
 Imports TaldaLia.Request
 Imports TaldaLia.Service
-Imports LorrilorDefine
+Imports Lorrilor.LorrilorDefine
 Imports Pub
 
 
@@ -139,13 +139,13 @@ NEXT_ITEM:
         Try
             ' The arrival event is shared by all requests, so replies to other commands are
             ' ignored. The handler unsubscribes only after its own reply arrives.
-            If Ea.CommandType <> CommandType.GetDoorSettingForBF Then Exit Sub
+            If Ea.CommandType <> TaldaLia.Define.CommandType.GetDoorSettingForBF Then Exit Sub
             RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             If IsHandleCreated Then
                 ' The handler runs off the UI thread, so the display is marshalled. With a
                 ' one-element array, BeginInvoke passes Ea as sender and EventArgs.Empty as e. If
                 ' the handle is not yet created, the reply is dropped.
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Disposing the timer here keeps the time-out message from firing after a reply has
             ' arrived.

@@ -171,13 +171,13 @@ Public Class frm_Door_EntrySettingBF
     Public Sub HandleGetDataEntity(ByVal Ea As Service.ExecuteArgz)
         Try
             ' The event is shared by every request, so replies to other commands are ignored here.
-            If Ea.CommandType <> Commands.SC_RESP_GET_DOOR_SETTING_FOR_BF Then Exit Sub
+            If Ea.CommandType <> Define.CommandType.GetDoorSettingForBF Then Exit Sub
             ' Unsubscribes after the first matching reply, so a later duplicate is not shown
             ' again.
             RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             ' This handler runs off the UI thread, so display is marshalled with BeginInvoke. It
             ' is skipped if the window handle no longer exists.
-            If Me.IsHandleCreated Then BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+            If Me.IsHandleCreated Then BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             ' Disposing the timer here keeps the timeout message from firing after a reply has
             ' arrived.
             If IsNothing(CheckTimer) = False Then
@@ -313,8 +313,8 @@ Public Class frm_Door_EntrySettingBF
             lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.StillOpenDelayTime, CInt(nup_DoorRelayDelayTime.Value), 0))
 
             lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.DoorRelayEnergized, cbo_DoorRelayEnergied.SelectedIndex, 0))
-            lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.LockReleaseTimeForOut, CInt(nup_LockReleaseTime_Out.Value), 0))
-            lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.DoorOpenDelayTimeForOut, CInt(nup_DoorOpenDelayTime_Out.Value), 0))
+            lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.LockReleaseTime_Out, CInt(nup_LockReleaseTime_Out.Value), 0))
+            lst.Add(New Request.DoorSettingForBFRequest.DoorPara(Request.DoorSettingForBFRequest.ParameterType.DoorOpenDelayTime_Out, CInt(nup_DoorOpenDelayTime_Out.Value), 0))
 
 
             Dim req As New Request.DoorSettingForBFRequest(_TerminalID, _DoorNo, lst)

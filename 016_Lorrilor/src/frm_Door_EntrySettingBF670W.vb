@@ -148,7 +148,7 @@ Public Class frm_Door_EntrySettingBF670W
             ' travels as the sender argument, and DisplayAsync casts it back. Without a window
             ' handle BeginInvoke would throw, so the reply is dropped instead.
             If Me.IsHandleCreated Then
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), Ea)
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), Ea, EventArgs.Empty)
             End If
             ' Disposing the timer stops the timeout message from appearing after a reply has
             ' arrived.
@@ -288,18 +288,18 @@ Public Class frm_Door_EntrySettingBF670W
             Dim ItemPara As New List(Of DoorSettingForBFRequest.DoorPara)
             ' DoorPara arguments here are: entry zone ID, entry type index, exit zone ID, exit
             ' type index. Modes without a double/triple choice send 0 as their type.
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.FirstCardIn_TimeZone, Me.Zonelst.Item(Me.cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_FirstSpecifiedCardINTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultiCardAndPersonalPassword_TimeZone, Me.Zonelst.Item(Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultiCard_TimeZone, Me.Zonelst.Item(Me.cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), Me.cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), Me.cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordAndFingerprint_TimeZone, Me.Zonelst.Item(Me.cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.FingerprintAndPersonalPassword_TimeZone, Me.Zonelst.Item(Me.cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndPassword_Or_CardAndFinerprint_TimeZone, Me.Zonelst.Item(Me.cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.PasswordOrFinerprint_TimeZone, Me.Zonelst.Item(Me.cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Card_TimeZone, Me.Zonelst.Item(Me.cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0))
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardOrPasswordOrFingerprint_TimeZone, Me.Zonelst.Item(Me.cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardINTimeZoneIndex, Me.Zonelst.Item(Me.cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_FirstSpecifiedCardINTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultipleBadgeTimeZoneIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), Me.cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Me.Zonelst.Item(Me.cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), Me.cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.AdminPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndPersonalPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CommonPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardOnlyTimeZoneIndex, Me.Zonelst.Item(Me.cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardOrCommonPasswordTimeZoneIndex, Me.Zonelst.Item(Me.cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, Me.Zonelst.Item(Me.cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
             ' Lock release and exit button have no exit-side zone. Their second value is the
             ' first-card choice or 0.
-            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.LockReleaseTimeZone, Me.Zonelst.Item(Me.cbo_LockReleaseTimeZoneIndex.SelectedIndex), Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
+            ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.LockReleaseTimeZoneIndex, Me.Zonelst.Item(Me.cbo_LockReleaseTimeZoneIndex.SelectedIndex), Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
             ItemPara.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.ExitButtonTimeZoneIndex, Me.Zonelst.Item(Me.cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
             ' Entry and exit anti-passback levels share one parameter: entry level first, exit
             ' level second.

@@ -132,7 +132,7 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
 
     Public Sub HandleGetDataEntity(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Try
-            If Ea.CommandType <> TaldaLia.Entity.EntityCommandCodeType.DoorSettingForBF Then
+            If Ea.CommandType <> TaldaLia.Define.CommandType.GetDoorSettingForBF Then
                 Exit Sub
             End If
             ' Unhook on the first matching reply so a later DoorSettingForBF reply cannot repaint
@@ -143,7 +143,7 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
                 ' The arrival event is not raised on the UI thread, so the reply is passed to the
                 ' UI thread with BeginInvoke. DisplayAsync reads the ExecuteArgz from its sender
                 ' parameter.
-                Me.BeginInvoke(New System.EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New System.EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Dispose the timer once a reply has arrived, so the timeout message is not shown
             ' after a good read.
@@ -258,37 +258,37 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
             ' the out sub-value. Zonelst turns the combo position back into the zone ID: if the
             ' second row loaded had ID 7, position 1 sends 7. An unselected combo gives -1 and
             ' Zonelst(-1) throws, so the catch shows the error and nothing is sent.
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type1, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardINTimeZoneIndex, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex_Out.SelectedIndex), 0))
 
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type3, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type4, Zonelst(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.MultipleBadgeTimeZoneIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
 
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type5, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type6, Zonelst(cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type7, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type8, Zonelst(cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type9, Zonelst(cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type10, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordTimeZoneIndex, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.AdminPasswordTimeZoneIndex, Zonelst(cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardAndPersonalPasswordTimeZoneIndex, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CommonPasswordTimeZoneIndex, Zonelst(cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardOnlyTimeZoneIndex, Zonelst(cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.CardOrCommonPasswordTimeZoneIndex, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
 
             ' Lock release and exit button take the short form with no out values. Type11 carries
             ' the first-card option index as its second value.
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type11, Zonelst(cbo_LockReleaseTimeZoneIndex.SelectedIndex), cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type12, Zonelst(cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.LockReleaseTimeZoneIndex, Zonelst(cbo_LockReleaseTimeZoneIndex.SelectedIndex), cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.ExitButtonTimeZoneIndex, Zonelst(cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
 
             ' In and out anti-passback levels share one parameter, each limited to 0–255 by its
             ' control.
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type13, Convert.ToInt32(nup_AntiPassBackINLevel.Value), Convert.ToInt32(nup_AntiPassBackOutLevel.Value)))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type16, Convert.ToInt32(nup_LockReleaseTime.Value), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type17, Convert.ToInt32(nup_DoorOpenDelayTime.Value), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.AntiPassBackLevel, Convert.ToInt32(nup_AntiPassBackINLevel.Value), Convert.ToInt32(nup_AntiPassBackOutLevel.Value)))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.LockReleaseTime, Convert.ToInt32(nup_LockReleaseTime.Value), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.DoorOpenDelayTime, Convert.ToInt32(nup_DoorOpenDelayTime.Value), 0))
 
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type18, cbo_AccessLogRecord.SelectedIndex, 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type20, cbo_DoorSensorMode.SelectedIndex, 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type21, Convert.ToInt32(nup_DoorRelayDelayTime.Value), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.AccessLogRecord, cbo_AccessLogRecord.SelectedIndex, 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.DoorSensorMode, cbo_DoorSensorMode.SelectedIndex, 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.StillOpenDelayTime, Convert.ToInt32(nup_DoorRelayDelayTime.Value), 0))
 
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type23, cbo_DoorRelayEnergied.SelectedIndex, 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.DoorRelayEnergized, cbo_DoorRelayEnergied.SelectedIndex, 0))
             ' The out times are sent even when Panel1 is hidden.
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type24, Convert.ToInt32(nup_LockReleaseTime_Out.Value), 0))
-            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.Type25, Convert.ToInt32(nup_DoorOpenDelayTime_Out.Value), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.LockReleaseTime_Out, Convert.ToInt32(nup_LockReleaseTime_Out.Value), 0))
+            doorparas.Add(New DoorSettingForBFRequest.DoorPara(DoorSettingForBFRequest.ParameterType.DoorOpenDelayTime_Out, Convert.ToInt32(nup_DoorOpenDelayTime_Out.Value), 0))
 
             Dim req As New TaldaLia.Request.DoorSettingForBFRequest(_TerminalID, CByte(_DoorNo), doorparas)
             Dim z As New TaldaLia.Service.ExecuteArgz(ChannelID, req)

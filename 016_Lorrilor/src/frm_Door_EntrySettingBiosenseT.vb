@@ -133,11 +133,11 @@ Public Class frm_Door_EntrySettingBiosenseT
         End If
 
         Dim r As New TaldaLia.Request.GetDoorSettingForBFRequest(_TerminalID, _DoorNo)
-        Dim ea As New Service.ExecuteArgz(channelid, r)
+        Dim ea As New TaldaLia.Service.ExecuteArgz(channelid, r)
 
         ' Removing before adding keeps exactly one subscription when Read runs more than once.
-        RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        AddHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+        RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+        AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
 
         '检测超时
         If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
@@ -149,19 +149,19 @@ Public Class frm_Door_EntrySettingBiosenseT
     End Sub
 
 
-    Public Sub HandleGetDataEntity(ByVal Ea As Service.ExecuteArgz)
+    Public Sub HandleGetDataEntity(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Try
             ' The arrival event is raised for every entity, so replies to other commands are
             ' ignored and the subscription is kept.
-            If Ea.CommandType <> Service.Commands.GetDoorSetting Then Return
+            If Ea.CommandType <> TaldaLia.Define.CommandType.GetDoorSettingForBF Then Return
             ' Unsubscribe on the first matching reply so later replies are not displayed again.
-            RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+            RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
 
             If Me.IsHandleCreated Then
                 ' For an EventHandler with one argument, Control.BeginInvoke passes that argument
                 ' as sender and EventArgs.Empty as e. That is how Ea reaches DisplayAsync. If the
                 ' handle does not exist, the reply is dropped.
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             If Not IsNothing(CheckTimer) Then
                 ' Disposing here stops the timeout message from appearing after a reply has
@@ -177,8 +177,8 @@ Public Class frm_Door_EntrySettingBiosenseT
     Public Sub DisplayAsync(ByVal sender As Object, ByVal e As EventArgs)
         Try
             ' Ea arrives as sender; see the BeginInvoke call in HandleGetDataEntity.
-            Dim Ea As Service.ExecuteArgz = sender
-            Dim Entity As Entity.GetDoorSettingForBFEntity = Ea.CallbackEntity
+            Dim Ea As TaldaLia.Service.ExecuteArgz = sender
+            Dim Entity As TaldaLia.Entity.GetDoorSettingForBFEntity = Ea.CallbackEntity
             If Ea.IsCompleted = True Then
                 ' Maps each time zone ID from the device to its combo position. An ID with no
                 ' match leaves that combo unchanged, which is no selection on the first load. If
@@ -287,7 +287,7 @@ Public Class frm_Door_EntrySettingBiosenseT
     ''' is still pending. Each call shows the timeout message.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
-        RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+        RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         CheckTimer.Dispose()
         CheckTimer = Nothing
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -310,20 +310,20 @@ Public Class frm_Door_EntrySettingBiosenseT
             ' A combo with no selection has SelectedIndex -1, so Zonelst.Item throws
             ' ArgumentOutOfRangeException. The catch then shows the message and nothing is sent.
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L9_FirstCardIn, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardINTimeZoneIndex, _
              Zonelst.Item(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_FirstSpecifiedCardINTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L8_MultipleBadgeAndPerson, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), _
              cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, _
              Zonelst.Item(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex  _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L7_MultipleBadge, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeTimeZoneIndex, _
              Zonelst.Item(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), _
              cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, _
              Zonelst.Item(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), _
@@ -331,37 +331,37 @@ Public Class frm_Door_EntrySettingBiosenseT
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L6_CardAndAdminPassword, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L5_AdminPassword, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AdminPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L4_CardAndPersonalPassword, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndPersonalPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L3_CommonPassword, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CommonPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L2_CardOnly, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardOnlyTimeZoneIndex, _
              Zonelst.Item(cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.L1_CardOrCommonPassword, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardOrCommonPasswordTimeZoneIndex, _
              Zonelst.Item(cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, _
              Zonelst.Item(cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0 _
              ))
@@ -385,7 +385,7 @@ Public Class frm_Door_EntrySettingBiosenseT
 
             ' Bounded to 1 to 65535 by the control.
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.DoorLockDelayTime, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.LockReleaseTime, _
              Convert.ToInt32(nup_LockReleaseTime.Value), 0))
 
             F_Value.Add(New  _
@@ -393,7 +393,7 @@ Public Class frm_Door_EntrySettingBiosenseT
              Convert.ToInt32(nup_DoorOpenDelayTime.Value), 0))
 
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AccessLogRecordble, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AccessLogRecord, _
              cbo_AccessLogRecord.SelectedIndex, 0 _
              ))
 
@@ -408,7 +408,7 @@ Public Class frm_Door_EntrySettingBiosenseT
 
             ' Sent even while Panel1 is hidden, using whatever values its controls hold.
             F_Value.Add(New  _
-             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.DoorLockDelayTime_Out, _
+             TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.LockReleaseTime_Out, _
              Convert.ToInt32(nup_LockReleaseTime_Out.Value), 0))
 
             F_Value.Add(New  _
@@ -420,8 +420,8 @@ Public Class frm_Door_EntrySettingBiosenseT
              cbo_DoorRelayEnergied.SelectedIndex, 0 _
              ))
             Dim r As New TaldaLia.Request.DoorSettingForBFRequest(_TerminalID, _DoorNo, F_Value)
-            Dim ea As New Service.ExecuteArgz(channelid, r)
-            Dim l As New List(Of Service.ExecuteArgz)
+            Dim ea As New TaldaLia.Service.ExecuteArgz(channelid, r)
+            Dim l As New List(Of TaldaLia.Service.ExecuteArgz)
             l.Add(ea)
             ' The executor form sends the request and reports the result. This form closes after
             ' it returns, whatever the outcome.

@@ -196,7 +196,7 @@ Public Class frm_Door_EntrySettingD
         Try
             ' The arrival event is shared by every command, so replies to other requests pass
             ' through here and are ignored.
-            If Ea.CommandType <> TaldaLia.Service.CommandType.GetDoorSetting Then
+            If Ea.CommandType <> TaldaLia.Define.CommandType.GetDoorSettingForBF Then
                 Return
             End If
             ' Unsubscribing before marshalling means only the first GetDoorSetting reply is shown.
@@ -206,7 +206,7 @@ Public Class frm_Door_EntrySettingD
             If Me.IsHandleCreated Then
                 ' The reply comes in off the UI thread. The ExecuteArgz travels as the "sender"
                 ' argument of DisplayAsync.
-                BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Stops the pending time-out from firing after a reply has arrived.
             If IsNothing(Me.CheckTimer) = False Then
@@ -302,14 +302,14 @@ Public Class frm_Door_EntrySettingD
             Dim PL As New List(Of TaldaLia.Request.DoorSettingForBFRequest.DoorPara)
             ' Every time zone box needs a selection. SelectedIndex -1 makes Zonelst throw, and the
             ' Catch below shows the message without sending anything.
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardIn, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, 0, 0))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardINTimeZoneIndex, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, 0, 0))
             ' The arguments are entry zone, entry card count, exit zone, exit card count.
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndAdminPassword, Zonelst(cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type_Out.SelectedIndex))
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPassword, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadge, Zonelst(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndAdminPassword, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndAdminPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type_Out.SelectedIndex))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeTimeZoneIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordTimeZoneIndex, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AdminPasswordTimeZoneIndex, Zonelst(cbo_AdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_AdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndPersonalPassword, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndPersonalPasswordTimeZoneIndex, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CommonPasswordTimeZoneIndex, Zonelst(cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardOnlyTimeZoneIndex, Zonelst(cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOnlyTimeZoneIndex_Out.SelectedIndex), 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardOrCommonPasswordTimeZoneIndex, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardOrCommonPasswordTimeZoneIndex_Out.SelectedIndex), 0))
@@ -322,8 +322,8 @@ Public Class frm_Door_EntrySettingD
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.LockReleaseTime, Convert.ToInt32(nup_LockReleaseTime.Value), 0))
             ' Sent as DoorCloseDelayTime. SetLang gives this box's label (lbl_DoorOpenDelayTime)
             ' the close-delay text to match.
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.DoorCloseDelayTime, Convert.ToInt32(nup_DoorOpenDelayTime.Value), 0))
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AccessLogRecordable, cbo_AccessLogRecord.SelectedIndex, 0))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.DoorOpenDelayTime, Convert.ToInt32(nup_DoorOpenDelayTime.Value), 0))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.AccessLogRecord, cbo_AccessLogRecord.SelectedIndex, 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.DoorSensorMode, cbo_DoorSensorMode.SelectedIndex, 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.StillOpenDelayTime, CInt(txt_StillOpenDelayTime.Text), 0))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.LockReleaseTime_Out, Convert.ToInt32(nup_LockReleaseTime_Out.Value), 0))

@@ -217,13 +217,13 @@ Public Class frm_Door_EntrySettingS3
     Sub HandleGetDataEntity(ByVal Ea As ExecuteArgz)
         Try
             ' The arrival event is shared by all entity replies, so others are ignored here.
-            If Ea.CommandType <> CommandType.GetTerminalDoorSetting Then Exit Sub
+            If Ea.CommandType <> CommandType.GetDoorSetting Then Exit Sub
             ' Unsubscribes before showing anything so any later reply is not handled twice.
             RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             ' This handler is not called on the UI thread, so the display is marshalled with
             ' BeginInvoke. Without a window handle the reply is dropped.
             If Me.IsHandleCreated Then
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Stops the timeout so it does not fire after a reply has arrived.
             If Not IsNothing(CheckTimer) Then
@@ -361,7 +361,7 @@ Public Class frm_Door_EntrySettingS3
             doorpars.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.ExitButtonTimeZoneIndex, Zonelst(cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
             ' Anti-passback sends the IN level as the first value and the OUT level as the second.
             ' Both are limited to 0..255 by the designer.
-            doorpars.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.AntiPassBack, Convert.ToInt32(nup_AntiPassBackINLevel.Value), Convert.ToInt32(nup_AntiPassBackOutLevel.Value)))
+            doorpars.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.AntiPassBackLevel, Convert.ToInt32(nup_AntiPassBackINLevel.Value), Convert.ToInt32(nup_AntiPassBackOutLevel.Value)))
             ' Door 1 hides Panel2, so interlock and open delay are sent only for other doors.
             If Me.Panel2.Visible = True Then
                 doorpars.Add(New DoorSettingRequest.DoorPara(DoorSettingRequest.ParameterType.DualInterlockingChecking, Me.cbo_DualInterlockingChecking.SelectedIndex, 0))

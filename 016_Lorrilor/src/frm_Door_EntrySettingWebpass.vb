@@ -122,7 +122,7 @@ Public Class frm_Door_EntrySettingWebpass
             ' BeginInvoke moves the display onto the form's thread; without a window handle the
             ' reply is dropped.
             If Me.IsHandleCreated Then
-                Me.BeginInvoke(New System.EventHandler(AddressOf Me.DisplayAsync), New Object() {Ea})
+                Me.BeginInvoke(New System.EventHandler(AddressOf Me.DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             If Not IsNothing(CheckTimer) Then
                 CheckTimer.Dispose()

@@ -64,7 +64,7 @@ Public Class frm_EventControl_Config
         ' The loop leaves _ChannelID set for the last entry it checked, which need not be
         ' TidList(0), so the channel is read again for the terminal being queried.
         _ChannelID = Terminal.GetChannelID(TidList(0))
-        Dim paramRequest As New Request.GetSystemParameterRequest(TidList(0), Request.ConfigureSystemParameterRequest.ParameterType.ALARM_TRIGGER)
+        Dim paramRequest As New Request.GetSystemParameterRequest(TidList(0), Request.ConfigureSystemParameterRequest.ParameterType.AlarmTriggerLevel)
         Dim ea As New Service.ExecuteArgz(_ChannelID, paramRequest)
         Dim c As New ExecuteOneCommand(ea)
         AddHandler c.OnExecuteArgzArrival, AddressOf HandleEntity
@@ -146,18 +146,18 @@ Public Class frm_EventControl_Config
         Try
 
             Select Case Ea.CommandType
-                Case Define.CommandType.GET_SYSTEM_PARAMETER
+                Case Define.CommandType.GetSystemParameter
                     If Not IsNothing(Ea.CallbackEntity) Then
 
-                        ' BeginInvoke runs the update on the form's thread. For an EventHandler
-                        ' given one argument, WinForms passes that argument as sender, which is
+                        ' BeginInvoke runs the update on the form's thread. The ExecuteArgz goes
+                        ' in as sender, with EventArgs.Empty as e, which is
                         ' how InvokeDisplay receives the ExecuteArgz.
-                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), New Object() {Ea})
+                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), New Object() {Ea, EventArgs.Empty})
                     End If
 
-                Case Define.CommandType.GET_ALL_ALARM_LEVEL
+                Case Define.CommandType.GetAllAlarmLevel
                     If Not IsNothing(Ea.CallbackEntity) Then
-                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplayDetail), New Object() {Ea})
+                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplayDetail), New Object() {Ea, EventArgs.Empty})
                     End If
 
             End Select
@@ -178,7 +178,7 @@ Public Class frm_EventControl_Config
 
             ' Alarm levels are requested only after the trigger-level reply has arrived, so the
             ' two reads run one after the other.
-            Dim levelRequest As New Request.CommonRequest(TidList(0), Define.CommandType.GET_ALL_ALARM_LEVEL)
+            Dim levelRequest As New Request.CommonRequest(TidList(0), Define.CommandType.GetAllAlarmLevel)
             Dim ea1 As New Service.ExecuteArgz(_ChannelID, levelRequest)
 
             Dim c As New ExecuteOneCommand(ea1)
@@ -204,7 +204,7 @@ Public Class frm_EventControl_Config
                     ' no row and are dropped.
                     If itm.Item("EventID") = levelEntity.ValueList(J).Index Then
 
-                        itm.Item("EventLevel") = levelEntity.ValueList(J).AlarmLevel
+                        itm.Item("EventLevel") = levelEntity.ValueList(J).e
                         ' The device value indexes cbo_YesNo.Items, so 0 shows the Disabled text
                         ' and 1 the Enabled text, and any other value throws out of range.
                         ' btn_Write maps the text back to the same index.
@@ -319,9 +319,9 @@ Public Class frm_EventControl_Config
                     End If
 
                     If String.IsNullOrEmpty(CStr(row.Item("EventLevel"))) Then
-                        l.AlarmLevel = 0
+                        l.e = 0
                     Else
-                        l.AlarmLevel = CUShort(CInt(row.Item("EventLevel")))
+                        l.e = CUShort(CInt(row.Item("EventLevel")))
                     End If
 
                     If String.IsNullOrEmpty(CStr(row.Item("Alarm"))) Then
@@ -352,7 +352,7 @@ Public Class frm_EventControl_Config
                     levelList.Add(l)
 
                 Next
-                Dim r2 As New Request.ConfigureSystemParameterRequest(terminalid, Request.ConfigureSystemParameterRequest.ParameterType.ALARM_TRIGGER)
+                Dim r2 As New Request.ConfigureSystemParameterRequest(terminalid, Request.ConfigureSystemParameterRequest.ParameterType.AlarmTriggerLevel)
                 ' SelectedItem is Nothing unless the loaded trigger level matched one of the items
                 ' 1 to 5 or the operator picked one. If it is Nothing, ToString throws and the
                 ' Catch shows the error.

@@ -62,7 +62,7 @@ Public Class frm_EventControl_ConfigV2
             ' values in row 0 are never sent.
             Me.btn_Write.Enabled = False
             _ChannelID = Terminal.GetChannelID(TidList(0))
-            Dim mrt As TaldaLia.Request.CommonRequest = New CommonRequest(TidList(0), TaldaLia.Define.CommandType.GetAllDoorLockDelayConfig)
+            Dim mrt As TaldaLia.Request.CommonRequest = New CommonRequest(TidList(0), TaldaLia.Define.CommandType.GetAllAlarmLevelV2)
             Dim Earg As New ExecuteArgz(_ChannelID, mrt)
             Dim eoc As New ExecuteOneCommand(Earg)
             AddHandler eoc.OnExecuteArgzArrival, AddressOf HandleEntity
@@ -163,11 +163,11 @@ Public Class frm_EventControl_ConfigV2
     Public Sub HandleEntity(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Try
             Select Case Ea.CommandType
-                Case TaldaLia.Define.CommandType.GetAllDoorLockDelayConfig
+                Case TaldaLia.Define.CommandType.GetAllAlarmLevelV2
                     ' The reply may arrive on another thread, and BeginInvoke needs a window
                     ' handle; without one the reply is dropped.
                     If Me.IsHandleCreated Then
-                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplayDetail), New Object() {Ea})
+                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplayDetail), New Object() {Ea, EventArgs.Empty})
                     End If
                 Case Else
             End Select
@@ -359,11 +359,11 @@ Public Class frm_EventControl_ConfigV2
                                 ' Column 2 pairs with EventLatched, 3 with EventDuration and 4
                                 ' with Relay3Latched. This pairing, not the column header, decides
                                 ' which output is written.
-                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.EventLatched)
+                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.Relay1)
                             Case 3
-                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.EventDuration)
+                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.Relay2)
                             Case 4
-                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.Relay3Latched)
+                                ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.Relay3)
                             Case 5
                                 ad = New SetAlarmLevelRequestV2.AlarmGroup(SetAlarmLevelRequestV2.AlarmType.IPCameraAlert)
                             Case 6

@@ -100,7 +100,7 @@ Public Class frm_ExecuteCommandSync
         '检查是否自动注册/删除用户进程在运行
         If AutoRegisterUserControl.IsRunning Then
             Select Case cmdType
-                Case CommandType.DownloadInfo, CommandType.DeleteInfo
+                Case CommandType.RegisterModifyUserData, CommandType.UserDeletion
                     MyBox.Show(Pub.Lang.GetString("Message_AutoRegUser_IsRunning_Tip"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
                     Exit Sub
@@ -114,7 +114,7 @@ Public Class frm_ExecuteCommandSync
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleReceiveEntityData
         AddHandler TaldaLia.Service.Events.OnSendErrorEvent, AddressOf HandleSendError
         ' 根据_ExecuteList初始化进度条
-        Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.MaxValue)
+        Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.MaxValue, EventArgs.Empty)
 
         If _ExecuteList.Count = 0 Then
             Me.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished")
@@ -135,7 +135,7 @@ Public Class frm_ExecuteCommandSync
             ' The counter moves past the row before Send, because the reply handler treats row
             ' CommandCount - 1 as the command in flight.
             CommandCount += 1
-            Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.CurrentValue)
+            Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.CurrentValue, EventArgs.Empty)
             Host.SendingQueue.Send(_ExecuteList(CommandCount - 1))
 
         End If
@@ -252,7 +252,7 @@ Public Class frm_ExecuteCommandSync
         ' BeginInvoke needs a window handle. The check skips the final summary when the form has
         ' no handle.
         If (Me.IsHandleCreated) Then
-            Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.ExecuteComplete)
+            Me.BeginInvoke(New EventHandler(AddressOf Me.SetMeText), TextItemType.ExecuteComplete, EventArgs.Empty)
         End If
 
     End Sub
@@ -274,7 +274,7 @@ Public Class frm_ExecuteCommandSync
             IsEventExecuted = True
             If Not IsNothing(_EntityList) Then
                 Select Case cmdType
-                    Case CommandType.Holiday
+                    Case CommandType.GetAllHoliday
                         ' Entities are collected for every command type, but only holiday results
                         ' are written to the database.
                         DBStore.AddHoliday(_EntityList)

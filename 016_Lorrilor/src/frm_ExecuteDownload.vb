@@ -83,7 +83,7 @@ Public Class frm_ExecuteDownload
         AddHandler Pub.LorrilorStatusBar.OnRefreshStatusBarEvent, AddressOf SetSaveProgress
         ' User download arrives as single entities (an ID list, then one reply per user); every
         ' other command arrives as one entity list.
-        If _CommandType <> CommandType.DOWNLOAD_USER_PERSONID Then
+        If _CommandType <> CommandType.RetrievingUserIDList Then
             AddHandler TaldaLia.Service.Events.OnEntityListArrivalEvent, AddressOf handleEntityList
         Else
             AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleReceiveEntityData
@@ -157,7 +157,7 @@ Public Class frm_ExecuteDownload
         End If
         If Not IsNothing(Ea.EntityList) Then
             Select Case _CommandType
-                Case CommandType.DOWNLOAD_TRANSACTION, CommandType.DOWNLOAD_DOORLOG, CommandType.DOWNLOAD_ATTLOG, CommandType.DOWNLOAD_OPERATION_LOG
+                Case CommandType.RetrievingAllEntryExitLog, CommandType.DOWNLOAD_DOORLOG, CommandType.DOWNLOAD_ATTLOG, CommandType.DOWNLOAD_OPERATION_LOG
                     ' The received list replaces the one collected so far.
                     _EntityList = Ea.EntityList
                     Me.BeginInvoke(New MeTextHandler(AddressOf SetMeText), New Object() {"", ItemType.Blocks})
@@ -179,14 +179,14 @@ Public Class frm_ExecuteDownload
         End If
         ' User detail replies go straight to handleGetUserData without an IsCompleted check.
         Select Case (Ea.CommandType)
-            Case CommandType.DOWNLOAD_USERINFO
+            Case CommandType.GetUserData
                 handleGetUserData(Ea)
             Case Else
                 Try
                     If Ea.IsCompleted Then
                         If Not IsNothing(Ea.CallbackEntity) Then
                             Select Case Ea.CommandType
-                                Case CommandType.DOWNLOAD_USER_PERSONID
+                                Case CommandType.RetrievingUserIDList
                                     ' The counter restarts for each terminal's ID list.
                                     _UserIDList = Ea.CallbackEntity
                                     _CurrentTerminalUserAmount = _UserIDList.Count
@@ -266,11 +266,11 @@ Public Class frm_ExecuteDownload
                 Me.BeginInvoke(New MeTextHandler(AddressOf SetMeText), New Object() {_EntityList.Count, ItemType.MaxValue})
             End If
             Select Case Me._CommandType
-                Case CommandType.DOWNLOAD_USER_PERSONID
+                Case CommandType.RetrievingUserIDList
                     ' The user path saves the collected _EntityList; the log path below passes the
                     ' reply itself.
                     DBStore.SavePerson(_EntityList, PersonGroupID)
-                Case CommandType.DOWNLOAD_TRANSACTION, CommandType.DOWNLOAD_DOORLOG, CommandType.DOWNLOAD_ATTLOG, CommandType.DOWNLOAD_OPERATION_LOG
+                Case CommandType.RetrievingAllEntryExitLog, CommandType.DOWNLOAD_DOORLOG, CommandType.DOWNLOAD_ATTLOG, CommandType.DOWNLOAD_OPERATION_LOG
                     '更新 ： 将记录发送到数据库
                     DBStore.SaveDoorLog(Ea)
                     '写到文件中

@@ -33,7 +33,7 @@ Public Class frm_FireAlarm
         Try
             Dim TerminalList As New List(Of Integer)
             TerminalList.Add(TerminalID)
-            RemoteControlClass.ChangeAlarmDefenseState(TerminalList, TaldaLia.Request.ChangeAlarmDefenseStateRequest.AlarmType.Fire_Alarm, TaldaLia.Request.ChangeAlarmDefenseStateRequest.EnabledOrNot.Disable)
+            RemoteControlClass.ChangeAlarmDefenseState(TerminalList, TaldaLia.Request.ChangeAlarmDefenseStateRequest.AlarmType.Fire, TaldaLia.Request.ChangeAlarmDefenseStateRequest.EnabledOrNot.Disabled)
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -2,14 +2,22 @@ Imports Pub
 
 Public Class frm_FunctionKeyTrigger_Add
 
-    Public IsAdd As Boolean
+    Public IsAdd As Boolean = True
 
     ''' <summary>
     ''' Shared, so handlers attach to the class and fire for every instance.
     ''' </summary>
     Public Shared Event OnRefresh()
 
-    Dim EmptyDate As DateTime
+    Dim EmptyDate As DateTime = DateTimePicker.MinimumDateTime
+
+    Public Sub New()
+        MyBase.New()
+        Me.InitializeComponent()
+        Formator.FormatForm(Me)
+        Me.SetLang()
+        Me.ini()
+    End Sub
 
     Private Sub ini()
         cmbN1.Items.Clear()

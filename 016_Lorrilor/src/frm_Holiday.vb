@@ -258,7 +258,7 @@ Public Class frm_Holiday
                 Dim m_List As Dictionary(Of Integer, String) = frm_Choose.SelectedTerminalList
                 Dim args As New List(Of TaldaLia.Service.ExecuteArgz)
                 For Each pair As KeyValuePair(Of Integer, String) In m_List
-                    Dim r As New TaldaLia.Request.CommonRequest(pair.Key, Define.CommandType.FP_CMD_DELALLHOLIDAY)
+                    Dim r As New TaldaLia.Request.CommonRequest(pair.Key, Define.CommandType.DeleteAllHoliday)
                     Dim ar As New TaldaLia.Service.ExecuteArgz(pair.Value, r)
                     args.Add(ar)
                 Next

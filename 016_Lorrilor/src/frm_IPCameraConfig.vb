@@ -88,7 +88,7 @@ Public Class frm_IPCameraConfig
         ' Reads always come from the first terminal in the list.
         _ChannelID = Terminal.GetChannelID(TIDList(0))
 
-        Dim request As New GetSystemParameterRequest(TIDList(0), ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+        Dim request As New GetSystemParameterRequest(TIDList(0), ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
         request.IPCameraIndex = _tmpCount
         Dim Ea As New ExecuteArgz(_ChannelID, request)
         Dim cmd As New ExecuteOneCommand(Ea)
@@ -171,7 +171,7 @@ Public Class frm_IPCameraConfig
                 If Not IsNothing(Ea.CallbackEntity) Then
                     ' BeginInvoke queues the update on the form's thread. A reply without an
                     ' entity is dropped, which also stops the read chain.
-                    Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), New Object() {Ea})
+                    Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), New Object() {Ea, EventArgs.Empty})
                 End If
             End If
         Catch ex As Exception
@@ -193,39 +193,39 @@ Public Class frm_IPCameraConfig
                 End If
                 Select Case Me.ModelType
                     Case LorrilorDefine.ModelType.DORTAVO
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "1|" & txt_IP1.Text.Trim & "|" & CInt(txt_Port1.Text.Trim) & "|" & cbo_Type1.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "2|" & txt_IP2.Text.Trim & "|" & CInt(txt_Port2.Text.Trim) & "|" & cbo_Type2.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "3|" & txt_IP3.Text.Trim & "|" & CInt(txt_Port3.Text.Trim) & "|" & cbo_Type3.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "4|" & txt_IP4.Text.Trim & "|" & CInt(txt_Port4.Text.Trim) & "|" & cbo_Type4.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "5|" & txt_IP5.Text.Trim & "|" & CInt(txt_Port5.Text.Trim) & "|" & cbo_Type5.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "6|" & txt_IP6.Text.Trim & "|" & CInt(txt_Port6.Text.Trim) & "|" & cbo_Type6.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "7|" & txt_IP7.Text.Trim & "|" & CInt(txt_Port7.Text.Trim) & "|" & cbo_Type7.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "8|" & txt_IP8.Text.Trim & "|" & CInt(txt_Port8.Text.Trim) & "|" & cbo_Type8.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
                     Case Else
-                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraSet)
+                        tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "1|" & txt_IP1.Text.Trim & "|" & CInt(txt_Port1.Text.Trim) & "|" & cbo_Type1.SelectedIndex.ToString()
                         arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
                 End Select

@@ -228,7 +228,7 @@ Public Class frm_Import_Lorrilor1_2
 
     Public Sub AddSelectConnectionControl()
         Select Case Me.DBType
-            Case DataType.MSAccess2000, DataType.MSAccess2007, DataType.MSExcel97
+            Case DataType.Access, DataType.MSSQLExpress, DataType.Excel
                 Dim SelectVistaFileControl As New SelectLocalFilenameControl(Me.DBType)
                 SelectVistaFileControl.lbl_TableName.Enabled = False
                 SelectVistaFileControl.txt_TableName.Enabled = False

@@ -96,12 +96,12 @@ Public Class frm_Import_Person
                     Dim ctr As SelectDataTypeControl = Me.pnl_Middle.Controls(0)
                     Me.DBType = ctr.DBType
                     Select Case Me.DBType
-                        Case LorrilorDefine.DataType.Excel, LorrilorDefine.DataType.Acces, LorrilorDefine.DataType.Dbase
+                        Case LorrilorDefine.DataType.Excel, LorrilorDefine.DataType.Access, LorrilorDefine.DataType.MSSQLExpress
                             Dim ctrFN As SelectLocalFilenameControl = New SelectLocalFilenameControl(Me.DBType)
                             Me.SetValue(ctrFN)
                             Me.AddControl(ctrFN)
                             lbl_Caption.Text = ctrFN.Description
-                        Case LorrilorDefine.DataType.SQL
+                        Case LorrilorDefine.DataType.MSSQLServer
                             Dim CtrSQLDetail As SelectMSSQLServerDetailControl = New SelectMSSQLServerDetailControl
                             Me.SetValue(CtrSQLDetail)
                             Me.AddControl(CtrSQLDetail)
@@ -112,7 +112,7 @@ Public Class frm_Import_Person
                 Case CurrentStep.GetConnectionDetail
                     'Kiểm tra mục chọn file?
                     Select Case DBType
-                        Case LorrilorDefine.DataType.SQL
+                        Case LorrilorDefine.DataType.MSSQLServer
                             Dim sqlControl As SelectMSSQLServerDetailControl = Me.pnl_Middle.Controls(0)
 
                             Me.ServerName = sqlControl.ServerName
@@ -121,7 +121,7 @@ Public Class frm_Import_Person
                             Me.IsNTIntegrated = sqlControl.IsNTIntegrated
                             Me.Account = sqlControl.Account
                             Me.Password = sqlControl.Password
-                        Case LorrilorDefine.DataType.Dbase, LorrilorDefine.DataType.Acces, LorrilorDefine.DataType.Excel
+                        Case LorrilorDefine.DataType.MSSQLExpress, LorrilorDefine.DataType.Access, LorrilorDefine.DataType.Excel
                             Dim ctrFN As SelectLocalFilenameControl = Me.pnl_Middle.Controls(0)
                             FileName = ctrFN.FileName
                             TableName = ctrFN.TableName
@@ -228,12 +228,12 @@ Public Class frm_Import_Person
                 lbl_Caption.Text = ctr.Description
             Case CurrentStep.SetColumns
                 Select Case DBType
-                    Case LorrilorDefine.DataType.Excel, LorrilorDefine.DataType.Acces, LorrilorDefine.DataType.Dbase
+                    Case LorrilorDefine.DataType.Excel, LorrilorDefine.DataType.Access, LorrilorDefine.DataType.MSSQLExpress
                         Dim ctrFN As SelectLocalFilenameControl = New SelectLocalFilenameControl(DBType)
                         Me.SetValue(ctrFN)
                         Me.AddControl(ctrFN)
                         Me.lbl_Caption.Text = ctrFN.Description
-                    Case LorrilorDefine.DataType.SQL
+                    Case LorrilorDefine.DataType.MSSQLServer
                         Dim SqlDetail As SelectMSSQLServerDetailControl = New SelectMSSQLServerDetailControl
                         Me.SetValue(SqlDetail)
                         Me.AddControl(SqlDetail)

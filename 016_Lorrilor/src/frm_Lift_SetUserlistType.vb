@@ -31,7 +31,7 @@ Public Class frm_Lift_SetUserlistType
     Private Dic As Generic.Dictionary(Of Integer, String)
     Private Sub ReadOne()
         For Each item In Dic
-            Dim req As New CommonRequest(item.Key, TaldaLia.Define.CommandType.GetLiftUserlistType)
+            Dim req As New CommonRequest(item.Key, TaldaLia.Define.CommandType.GetLiftUserType)
             Dim execuzrg As New ExecuteArgz(item.Value, req)
             Dim executeSingleDevice As New ExecuteOneCommand(execuzrg)
             AddHandler executeSingleDevice.OnExecuteArgzArrival, AddressOf OnHandle
@@ -46,7 +46,7 @@ Public Class frm_Lift_SetUserlistType
         ' The reply can arrive on another thread, and BeginInvoke needs a window handle, so a
         ' reply that comes before the handle exists is dropped.
         If Me.IsHandleCreated = False Then Return
-        Me.BeginInvoke(New EventHandler(AddressOf HandleRead), Ea)
+        Me.BeginInvoke(New EventHandler(AddressOf HandleRead), Ea, EventArgs.Empty)
     End Sub
     Private Sub HandleRead(ByVal Sender As Object, ByVal e As EventArgs)
         Try

@@ -168,7 +168,7 @@ Public Class frm_Logon
 
         ' The message travels as the sender argument of the EventHandler; InvokeConnectError reads
         ' it back from sender.
-        Me.BeginInvoke(New EventHandler(AddressOf InvokeConnectError), Message)
+        Me.BeginInvoke(New EventHandler(AddressOf InvokeConnectError), Message, EventArgs.Empty)
 
     End Sub
 

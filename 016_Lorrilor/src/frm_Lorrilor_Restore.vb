@@ -39,14 +39,14 @@ Public Class frm_Lorrilor_Restore
     Private Sub frm_Lorrilor_Restore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' OnWriteComplete is a Shared event, so a closed form would otherwise still receive
         ' completion callbacks.
-        RemoveHandler RestoreLorrilorDataItemControl.OnWriteComplete, AddressOf HandleWriteComplete
+        RemoveHandler RestoreLorrilorDataItemControl.OnWriteCompleteEvent, AddressOf HandleWriteComplete
     End Sub
 
     Private Sub frm_Lorrilor_Restore_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AddBackupTypeControl()
         ' Removing first keeps the handler from being attached twice if Load runs again.
-        RemoveHandler RestoreLorrilorDataItemControl.OnWriteComplete, AddressOf HandleWriteComplete
-        AddHandler RestoreLorrilorDataItemControl.OnWriteComplete, AddressOf HandleWriteComplete
+        RemoveHandler RestoreLorrilorDataItemControl.OnWriteCompleteEvent, AddressOf HandleWriteComplete
+        AddHandler RestoreLorrilorDataItemControl.OnWriteCompleteEvent, AddressOf HandleWriteComplete
     End Sub
     Public Sub AddControl(ByVal ctr As Control)
         ' Clearing keeps the current step's control at Controls(0), which the button handlers cast
@@ -95,12 +95,12 @@ Public Class frm_Lorrilor_Restore
                         If Not ctr1.IsSelected Then MyBox.Show(Lang.GetString("Form_LorrilorRestore_Message_SelectOneFile")) : Exit Sub
                         btn_Previous.Enabled = False
                         btn_Next.Enabled = False
-                        ' For Access, Cancel is locked and the finished step is entered as soon as
-                        ' DoRestore returns. Other database types leave Cancel enabled and do not
-                        ' finish here.
+                        ' For Access, Cancel is locked. Except for SQL Express (whose restore
+                        ' restarts the program), the finished step is entered as soon as
+                        ' DoRestore returns.
                         If DBFactory.DBType = DBFactory.DatabaseType.Access Then btn_Cancel.Enabled = False
                         ctr1.DoRestore()
-                        If DBFactory.DBType = DBFactory.DatabaseType.Access Then HandleWriteComplete()
+                        If DBFactory.DBType <> DBFactory.DatabaseType.SQLExpress Then HandleWriteComplete()
                     End If
 
                 Case CurrentStep.Finished

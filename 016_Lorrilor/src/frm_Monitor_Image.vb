@@ -265,7 +265,7 @@ Public Class frm_Monitor_Image
         End If
         ' Marshals to the UI thread and passes the entity as sender. An event arriving before the
         ' handle exists is dropped.
-        Me.BeginInvoke(New EventHandler(AddressOf AddIPCameraCapturedInJPEG), En.CallbackEntity)
+        Me.BeginInvoke(New EventHandler(AddressOf AddIPCameraCapturedInJPEG), En.CallbackEntity, EventArgs.Empty)
 
     End Sub
 
@@ -301,7 +301,7 @@ Public Class frm_Monitor_Image
                 e.UserName = ent.UserName
                 e.Department = ent.Department
                 e.EmployeeID = ent.EmployeeID
-                Me.BeginInvoke(New EventHandler(AddressOf AddIPCameraCapturedInJPEG), e)
+                Me.BeginInvoke(New EventHandler(AddressOf AddIPCameraCapturedInJPEG), e, EventArgs.Empty)
             Next
         End If
 

@@ -288,7 +288,7 @@ Public Class frm_Monitor_Map
         Try
             If Not Para.LogonUserContainTerminalID(Ea.TerminalID) Then Exit Sub
 
-            If Ea.CommandType <> TaldaLia.Define.CommandType.ReadCapturedImage Then Exit Sub
+            If Ea.CommandType <> TaldaLia.Define.CommandType.IPCameraCapturedinJPEG Then Exit Sub
 
             If Not Me.IsHandleCreated Then Exit Sub
             ' In IllegalEvent mode, only the configured capture event codes add a snapshot. In All
@@ -466,10 +466,9 @@ Public Class frm_Monitor_Map
     Public Sub handleApplyDoorStatus(ByVal Dic As Dictionary(Of Integer, System.Collections.Generic.List(Of Defpub.Entity.DoorStatus)))
         Try
             If Me.IsHandleCreated Then
-                ' For an EventHandler delegate, BeginInvoke passes the single argument as sender
-                ' with EventArgs.Empty as e. That is how the dictionary reaches ApplyDoorStatus;
-                ' keep the argument array to one element.
-                Me.BeginInvoke(New EventHandler(AddressOf ApplyDoorStatus), New Object() {Dic})
+                ' The dictionary reaches ApplyDoorStatus as sender. Both arguments are passed,
+                ' since Mono invokes the EventHandler with exactly the arguments given.
+                Me.BeginInvoke(New EventHandler(AddressOf ApplyDoorStatus), New Object() {Dic, EventArgs.Empty})
             End If
         Catch ex As Exception
             MyFunc.WriteLog("Monitor_Map.HandleApplyDoorStatus", ex.Message)
@@ -512,7 +511,7 @@ Public Class frm_Monitor_Map
                 Dim ctr As LightControl = Item
                 ' Losing the server marks every marker. Losing a terminal marks only that
                 ' terminal's markers.
-                ctr.SetImage(1, 1)
+                ctr.SetImage(1, 0)
 
             Next
         Catch ex As Exception
@@ -527,7 +526,7 @@ Public Class frm_Monitor_Map
 
                 Dim ctr As LightControl = Item
                 If ctr.TerminalID = En.TerminalID Then
-                    ctr.SetImage(1, 1)
+                    ctr.SetImage(1, 0)
                 End If
             Next
         Catch ex As Exception
@@ -735,6 +734,97 @@ Public Class frm_Monitor_Map
             MyFunc.WriteLog("MonitorMap.ApplyTipBox", ex.Message)
         End Try
     End Sub
+    ''' <summary>
+    ''' Reads what frm_Monitor_Map_Setting saves under MonitorMap: the event code lists, the door
+    ''' icon size and animation, the in-out detail tips and the captured-image column (mode, size
+    ''' and amount). Combo settings are stored as indexes.
+    ''' </summary>
+    Public Sub ApplyConfig()
+        Dim tmp As List(Of String)
+
+        Me.lstActivatedEvent.Clear()
+        tmp = Pub.Func.GetNodeChildrenValues("MonitorMap/ActivatedEvent")
+        For i As Integer = 0 To tmp.Count - 1
+            Me.lstActivatedEvent.Add(CInt(tmp(i)))
+        Next
+
+        Me.lstAlarmEvent.Clear()
+        tmp = Pub.Func.GetNodeChildrenValues("MonitorMap/AlarmEvent")
+        For i As Integer = 0 To tmp.Count - 1
+            Me.lstAlarmEvent.Add(CInt(tmp(i)))
+        Next
+
+        Me.lstCapturedImageEvent.Clear()
+        tmp = Pub.Func.GetNodeChildrenValues("MonitorMap/CapturedImageEvent")
+        For i As Integer = 0 To tmp.Count - 1
+            Me.lstCapturedImageEvent.Add(CInt(tmp(i)))
+        Next
+
+        Me.lstManualInOutEvent.Clear()
+        tmp = Pub.Func.GetNodeChildrenValues("MonitorMap/ImportantInOutEvent")
+        For i As Integer = 0 To tmp.Count - 1
+            Me.lstManualInOutEvent.Add(CInt(tmp(i)))
+        Next
+
+        ' 16 x 16, 24 x 24, 36 x 36, 48 x 48; 24 when unset.
+        Select Case Pub.Func.GetNodeValue("MonitorMap/DoorIconSizeMode")
+            Case "0"
+                Me.DoorIconSize = New Size(16, 16)
+            Case "2"
+                Me.DoorIconSize = New Size(36, 36)
+            Case "3"
+                Me.DoorIconSize = New Size(48, 48)
+            Case Else
+                Me.DoorIconSize = New Size(24, 24)
+        End Select
+        For Each Item As Control In Me.Pic_MainMap.Controls
+            If TypeOf Item Is LightControl Then CType(Item, LightControl).pic_Image.Size = Me.DoorIconSize
+        Next
+
+        ' Blink, BigAndSmall, ChangeColor: the setting's index is the style's value.
+        Select Case Pub.Func.GetNodeValue("MonitorMap/DoorIconAnimationType")
+            Case "1"
+                LightControl.AnimationType = LightControl.AnimationStyle.BigAndSmall
+            Case "2"
+                LightControl.AnimationType = LightControl.AnimationStyle.HighColor
+            Case Else
+                LightControl.AnimationType = LightControl.AnimationStyle.Blink
+        End Select
+        LightControl.SetLatchedTime()
+
+        Me.blnShowInOutDetail = (Pub.Func.GetNodeValue("MonitorMap/ShowInOutDetail") = "1")
+
+        Select Case Pub.Func.GetNodeValue("MonitorMap/ShowCapturedImageMode")
+            Case "2"
+                Me.intCapturedImageMode = ShowCapturedImageMode.All
+            Case "1"
+                Me.intCapturedImageMode = ShowCapturedImageMode.IllegalEvent
+            Case Else
+                Me.intCapturedImageMode = ShowCapturedImageMode.None
+        End Select
+
+        Dim strTemp As String = Pub.Func.GetNodeValue("MonitorMap/CapturedImageAmount")
+        If IsNumeric(strTemp) Then
+            Me.MaxCapturedImageAmount = CInt(strTemp)
+        Else
+            Me.MaxCapturedImageAmount = 30
+        End If
+
+        ' The column is as wide as a snapshot is tall: 240, 320, 480 or 640; 320 when unset.
+        Select Case Pub.Func.GetNodeValue("MonitorMap/CapturedImageSize")
+            Case "0"
+                Me.pnl_CapturedImage.Width = 240
+            Case "2"
+                Me.pnl_CapturedImage.Width = 480
+            Case "3"
+                Me.pnl_CapturedImage.Width = 640
+            Case Else
+                Me.pnl_CapturedImage.Width = 320
+        End Select
+        Me.pnl_CapturedImage.Dock = DockStyle.Right
+        Me.pnl_CapturedImage.Visible = (Me.intCapturedImageMode <> ShowCapturedImageMode.None)
+    End Sub
+
     Public Sub SetLang() Implements Pub.IForm.SetLang
         Me.Text = Lang.GetString("Form_MonitorMap_Title")
 

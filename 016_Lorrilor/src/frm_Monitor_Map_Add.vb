@@ -58,6 +58,22 @@ Public Class frm_Monitor_Map_Add
 
     End Sub
 
+    ''' <summary>
+    ''' New markers take the door icon size frm_Monitor_Map_Setting saves (MonitorMap/DoorIconSizeMode:
+    ''' the index 0 to 3 of 16, 24, 36 and 48 pixels, 24 when unset).
+    ''' </summary>
+    Public Sub ApplyConfig()
+        Select Case Pub.Func.GetNodeValue("MonitorMap/DoorIconSizeMode")
+            Case "0"
+                DoorIconSize = New Size(16, 16)
+            Case "2"
+                DoorIconSize = New Size(36, 36)
+            Case "3"
+                DoorIconSize = New Size(48, 48)
+            Case Else
+                DoorIconSize = New Size(24, 24)
+        End Select
+    End Sub
 
 #End Region
 
@@ -65,7 +81,7 @@ Public Class frm_Monitor_Map_Add
     Private Sub frm_Monitor_Map_Add_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The handler is attached to a shared event, so it must be detached here or closed
         ' instances keep receiving marker actions.
-        RemoveHandler LightControl.OnAction, AddressOf handleLightAction
+        RemoveHandler LightControl.OnActionEvent, AddressOf handleLightAction
     End Sub
 
     Private Sub frm_Monitor_Map_Add_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -90,8 +106,8 @@ Public Class frm_Monitor_Map_Add
 
         ' The shared OnAction event is static, so removing the handler first keeps a second Load
         ' from subscribing twice, which would run every marker action twice.
-        RemoveHandler LightControl.OnAction, AddressOf handleLightAction
-        AddHandler LightControl.OnAction, AddressOf handleLightAction
+        RemoveHandler LightControl.OnActionEvent, AddressOf handleLightAction
+        AddHandler LightControl.OnActionEvent, AddressOf handleLightAction
     End Sub
 
     Private Sub btn_BrowseImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_BrowseImage.Click
@@ -124,7 +140,7 @@ Public Class frm_Monitor_Map_Add
                 End If
 
                 pic_Image.Controls.Remove(ctr)
-            Case LightControl.ActionType.AddOrChange
+            Case LightControl.ActionType.Modify
                 ' The 75 matches the designer height of pnl_Top.
                 Dim location As Point = New Point(ctr.Left + Me.Left + ctr.Width, ctr.Top + Me.Top + ctr.Height + 75)
 

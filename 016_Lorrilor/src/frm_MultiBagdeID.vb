@@ -1,5 +1,5 @@
 Imports Pub
-Imports LorrilorDefine
+Imports Lorrilor.LorrilorDefine
 
 Public Class frm_MultiBagdeID
     Implements Pub.IForm
@@ -22,7 +22,7 @@ Public Class frm_MultiBagdeID
         If Not Verify.IsRowsSelected(TerminalListControl1.dgv1) Then Exit Sub
         Dim TermList As New List(Of Integer)
         For Each row As DataGridViewRow In TerminalListControl1.SelectedRows
-            Select Case TerminalListControl1(row)
+            Select Case TerminalListControl1.ModelType(row)
                 Case ModelType.FT100, ModelType.ASS100, ModelType.ZDF100, ModelType.ENH100
                     MyBox.Show(String.Concat(row.Cells("ModelNameColumn").Value.ToString, Lang.GetString("Message_NoSupport")), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub

@@ -89,7 +89,7 @@ Public Class frm_MultiBagdeID_Config
     	If Ea.CommandType <> TaldaLia.Define.CommandType.GetMultiBadgeID Then Return
 		' The reply may arrive off the UI thread, so it is marshalled here; if the handle does not
 		' exist yet, the reply is dropped and OK stays disabled.
-		if Me.IsHandleCreated then BeginInvoke(New EventHandler(AddressOf DoInvoke), New object() {Ea})
+		if Me.IsHandleCreated then BeginInvoke(New EventHandler(AddressOf DoInvoke), New object() {Ea, EventArgs.Empty})
 	End Sub
 	Public Sub DoInvoke(ByVal sender As Object, ByVal e As System.EventArgs)
 		Try

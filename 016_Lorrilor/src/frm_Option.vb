@@ -5,7 +5,7 @@ Imports Pub.Func
 Imports Pub.PubDefine
 Imports Pub.Const
 Imports Pub.Unit
-Imports Para
+Imports Lorrilor.Para
 
 Public Class frm_Option
   Implements Pub.IForm
@@ -106,7 +106,7 @@ Public Class frm_Option
       Select Case GetMifareDeviceType()
         Case MifareType.None
           cmb_Mifare.SelectedIndex = 0
-        Case MifareType.MR_303U
+        Case MifareType.MR303U
           cmb_Mifare.SelectedIndex = 1
       End Select
 
@@ -116,14 +116,14 @@ Public Class frm_Option
         Case Else
           If IsNeutral = False Then
             Select Case Para.LogoDisplayType
-              Case LogoDisplay.Lorrilor
+              Case LogoDisplay.UnDefined
                 cmb_LogoMenu.SelectedIndex = 0
               Case LogoDisplay.Customized
                 cmb_LogoMenu.SelectedIndex = 1
             End Select
           Else
             Select Case Para.LogoDisplayType
-              Case LogoDisplay.Lorrilor
+              Case LogoDisplay.UnDefined
                 cmb_LogoMenu.SelectedIndex = 0
               Case LogoDisplay.Customized
                 cmb_LogoMenu.SelectedIndex = 1

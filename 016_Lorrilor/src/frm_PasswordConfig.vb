@@ -112,7 +112,7 @@ Public Class frm_PasswordConfig
         '1.获取Web Logon 密码
         _ChannelID = Terminal.GetChannelID(TidList(0))
         Dim arg As ExecuteArgz
-        Dim cmd As IRequest
+        Dim cmd As TaldaLia.IRequest
 
         For i As Integer = 0 To GetWebLogonPasswordRequest.UserLevel.LimitedOperator Step 1
             cmd = New GetWebLogonPasswordRequest(TidList(0), CType(i, GetWebLogonPasswordRequest.UserLevel))
@@ -187,9 +187,9 @@ Public Class frm_PasswordConfig
             ' 判断是否有数据接收到
             If Not IsNothing(Ea.CallbackEntity) Then
                 Select Case Ea.CommandType
-                    Case CommandType.Cmd_REC_GetAdminCommonPassword, CommandType.Cmd_REC_GetWebLogonPassword
+                    Case CommandType.GetAdminCommonPassword, CommandType.GetWebLogonPassword
                         ' 显示
-                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), Ea)
+                        Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), Ea, EventArgs.Empty)
                     Case Else
                         ' 不是当前窗体处理的命令, 则返回即可, 不做任何操作
                 End Select
@@ -202,7 +202,7 @@ Public Class frm_PasswordConfig
 
     Sub InvokeDisplay(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            ' BeginInvoke passes its single argument to the EventHandler as sender, so this is the
+            ' BeginInvoke passes the ExecuteArgz to the EventHandler as sender, so this is the
             ' ExecuteArgz from HandleEntity.
             Dim Ea As ExecuteArgz = CType(sender, ExecuteArgz)
             Dim ent As IEntity = Ea.CallbackEntity
@@ -214,7 +214,7 @@ Public Class frm_PasswordConfig
             End If
 
             Select Case Ea.CommandType
-                Case CommandType.Cmd_REC_GetWebLogonPassword
+                Case CommandType.GetWebLogonPassword
                     Dim Web As GetWebLogonPasswordEntity = CType(ent, GetWebLogonPasswordEntity)
                     Select Case myStep
                         Case ReadStep.CommonOperator
@@ -227,7 +227,7 @@ Public Class frm_PasswordConfig
                             Me.txt_UserNameLogon_User.Text = Web.Account
                             Me.txt_PasswordLogon_User.Text = Web.Password
                     End Select
-                Case CommandType.Cmd_REC_GetAdminCommonPassword
+                Case CommandType.GetAdminCommonPassword
                     Dim Access As GetAdminCommonPasswordEntity = CType(ent, GetAdminCommonPasswordEntity)
                     Select Case myStep
                         Case ReadStep.AdminPassword
@@ -268,7 +268,7 @@ Public Class frm_PasswordConfig
                     ' 没有建立起来Channel Connection
                 Else
                     '1 Set Web Operator
-                    Dim cmd As SetWebLogonPasswordRequest = New SetWebLogonPasswordRequest(Terminal_ID, GetWebLogonPasswordRequest.UserLevel.Operator)
+                    Dim cmd As SetWebLogonPasswordRequest = New SetWebLogonPasswordRequest(Terminal_ID, GetWebLogonPasswordRequest.UserLevel.CommonOperator)
                     ' Account names are trimmed, but passwords are sent exactly as typed, spaces
                     ' included.
                     cmd.Account = txt_UserNameLogon_Operator.Text.Trim
@@ -277,7 +277,7 @@ Public Class frm_PasswordConfig
                     EaList.Add(Ea)
 
                     '2 Set Web Admin
-                    Dim cmd2 As SetWebLogonPasswordRequest = New SetWebLogonPasswordRequest(Terminal_ID, GetWebLogonPasswordRequest.UserLevel.Admin)
+                    Dim cmd2 As SetWebLogonPasswordRequest = New SetWebLogonPasswordRequest(Terminal_ID, GetWebLogonPasswordRequest.UserLevel.Administrator)
                     cmd2.Account = txt_UserNameLogon_Admin.Text.Trim
                     cmd2.Password = txt_PasswordLogon_Admin.Text
                     Dim Ea2 As ExecuteArgz = New ExecuteArgz(ChannelID, cmd2)

@@ -206,7 +206,7 @@ Public Class frm_PersonGroupAdd
             Me.Close()
 
         Catch ex As Exception
-            Message.Show(ex.Message)
+            Pub.Message.Show(ex.Message)
 
         End Try
     End Sub

@@ -60,11 +60,11 @@ Partial Public Class frm_Person_Add
         ' With no user IDs the user-ID panel is hidden and the employee-ID and group panels move
         ' up to fill its space. Auto keeps the designer layout.
         Select Case UserIDType
-            Case Common.Para.UserIDCreationType.None
+            Case Para.UserIDCreationType.None
                 pnl_UserID.Visible = False
                 pnl_EmpID.Top = 15
                 pnl_Group.Top = 214
-            Case Common.Para.UserIDCreationType.Auto
+            Case Para.UserIDCreationType.Automatic
 
         End Select
         ' Common formatting runs first, then each tab page gets the shared back color.

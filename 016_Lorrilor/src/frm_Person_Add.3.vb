@@ -1,5 +1,5 @@
 Imports System.Collections.Generic
-Imports LorrilorDefine
+Imports Lorrilor.LorrilorDefine
 Imports Pub.Func
 Imports FingerApp
 

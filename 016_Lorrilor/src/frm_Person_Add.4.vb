@@ -12,7 +12,7 @@ Partial Public Class frm_Person_Add
 #Region "Controls"
 #End Region
 #Region "Events handler"
-    Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
         If UserIDType = Para.UserIDCreationType.Manual Then
             ' User IDs are checked only when entered by hand. The upper bound 4294967295 is the
             ' largest 32-bit unsigned value.

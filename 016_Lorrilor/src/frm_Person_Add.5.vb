@@ -463,7 +463,7 @@ Partial Public Class frm_Person_Add
     ''' Typing a non-blank full name stops the automatic rebuild. Clearing it turns the rebuild back
     ''' on.
     ''' </summary>
-    Private Sub txt_Name_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_Name_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Name.KeyUp
         If txt_Name.Text.Trim = "" Then
             IsNameKeepChanged = True
         Else

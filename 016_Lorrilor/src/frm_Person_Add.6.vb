@@ -103,7 +103,7 @@ Partial Public Class frm_Person_Add
         If String.IsNullOrEmpty(value) Then Exit Sub
         Me.cbo_WorkStatus.SelectedIndex = 1
     End Sub
-    Private Sub txt_CardNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txt_CardNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_CardNo.Click
         ' Without a configured reader type there is no device to query.
         If MifareDeviceType = Para.MifareType.None Then Exit Sub
         ' A card is read only into an empty box, so a number already typed or read is never
@@ -126,9 +126,9 @@ Partial Public Class frm_Person_Add
     Private Function FormatCardNo(ByVal C As String) As String
 
         Select Case CardNoFmt
-            Case Para.CardNoFormat.FullCardNoLength
+            Case Para.CardNoFormat.None
                 Return C
-            Case Para.CardNoFormat.LastHalf
+            Case Para.CardNoFormat.WG26
                 ' CType throws on an empty, non-numeric or negative string. The only caller shown
                 ' passes a number that the reader has already returned successfully.
                 Dim C_ul As ULong = CType(C, ULong)
@@ -148,7 +148,7 @@ Partial Public Class frm_Person_Add
                 Else
                     Return C
                 End If
-            Case Para.CardNoFormat.FirstHalf
+            Case Para.CardNoFormat.WG34
 
                 Dim C_ul As ULong = CType(C, ULong)
                 ' Above 4294967295 (more than 32 bits) the lowest four bytes are kept, so the

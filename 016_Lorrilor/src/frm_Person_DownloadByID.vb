@@ -113,7 +113,7 @@ Public Class frm_Person_DownloadByID
         ' When called off the UI thread, this re-posts itself to the UI thread before touching the
         ' list.
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New EventHandler(AddressOf InvokeIDList), New Object() {sender})
+            Me.BeginInvoke(New EventHandler(AddressOf InvokeIDList), New Object() {sender, EventArgs.Empty})
         Else
             CheckedListBox1.Items.Clear()
             Dim IDList As List(Of UInt32) = DirectCast(sender, List(Of UInt32))

@@ -1,6 +1,6 @@
 Imports Pub
 Imports System.Data
-Imports LorrilorDefine
+Imports Lorrilor.LorrilorDefine
 Imports V14 = TaldaLia
 
 Public Class frm_Person_FastReg
@@ -265,12 +265,12 @@ Public Class frm_Person_FastReg
                         If DBStore.IsExistPersonEmployeeID(p) Then
                             .EmployeeID = .CardNo
                         End If
-                        .UserType = V14.Define.UserType.Normal
+                        .UserType = V14.Define.UserType.NormalUser
                         .Group01 = 1
                         .Group02 = 0
                         .Group03 = 0
                         .Group04 = 0
-                        .BypassTimeZoneLevel = V14.Define.BypassTimeZoneLevel.SunMonTueWedThuFriSat
+                        .BypassTimeZoneLevel = V14.Define.BypassTimeZoneLevel.Level1
                         .WorkStatus = "1"
                         .UserEnabled = True
                     End With

@@ -246,7 +246,7 @@ Public Class frm_Person_Import
                 Case "UserType"
                     ' Label lookup: the first matching label wins, and an unmatched label leaves
                     ' the entity's default.
-                    For Each kvp2 As KeyValuePair(Of Integer, String) In frm_Person.UserTypeCollection
+                    For Each kvp2 As KeyValuePair(Of Integer, String) In Para.UserTypeCollection
                         If kvp2.Value = strValue Then
                             tmpEn.UserType = kvp2.Key
                             Exit For
@@ -293,7 +293,7 @@ Public Class frm_Person_Import
                 Case "WorkStatus"
                     ' Matched labels are stored as the key's string form, which the save step
                     ' compares with "1".
-                    For Each kvp2 As KeyValuePair(Of Integer, String) In frm_Person.WorkStatusCollection
+                    For Each kvp2 As KeyValuePair(Of Integer, String) In Para.WorkStatusCollection
                         If kvp2.Value = strValue Then
                             tmpEn.WorkStatus = CStr(kvp2.Key)
                         End If

@@ -27,6 +27,17 @@ Public Class frm_Person_ModifyBatch
         AddHandler Me.Load, AddressOf frm_Person_ModifyBatch_Load
 
     End Sub
+    ''' <summary>
+    ''' Lists the persons the batch applies to and fills the field choices; the value editors all
+    ''' take the place of cbo_Value.
+    ''' </summary>
+    Private Sub frm_Person_ModifyBatch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        _Point = cbo_Value.Location
+        For Each EmployeeID As String In _EmployeeIDList
+            lst_Person.Items.Add(EmployeeID, True)
+        Next
+        GenerateField()
+    End Sub
     Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
 
         Dim strValue As String = String.Empty

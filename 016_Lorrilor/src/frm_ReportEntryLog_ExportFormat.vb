@@ -1,4 +1,4 @@
-Imports MyFunc
+Imports Lorrilor.MyFunc
 Imports System.Windows.Forms
 
 Public Class frm_ReportEntryLog_ExportFormat

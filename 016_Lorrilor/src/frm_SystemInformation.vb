@@ -69,7 +69,7 @@ Public Class frm_SystemInformation
                 Exit Sub
             End If
 
-            Dim req As New CommonRequest(terid, CommandType.GetCapacity)
+            Dim req As New CommonRequest(terid, CommandType.GetSystemInformation)
             Dim ext As New ExecuteArgz(channel, req)
 
             ' The capacity is not returned here. It arrives later through
@@ -87,14 +87,14 @@ Public Class frm_SystemInformation
     Public Sub HandleEntity(ByVal Ea As ExecuteArgz)
 
         ' The event carries every command type, so only GetCapacity replies are used.
-        If Not Ea.CommandType = CommandType.GetCapacity Then Exit Sub
+        If Not Ea.CommandType = CommandType.GetSystemInformation Then Exit Sub
         ' BeginInvoke needs a window handle, so replies before the handle exists or after it is
         ' gone are dropped.
         If Me.IsHandleCreated Then
             If Not IsNothing(Ea.CallbackEntity) Then
                 Dim ent As TerminalEntity = CType(Ea.CallbackEntity, TerminalEntity)
                 ' The entity travels as the sender argument, and InvokeDisplay casts it back.
-                Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), ent)
+                Me.BeginInvoke(New EventHandler(AddressOf InvokeDisplay), ent, EventArgs.Empty)
             End If
         End If
 
@@ -123,7 +123,7 @@ Public Class frm_SystemInformation
                     If IsNumeric(str) Then
                         Dim i As Integer = CInt(str)
                         If i >= 20000 Then
-                            SetStatusBarOfMainForm(Pub.Lang.GetString("Form_LorrilorInfo_Label_MatchingMaxmiumUserCapacity"), frmMain.StatusItemType.MainInfo)
+                            MyFunc.SetStatusBarOfMainForm(Pub.Lang.GetString("Form_LorrilorInfo_Label_MatchingMaxmiumUserCapacity"), frmMain.StatusItemType.MainInfo)
                             Me.Cursor = Cursors.WaitCursor
                             ' Lets the status text and wait cursor paint before the check starts.
                             Application.DoEvents()
@@ -139,7 +139,7 @@ Public Class frm_SystemInformation
         Finally
             ' Restores the cursor and status bar even when the check throws.
             Me.Cursor = Cursors.Default
-            SetStatusBarOfMainForm("", frmMain.StatusItemType.MainInfoOfReady)
+            MyFunc.SetStatusBarOfMainForm("", frmMain.StatusItemType.MainInfoOfReady)
         End Try
 
     End Sub

@@ -45,7 +45,7 @@ Public Class frm_TerminalEmailAlarm_Config
 
         ' Settings are read from the first terminal only. The reply is matched in HandleEntity by
         ' this same command type.
-        Dim com As New CommonRequest(TidList(0), CommandType.SetEmailAddress)
+        Dim com As New CommonRequest(TidList(0), CommandType.GetAlarmEmailAddress)
         Dim Exec As New ExecuteArgz(_ChannelID, com)
         Dim op As New ExecuteOneCommand(Exec)
         AddHandler op.OnExecuteArgzArrival, AddressOf Me.HandleEntity
@@ -59,18 +59,18 @@ Public Class frm_TerminalEmailAlarm_Config
     ''' <remarks></remarks>
     Public Sub HandleEntity(ByVal Exec As TaldaLia.Service.ExecuteArgz)
         Try
-            If Exec.CommandType <> CommandType.SetEmailAddress Then Exit Sub
+            If Exec.CommandType <> CommandType.GetAlarmEmailAddress Then Exit Sub
             If Me.IsHandleCreated Then
                 ' Marshals the reply onto the UI thread. If the handle is not created, the reply
                 ' is dropped.
-                Me.BeginInvoke(New EventHandler(AddressOf DisplayData), New Object() {Exec})
+                Me.BeginInvoke(New EventHandler(AddressOf DisplayData), New Object() {Exec, EventArgs.Empty})
             End If
         Catch ex As Exception
             MyBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
-    ''' WinForms passes the single BeginInvoke argument as sender and EventArgs.Empty as e, so
+    ''' BeginInvoke passes the ExecuteArgz as sender and EventArgs.Empty as e, so
     ''' sender is the ExecuteArgz.
     ''' </summary>
     Public Sub DisplayData(ByVal sender As Object, ByVal e As EventArgs)

@@ -78,7 +78,7 @@ Public Class frm_Terminal_Configure
             Select Case _ModuleName
                 Case LorrilorDefine.ModelType.DORTAVO
                     cmdList.Add(TerminalParameter.ControlMode, False)
-                Case LorrilorDefine.ModelType.DEFPUB
+                Case LorrilorDefine.ModelType.Webpass
             End Select
             cmdList.Add(TerminalParameter.AntiPassBack, False)
             cmdList.Add(TerminalParameter.AntiDuresss, False)
@@ -121,11 +121,11 @@ Public Class frm_Terminal_Configure
 
     Private Sub HandleGetInfoObject(ByVal Ea As ExecuteArgz)
         Select Case Ea.CommandType
-            Case TaldaLia.Define.CommandType.GET_SYSTEM_PARAMETER_RESULT
+            Case TaldaLia.Define.CommandType.GetSystemParameter
                 ' The event arrives off the UI thread, so the reply is marshalled through
                 ' BeginInvoke. The ExecuteArgz travels as the "sender" argument of addlist.
                 Me.BeginInvoke(New EventHandler(AddressOf addlist), New Object() {Ea})
-            Case TaldaLia.Define.CommandType.CONFIGURE_SYSTEM_PARAMETER_RESULT
+            Case TaldaLia.Define.CommandType.ConfigureSystemParameter
                 If Not IsNothing(Ea) Then
                     If Ea.IsCompleted Then
                         ' Only completed replies count toward the total. Once every parameter in
@@ -148,7 +148,7 @@ Public Class frm_Terminal_Configure
             ' SaveConfiguration goes out only after every write has been acknowledged. The timer
             ' is then stopped so CheckTimeOut cannot report a timeout for a write that already
             ' succeeded.
-            SendingQueue.Send(ea)
+            Host.SendingQueue.Send(ea)
             CheckTimer.Change(Timeout.Infinite, Timeout.Infinite)
 
             intPara = 0
@@ -265,7 +265,7 @@ Public Class frm_Terminal_Configure
                 End If
                 req = New GetSystemParameterRequest(_TerminalID, p)
                 ea = New ExecuteArgz(_ChannelID, req)
-                SendingQueue.Send(ea)
+                Host.SendingQueue.Send(ea)
                 ' The 10 ms gap spaces the requests on the channel. It blocks the UI thread for
                 ' about 120 ms for 12 parameters.
                 Thread.Sleep(10)
@@ -360,7 +360,7 @@ Public Class frm_Terminal_Configure
                 End Select
 
                 Dim ea As New ExecuteArgz(_ChannelID, req)
-                SendingQueue.Send(ea)
+                Host.SendingQueue.Send(ea)
                 Thread.Sleep(10)
             Next
         Else

@@ -140,7 +140,7 @@ Public Class frm_TimeSet
 
         Dim frm As New frm_ChooseTerminal()
         If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim dicTerminal As Dictionary(Of Integer, String) = frm.SelectedTerminalList()
+            Dim dicTerminal As Dictionary(Of Integer, String) = frm.SelectedTerminalList
 
             Dim lstEA As New List(Of Service.ExecuteArgz)
             For Each kvp As KeyValuePair(Of Integer, String) In dicTerminal
@@ -215,7 +215,7 @@ Public Class frm_TimeSet
             Dim dic As Dictionary(Of Integer, String) = frm.SelectedTerminalList
             Dim lstEA As New List(Of Service.ExecuteArgz)
             For Each kvp As KeyValuePair(Of Integer, String) In dic
-                Dim req As New Request.CommonRequest(kvp.Key, Define.CommandType.ClearTimeSet)
+                Dim req As New Request.CommonRequest(kvp.Key, Define.CommandType.DeleteAllTimeSet)
                 Dim ea As New Service.ExecuteArgz(kvp.Value, req)
                 lstEA.Add(ea)
             Next

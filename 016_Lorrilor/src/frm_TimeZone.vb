@@ -353,7 +353,7 @@ Public Class frm_TimeZone
                 Dim terminalDic As Dictionary(Of Integer, String) = Choose.SelectedTerminalList
                 Dim ArgList As New List(Of ExecuteArgz)
                 For Each terminal As KeyValuePair(Of Integer, String) In terminalDic
-                    Dim request As New TaldaLia.Request.CommonRequest(terminal.Key, TaldaLia.Define.CommandType.deAllTimeZone)
+                    Dim request As New TaldaLia.Request.CommonRequest(terminal.Key, TaldaLia.Define.CommandType.DeleteAllTimeZone)
                     Dim arg As New ExecuteArgz(terminal.Value, request)
                     ArgList.Add(arg)
                 Next

@@ -48,7 +48,7 @@ Public Class frm_Users
     End Sub
 
     Private Sub btn_edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_edit.Click
-        If Not Verify.IsRowsSelected(DataGridView1) Then
+        If Not Pub.Verify.IsRowsSelected(DataGridView1) Then
             Exit Sub
         End If
 
@@ -58,7 +58,7 @@ Public Class frm_Users
             frm.IsAdd = False
             frm.txt_UserName.Text = objRow.Cells("UserName").Value
             frm.txt_Note.Text = objRow.Cells("Note").Value
-            frm.txt_Password.Text = Encrypt.DeEncryptString(objRow.Cells("Password").Value)
+            frm.txt_Password.Text = Pub.Encrypt.DeEncryptString(objRow.Cells("Password").Value)
             frm.txt_PasswordConfirm.Text = frm.txt_Password.Text
             frm.txt_NickName.Text = objRow.Cells("NickName").Value
 
@@ -79,11 +79,11 @@ Public Class frm_Users
     End Sub
 
     Private Sub btn_delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_delete.Click
-        If Not Verify.IsRowsSelected(DataGridView1) Then
+        If Not Pub.Verify.IsRowsSelected(DataGridView1) Then
             Exit Sub
         End If
 
-        If MyBox.Show(Lang.GetString("Form_User_Message_DeleteUserConfirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
+        If MyBox.Show(Pub.Lang.GetString("Form_User_Message_DeleteUserConfirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
 
@@ -100,7 +100,7 @@ Public Class frm_Users
 
             If DataGridView1.SelectedRows.Count = 1 _
             AndAlso DataGridView1.SelectedRows(0).Cells("UserName").Value.ToString.ToLower = "system" Then
-                MyBox.Show(Lang.GetString("Form_User_Message_SystemUser_NotDeleted"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MyBox.Show(Pub.Lang.GetString("Form_User_Message_SystemUser_NotDeleted"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
@@ -119,16 +119,16 @@ Public Class frm_Users
     End Sub
 
     Public Sub SetLang() Implements Pub.IForm.SetLang
-        Me.Text = Lang.GetString("Form_User_Users_Title")
-        Me.btn_add.Text = Lang.GetString("Form_Button_Add")
-        Me.btn_edit.Text = Lang.GetString("Form_Button_Modify")
-        Me.btn_delete.Text = Lang.GetString("Form_Button_Delete")
-        Me.btn_Refresh.Text = Lang.GetString("Form_Button_Refresh")
+        Me.Text = Pub.Lang.GetString("Form_User_Users_Title")
+        Me.btn_add.Text = Pub.Lang.GetString("Form_Button_Add")
+        Me.btn_edit.Text = Pub.Lang.GetString("Form_Button_Modify")
+        Me.btn_delete.Text = Pub.Lang.GetString("Form_Button_Delete")
+        Me.btn_Refresh.Text = Pub.Lang.GetString("Form_Button_Refresh")
 
-        Me.UserName.HeaderText = Lang.GetString("Form_User_Users_Label_Account")
-        Me.NickName.HeaderText = Lang.GetString("Form_User_Users_Label_NickName")
-        Me.RoleName.HeaderText = Lang.GetString("Form_User_Role_Label_RoleName")
-        Me.Note.HeaderText = Lang.GetString("Form_User_Users_Label_Note")
+        Me.UserName.HeaderText = Pub.Lang.GetString("Form_User_Users_Label_Account")
+        Me.NickName.HeaderText = Pub.Lang.GetString("Form_User_Users_Label_NickName")
+        Me.RoleName.HeaderText = Pub.Lang.GetString("Form_User_Role_Label_RoleName")
+        Me.Note.HeaderText = Pub.Lang.GetString("Form_User_Users_Label_Note")
     End Sub
 
     Public Sub SetRight(ByVal Smc As Pub.LorrilorAccession) Implements Pub.IForm.SetRight

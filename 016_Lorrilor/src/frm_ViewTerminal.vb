@@ -124,7 +124,7 @@ Public Class frm_ViewTerminal
         End If
 
         Select Case cmdDetailType
-            Case TaldaLia.Define.CommandType.READ_USER_DATA
+            Case TaldaLia.Define.CommandType.GetUserData
                 Dim Ue As TaldaLia.Entity.GetUserDataEntity = CType(Ea.CallbackEntity, TaldaLia.Entity.GetUserDataEntity)
                 If Not IsNothing(Ue) Then
                     Dim tmp As UserDetailControl = CType(DetailControl, UserDetailControl)
@@ -149,7 +149,7 @@ Public Class frm_ViewTerminal
         End If
 
         Select Case Ea.CommandType
-            Case TaldaLia.Define.CommandType.READ_DWN_UID_LIST
+            Case TaldaLia.Define.CommandType.RetrievingUserIDList
                 Dim Ue As TaldaLia.Entity.RetrievingUserIDListEntity = CType(Ea.CallbackEntity, TaldaLia.Entity.RetrievingUserIDListEntity)
                 Dim iL As List(Of UInt32) = Ue.Items
                 Dim i As Integer
@@ -163,7 +163,7 @@ Public Class frm_ViewTerminal
                     newRow("OwnerTerminal") = GetTerminalName(TID)
                     Me._myTable.Rows.Add(newRow)
                 Next
-            Case TaldaLia.Define.CommandType.READ_HOL
+            Case TaldaLia.Define.CommandType.GetAllHoliday
                 If Not IsNothing(Ea.EntityList) Then
                     Dim Ie As TaldaLia.Entity.HolidayEntity
                     Dim holidayText As String

@@ -55,7 +55,7 @@ Public Class frm_WebPassConfig
         btn_Write.Enabled = False
         'use first terminal.
         _ChannelID = Terminal.GetChannelID(TidList(0))
-        Dim Request As TaldaLia.Request.CommonRequest = New TaldaLia.Request.CommonRequest(TidList(0), CommandType.get_webpass_ip)
+        Dim Request As TaldaLia.Request.CommonRequest = New TaldaLia.Request.CommonRequest(TidList(0), CommandType.GetWebpassIP)
         Dim Ea As TaldaLia.Service.ExecuteArgz = New TaldaLia.Service.ExecuteArgz(_ChannelID, Request)
         Dim c As New ExecuteOneCommand(Ea)
         c.Send()
@@ -66,7 +66,7 @@ Public Class frm_WebPassConfig
             If Not IsNothing(Ea.CallbackEntity) Then
                 ' BeginInvoke queues the display onto the form's thread. The ExecuteArgz travels
                 ' as the sender, which InvokeDisplay casts back.
-                BeginInvoke(New EventHandler(AddressOf InvokeDisplay), Ea)
+                BeginInvoke(New EventHandler(AddressOf InvokeDisplay), Ea, EventArgs.Empty)
             End If
         Catch ex As Exception
 
@@ -86,7 +86,7 @@ Public Class frm_WebPassConfig
             ' The handler receives every entity event from the service, so only these two command
             ' types are acted on and any other is ignored.
             Select Case Ea.CommandType
-                Case CommandType.get_webpass_ip
+                Case CommandType.GetWebpassIP
                     ' This is an implicit conversion. A different entity type throws, and the
                     ' Catch below reports it.
                     Dim obj As TaldaLia.Entity.GetWebPassIPEntity = Entity
@@ -99,7 +99,7 @@ Public Class frm_WebPassConfig
                     txt_WebPass7.Text = obj.WebPassIP07
                     txt_WebPass8.Text = obj.WebPassIP08
                     btn_Write.Enabled = True
-                Case CommandType.set_webpass_ip
+                Case CommandType.SetWebpassIP
                     If Ea.IsCompleted Then
                         Close()
                     Else

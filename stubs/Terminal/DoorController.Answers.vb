@@ -38,7 +38,7 @@ Partial Public Class DoorController
     Private AlarmEmail(321) As Byte
     Private BF50Cards(399) As Byte
     Private FacilityCode() As Byte = New Byte() {}
-    Private Rings(487) As Byte
+    Private Rings() As Byte = NoRings()
     Private WebpassIP(31) As Byte
     Private MifareKey(19) As Byte
     Private LiftUserType As Byte = 0
@@ -110,11 +110,27 @@ Partial Public Class DoorController
     ''' A door's settings as the GetDoorSettingForBF reply carries them from byte 16 (82 bytes, up to
     ''' the length at which the parser reads byte 64); GetDoorSetting sends the first 29.
     ''' </summary>
+    ''' <summary>
+    ''' A bell schedule with no ring: every hour/minute pair &amp;HFF, each day's ring time 0.
+    ''' </summary>
+    Private Shared Function NoRings() As Byte()
+        Dim R(487) As Byte
+        For i As Integer = 0 To 487
+            If i Mod 61 <> 60 Then R(i) = &HFF
+        Next
+        Return R
+    End Function
+
     Private Function DoorSetting(ByVal Door As Integer) As Byte()
         Dim S() As Byte = Nothing
         If Not DoorSettings.TryGetValue(Door, S) Then
             S = New Byte(81) {}
             S(0) = CByte(Door)
+            ' Out of the box: the lock releases for 5 s and the door may stand open 10 s, both sides.
+            For Each At As Integer In {37, 47}
+                S(At - 15) = 5
+                S(At - 13) = 10
+            Next
             DoorSettings(Door) = S
         End If
         Return S
@@ -428,7 +444,7 @@ Partial Public Class DoorController
                 Rings = Slice(P, 0, 488)
                 Return Ok(Cmd)
             Case CommandType.DeleteAllRingDefinition
-                Rings = New Byte(487) {}
+                Rings = NoRings()
                 Return Ok(Cmd)
 
             ' Lift

@@ -1,0 +1,120 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frm_DatabaseConnection
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.pnl_Middle = New System.Windows.Forms.Panel()
+        Me.pnl_Bottom = New System.Windows.Forms.Panel()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.btn_Cancel = New System.Windows.Forms.Button()
+        Me.btn_OK = New System.Windows.Forms.Button()
+        Me.pnl_Top = New System.Windows.Forms.Panel()
+        Me.pnl_Bottom.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'pnl_Middle
+        '
+        Me.pnl_Middle.AutoScroll = True
+        Me.pnl_Middle.BackColor = System.Drawing.Color.Transparent
+        Me.pnl_Middle.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnl_Middle.Location = New System.Drawing.Point(0, 145)
+        Me.pnl_Middle.Name = "pnl_Middle"
+        Me.pnl_Middle.Size = New System.Drawing.Size(430, 263)
+        Me.pnl_Middle.TabIndex = 1
+        '
+        'pnl_Bottom
+        '
+        Me.pnl_Bottom.BackColor = System.Drawing.Color.Transparent
+        Me.pnl_Bottom.Controls.Add(Me.Label1)
+        Me.pnl_Bottom.Controls.Add(Me.btn_Cancel)
+        Me.pnl_Bottom.Controls.Add(Me.btn_OK)
+        Me.pnl_Bottom.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.pnl_Bottom.Location = New System.Drawing.Point(0, 408)
+        Me.pnl_Bottom.Name = "pnl_Bottom"
+        Me.pnl_Bottom.Size = New System.Drawing.Size(430, 38)
+        Me.pnl_Bottom.TabIndex = 2
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.DarkGray
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Label1.Location = New System.Drawing.Point(0, 0)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(430, 1)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = "  "
+        '
+        'btn_Cancel
+        '
+        Me.btn_Cancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btn_Cancel.Location = New System.Drawing.Point(338, 9)
+        Me.btn_Cancel.Name = "btn_Cancel"
+        Me.btn_Cancel.Size = New System.Drawing.Size(75, 23)
+        Me.btn_Cancel.TabIndex = 1
+        Me.btn_Cancel.Text = "Cancel"
+        Me.btn_Cancel.UseVisualStyleBackColor = True
+        '
+        'btn_OK
+        '
+        Me.btn_OK.Location = New System.Drawing.Point(257, 9)
+        Me.btn_OK.Name = "btn_OK"
+        Me.btn_OK.Size = New System.Drawing.Size(75, 23)
+        Me.btn_OK.TabIndex = 0
+        Me.btn_OK.Text = "OK"
+        Me.btn_OK.UseVisualStyleBackColor = True
+        '
+        'pnl_Top
+        '
+        Me.pnl_Top.BackColor = System.Drawing.Color.Transparent
+        Me.pnl_Top.Dock = System.Windows.Forms.DockStyle.Top
+        Me.pnl_Top.Location = New System.Drawing.Point(0, 0)
+        Me.pnl_Top.Name = "pnl_Top"
+        Me.pnl_Top.Size = New System.Drawing.Size(430, 145)
+        Me.pnl_Top.TabIndex = 0
+        '
+        'frm_DatabaseConnection
+        '
+        Me.AcceptButton = Me.btn_OK
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btn_Cancel
+        Me.ClientSize = New System.Drawing.Size(430, 446)
+        Me.Controls.Add(Me.pnl_Middle)
+        Me.Controls.Add(Me.pnl_Bottom)
+        Me.Controls.Add(Me.pnl_Top)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frm_DatabaseConnection"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Tag = "507"
+        Me.Text = "Database"
+        Me.pnl_Bottom.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents pnl_Middle As System.Windows.Forms.Panel
+    Friend WithEvents pnl_Bottom As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents btn_OK As System.Windows.Forms.Button
+    Friend WithEvents pnl_Top As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,99 @@
+Imports Xunit
+Imports Lorrilor
+
+''' <summary>
+''' The start and the shell against the stand-ins: the logon of frm_Logon, the left bar built from
+''' the server's module list, and the rights check of AttachControl.
+''' </summary>
+Public Class ShellTests
+    Implements IClassFixture(Of StandIns)
+
+    Private ReadOnly S As StandIns
+
+    Public Sub New(ByVal S As StandIns)
+        Me.S = S
+    End Sub
+
+    ''' <summary>
+    ''' frm_Logon with the account and password, as a user fills it in; its result and the messages.
+    ''' </summary>
+    Private Function LogOn(ByVal User As String, ByVal Password As String, ByRef Messages As List(Of String)) As DialogResult
+        Dim M As List(Of String) = Nothing
+        Dim R As DialogResult = CType(S.OnUi(Function()
+                                                  Using D As New Typist(User, Password), F As New frm_Logon
+                                                      Dim Result As DialogResult = F.ShowDialog()
+                                                      M = D.Messages
+                                                      Return Result
+                                                  End Using
+                                              End Function), DialogResult)
+        Messages = M
+        Return R
+    End Function
+
+    Private Shared Function Named(Of T As Control)(ByVal Form As Form, ByVal Name As String) As T
+        Return CType(Form.Controls.Find(Name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub Logon_DefaultAccount_SetsTheLoggedOnUser()
+        Para.LogonUser = Nothing
+        Dim Messages As List(Of String) = Nothing
+        Assert.Equal(DialogResult.OK, LogOn("system", "", Messages))
+        Assert.Empty(Messages)
+        Assert.Equal("system", Para.LogonUser.UserName)
+        Assert.Equal(DBData.UserEntity.LogonUserType.Administrator, Para.LogonUser.UserType)
+    End Sub
+
+    <Fact>
+    Public Sub Logon_WrongPassword_IsRefusedWithItsMessage()
+        Dim Messages As List(Of String) = Nothing
+        Assert.NotEqual(DialogResult.OK, LogOn("system", "wrong", Messages))
+        Assert.Contains(Pub.Lang.GetString("Form_Logon_Message_AccountOrPassword_NotMatch"), Messages)
+        Assert.False(sckClient.Current.IsServerConnected)
+    End Sub
+
+    <Fact>
+    Public Sub LeftBar_ShowsTheLicensedDoorAccessEntries_AndOpensTheirScreens()
+        Dim Main As frmMain = S.Main()
+        S.OnUi(Function()
+                   Dim Bar As Custom.PanelParentControl = Named(Of SplitContainer)(Main, "SplitContainer1").Panel1.Controls.OfType(Of Custom.PanelParentControl)().Single()
+                   ' The server licenses door access alone: its three groups, no monitor, lift, zone or attendance group.
+                   Assert.Equal(3, Bar.Count)
+                   Dim Icons As List(Of Button) = Bar.Controls.OfType(Of Custom.PanelChildControl)().SelectMany(Function(G) G.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)()).ToList()
+                   Assert.Contains(Icons, Function(B) B.Text = Pub.Lang.GetString("Form_Terminal_Title"))
+                   Assert.DoesNotContain(Icons, Function(B) B.Text = Pub.Lang.GetString("Form_MonitorImage_Title"))
+
+                   Icons.First(Function(B) B.Text = Pub.Lang.GetString("Form_Department_Title")).PerformClick()
+                   Assert.IsType(Of frm_Department)(Named(Of Panel)(Main, "pnl_Control").Controls(0))
+                   Return Nothing
+               End Function)
+    End Sub
+
+    <Fact>
+    Public Sub AttachControl_RefusesAScreenTheOperatorsRoleHasNoRightTo()
+        Dim Main As frmMain = S.Main()
+        Dim Administrator As DBData.UserEntity = Para.LogonUser
+        Dim Role As New DBData.RoleEntity With {.RoleID = 7, .RoleName = "Door keepers"}
+        Role.AccessionList.Add(New DBData.RoleEntity.RoleAccession With {.ModuleID = 103, .Accession = DBData.RoleEntity.AccessionType.Read})
+        Call New MSSQLDBStore().AddRole(Role)
+        Para.LogonUser = New DBData.UserEntity With {.UserName = "keeper", .RoleID = 7}
+        Para.ClearUserAccession()
+        Try
+            Dim Messages As List(Of String) = CType(S.OnUi(Function()
+                                                               Using D As New Typist("", "")
+                                                                   ' Department (module 102) is not among the role's rights; Title (103) is.
+                                                                   Main.AttachControl(New frm_Department)
+                                                                   Assert.Equal(0, Named(Of Panel)(Main, "pnl_Control").Controls.Count)
+                                                                   Main.AttachControl(New frm_Title)
+                                                                   Assert.IsType(Of frm_Title)(Named(Of Panel)(Main, "pnl_Control").Controls(0))
+                                                                   Return D.Messages
+                                                               End Using
+                                                           End Function), List(Of String))
+            Assert.Equal({Pub.Lang.GetString("Message_NoRight_ToAccess")}, Messages)
+        Finally
+            Para.LogonUser = Administrator
+            Para.ClearUserAccession()
+        End Try
+    End Sub
+
+End Class
