@@ -302,7 +302,7 @@ Public Class frm_PersonGroup
             .txt_EmployeeID.Text = En.EmployeeID
             If Not String.IsNullOrEmpty(En.CardNo) Then .txt_CardNo.Text = Format.CardNo.FormatCardNo(En.CardNo)
             .txt_Name.Text = En.Name
-            .cbo_Department.Text = En.Department
+            .cbo_Department.SelectedIndex = .cbo_Department.FindStringExact(En.Department)
             .cbo_UserType.SelectedIndex = En.UserType
             .cbo_BypassTimeZoneLevel.SelectedIndex = En.BypassTimeZoneLevel
             .chk_UserEnabled.Checked = En.UserEnabled

@@ -118,6 +118,7 @@ Partial Public Class frm_Person_Add
 
                 ' The texts above take effect only after this refresh, so set all of them first.
                 .RefreshText()
+                .CreateControl()
             End With
             Tab_Finger.Controls.Add(FingerCtr)
         End If

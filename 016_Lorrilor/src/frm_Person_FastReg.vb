@@ -346,7 +346,7 @@ Public Class frm_Person_FastReg
     ''' This runs after every change to the bound table, so Save is enabled only while rows exist
     ''' and the total stays current.
     ''' </summary>
-    Private Sub DataGridView1_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles DataGridView1.DataBindingComplete
+    Private Sub DataGridView1_DataBindingComplete(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView1.DataBindingComplete, DataGridView1.CurrentCellChanged
         If DataGridView1.Rows.Count = 0 Then
             btnSave.Enabled = False
         Else

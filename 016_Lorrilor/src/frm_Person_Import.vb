@@ -231,7 +231,7 @@ Public Class frm_Person_Import
         Dim tmpEn As New DBData.PersonEntity
         tmpEn.Group01 = 1
         For Each kvp As KeyValuePair(Of String, String) In _colList
-            Dim strValue As String = CStr(row.Cells(kvp.Value).Value)
+            Dim strValue As String = row.Cells(kvp.Value).Value.ToString
             Select Case kvp.Key
                 Case "UserID"
                     tmpEn.UserID = CLng(strValue)

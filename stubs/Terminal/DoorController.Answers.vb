@@ -9,7 +9,8 @@ Partial Public Class DoorController
 
 #Region "What the controller keeps"
     Private Const UserCapacity As Integer = 10000
-    Private Const Firmware As String = "1.00"
+    ''' <summary>The firmware it reports: 3.00, the first that keeps a ring bell schedule.</summary>
+    Private Const Firmware As String = "3.00"
     ''' <summary>Locks everything below and the logs.</summary>
     Private ReadOnly Store As New Object
     Private ClockOffset As TimeSpan = TimeSpan.Zero
@@ -28,7 +29,11 @@ Partial Public Class DoorController
     Private ReadOnly WebLogons As New Dictionary(Of Integer, Byte())
     Private ReadOnly MultiBadges As New SortedDictionary(Of Integer, Byte())
     Private ReadOnly AlarmLevels As New SortedDictionary(Of Integer, Byte())
-    Private ReadOnly AlarmGroups As New SortedDictionary(Of Integer, Byte())
+    ''' <summary>Each alarm output (relays 1-3, IP camera, e-mail) as SetAlarmLevelV2 sent it; out of the box
+    ''' every output is there, latching 0 s, on no event.</summary>
+    Private ReadOnly AlarmGroups As New SortedDictionary(Of Integer, Byte()) From {
+        {1, New Byte() {1, 0, 0, 0, 0, 0, 0}}, {2, New Byte() {2, 0, 0, 0, 0, 0, 0}}, {3, New Byte() {3, 0, 0, 0, 0, 0, 0}},
+        {4, New Byte() {4, 0, 0, 0, 0, 0, 0}}, {5, New Byte() {5, 0, 0, 0, 0, 0, 0}}}
     Private ReadOnly FunctionKeys As New Dictionary(Of Integer, Byte())
     Private ReadOnly FunctionKeyTriggers As New Dictionary(Of Integer, Byte())
     Private ReadOnly Parameters As New Dictionary(Of Integer, Byte())

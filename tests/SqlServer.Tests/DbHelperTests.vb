@@ -41,6 +41,8 @@ Public Class DbHelperTests
             Assert.Contains("Department.DepChild", first)
             Assert.Equal(1, Scalar(cmd, "select RoleID from Users where UserName='system'"))
             Assert.Equal("Administrator", Scalar(cmd, "select RoleName from Roles where RoleID=1"))
+            ' the fixed groups a new person's first slots take (frm_Person_Add.ClearAll selects the second)
+            Assert.Equal(2, Scalar(cmd, "select count(*) from [Group] where GroupID in (0,1)"))
 
             ' a second run finds the version and changes nothing
             Assert.True(Upgrade(cmd))

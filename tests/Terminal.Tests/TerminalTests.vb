@@ -151,6 +151,16 @@ Public Class TerminalTests
         Assert.Empty(Ask(Oldest).EntityList)
     End Sub
 
+    <Fact>
+    Public Sub AlarmOutputsAreReadWithTheOneSet()
+        Dim Relay2 As New TaldaLia.Request.SetAlarmLevelRequestV2.AlarmGroup(TaldaLia.Request.SetAlarmLevelRequestV2.AlarmType.Relay2) With {.LatchedTime = 7}
+        Assert.True(Ask(New TaldaLia.Request.SetAlarmLevelRequestV2(TerminalFixture.TerminalID, Relay2)).IsCompleted)
+        Dim En As TaldaLia.Entity.GetAllAlarmLevelEntityV2 = Ask(New TaldaLia.Request.CommonRequest(TerminalFixture.TerminalID, TaldaLia.Define.CommandType.GetAllAlarmLevelV2)).CallbackEntity
+        Assert.NotNull(En.Relay1)
+        Assert.NotNull(En.EmailAlert)
+        Assert.Equal(7, CInt(En.Relay2.LatchedTime))
+    End Sub
+
     ''' <summary>
     ''' Sends a request as the program does and waits for the event its reply raises.
     ''' </summary>
