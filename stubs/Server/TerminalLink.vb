@@ -68,6 +68,35 @@ Friend Class TerminalLink
         End SyncLock
         Console.WriteLine("Server: terminal {0} connected", En.TerminalID)
         ClientLink.Push(Defpub.Tools.GetBytes(Defpub.Define.CommandType.TerminalConnected, ToTerminal(En)))
+        Threading.ThreadPool.QueueUserWorkItem(Sub(o) RecordDoors(En.TerminalID))
+    End Sub
+
+    ''' <summary>
+    ''' Writes a Door row (the next free DoorID, named terminal-door) for each door the terminal reports
+    ''' present (not off line) that has none yet: the client's door list has no Add of its own.
+    ''' </summary>
+    Private Shared Sub RecordDoors(ByVal TerminalID As Integer)
+        Dim DoorNos As New List(Of Integer)
+        SyncLock Service.ServiceModel.doorCollection
+            If Service.ServiceModel.doorCollection.ContainsKey(TerminalID) Then DoorNos.AddRange(Service.ServiceModel.doorCollection(TerminalID).Where(Function(D) D.Alive <> Entity.DoorStatusEntity.AliveStatus.OffLine).Select(Function(D) D.DoorNo))
+        End SyncLock
+        Try
+            Using Cn As New SqlClient.SqlConnection(ClientLink.ConnectionString)
+                Cn.Open()
+                For Each No As Integer In DoorNos
+                    Using Cmd As SqlClient.SqlCommand = Cn.CreateCommand
+                        Cmd.CommandText = "IF NOT EXISTS (SELECT * FROM Door WHERE TerminalID=@TerminalID AND DoorIndex=@DoorIndex) " &
+                            "INSERT INTO Door (DoorID,Name,TerminalID,DoorIndex,Note) SELECT ISNULL(MAX(DoorID),0)+1,@Name,@TerminalID,@DoorIndex,N'' FROM Door"
+                        Cmd.Parameters.AddWithValue("@TerminalID", TerminalID)
+                        Cmd.Parameters.AddWithValue("@DoorIndex", No)
+                        Cmd.Parameters.AddWithValue("@Name", TerminalID & "-" & No)
+                        Cmd.ExecuteNonQuery()
+                    End Using
+                Next
+            End Using
+        Catch ex As Exception
+            Console.WriteLine("Server: doors of terminal {0} not recorded: {1}", TerminalID, ex.Message)
+        End Try
     End Sub
 
     Private Shared Sub HandleDisconnected(ByVal En As Entity.TerminalEntity)
