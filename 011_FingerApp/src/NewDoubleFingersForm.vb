@@ -61,6 +61,8 @@ Public Class NewDoubleFingersForm
     Private Sub NewDoubleFingersForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '指と指紋認証デバイスのインタラクションのためのユーザーコントロールベースクラス
         For i As Integer = 0 To Ctr.Length - 1
+            ' Mono raises Load again when the form is moved to a new parent: the controls made first are kept.
+            If IsNothing(Ctr(i)) Then
             Select Case Settings.FingerprintReader
                 Case Settings.FRType.Suprema
                     Ctr(i) = New SingleFingerControl(i + 1, False)
@@ -71,6 +73,7 @@ Public Class NewDoubleFingersForm
                 Case Settings.FRType.AD
                     Ctr(i) = New SingleADST2200Control(i + 1, False)
             End Select
+            End If
 
             With Ctr(i)
                 'GetFingerString アドレス

@@ -73,7 +73,8 @@ Class SingleFingerControl
             _ImageBytes = value
             If Not IsNothing(value) Then
                 Dim ms As New IO.MemoryStream(value)
-                FPImage = Image.FromStream(ms)
+                ' Copied into a new Bitmap: under Mono a decoded JPEG is drawn as nothing.
+                FPImage = New Bitmap(Image.FromStream(ms))
                 pic_Finger.Image = FPImage
             End If
         End Set

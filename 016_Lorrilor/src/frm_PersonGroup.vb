@@ -214,6 +214,7 @@ Public Class frm_PersonGroup
                 Filter &= " AND WorkStatus=1"
             End If
             MultiPageDatagridviewControl1.LoadFirstPage(Filter, "")
+            MyFunc.SetStatusBarOfMainForm(CStr(DataGridView1.RowCount), frmMain.StatusItemType.ItemCount)
         Catch ex As Exception
             Module1.MyBox.Show(ex.Message, Me.Text + "(LoadData)", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -442,6 +443,15 @@ Public Class frm_PersonGroup
     ''' An empty handler stops the grid from showing its default error dialog for bad cell values.
     ''' </summary>
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
+    End Sub
+
+    ''' <summary>
+    ''' CardNo is stored as decimal text and shown in the card number format of the options.
+    ''' </summary>
+    Private Sub DataGridView1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
+        If DataGridView1.Columns(e.ColumnIndex).Name = "CardNo" AndAlso Not IsNothing(e.Value) AndAlso Not IsDBNull(e.Value) Then
+            e.Value = Pub.Format.CardNo.FormatCardNo(CStr(e.Value)) : e.FormattingApplied = True
+        End If
     End Sub
 
     Private Sub MultiPageDatagridviewControl1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles MultiPageDatagridviewControl1.CellDoubleClick
