@@ -920,13 +920,14 @@ Friend Class Session
         Return If(Path.IsPathRooted(p), p, Path.Combine(_folder, p.Replace("\"c, "/"c)))
     End Function
 
-    ''' <summary>BACKUP DATABASE [x] TO DISK = 'file' / RESTORE DATABASE [x] FROM DISK = 'file'.</summary>
+    ''' <summary>BACKUP DATABASE [x] TO DISK = 'file' / RESTORE DATABASE [x] FROM DISK = 'file' (or a parameter).</summary>
     Private Sub BackupOrRestore(ByVal t As List(Of Tok))
         If Not Peek2(t, 1).IsWord("DATABASE") Then Throw New SqlError(50000, "The stand-in only backs up and restores whole databases.")
         Dim catalog As String = Peek2(t, 2).Text
         Dim k As Integer = t.FindIndex(Function(x) x.IsWord("DISK"))
-        If k < 0 OrElse Peek2(t, k + 2).Kind <> "S"c Then Throw New SqlError(102, "Incorrect syntax: DISK = 'file' expected.")
-        Dim file As String = ServerPath(t(k + 2).Text)
+        If k < 0 OrElse (Peek2(t, k + 2).Kind <> "S"c AndAlso Peek2(t, k + 2).Kind <> "V"c) Then Throw New SqlError(102, "Incorrect syntax: DISK = 'file' expected.")
+        Dim disk As String = If(t(k + 2).Kind = "V"c, CStr(_params(t(k + 2).Text).Value), t(k + 2).Text)
+        Dim file As String = ServerPath(disk)
         Dim dbFile As String = FileOf(catalog)
         If t(0).IsWord("BACKUP") Then
             Directory.CreateDirectory(Path.GetDirectoryName(file))
@@ -940,7 +941,7 @@ Friend Class Session
                 End Using
             End Using
         Else
-            If Not IO.File.Exists(file) Then Throw New SqlError(3201, "Cannot open backup device '" & t(k + 2).Text & "'.")
+            If Not IO.File.Exists(file) Then Throw New SqlError(3201, "Cannot open backup device '" & disk & "'.")
             Dim current As Boolean = catalog.Equals(_catalog, StringComparison.OrdinalIgnoreCase)
             If current Then _db.Close()
             Try

@@ -96,11 +96,6 @@ Partial Public Class MSSQLDBStore
     End Function
 
 #Region "Whole database"
-    ' The backup file of the database, in the server's own backup folder.
-    Private Shared Function BackupFileName(ByVal DatabaseName As String) As String
-        Return "'" & (DatabaseName & ".bak").Replace("'", "''") & "'"
-    End Function
-
     Private Shared Function QuotedName(ByVal Name As String) As String
         Return "[" & Name.Replace("]", "]]") & "]"
     End Function
@@ -110,7 +105,7 @@ Partial Public Class MSSQLDBStore
     ''' </summary>
     Public Sub BackupDatabase()
         Dim db As String = New SqlClient.SqlConnectionStringBuilder(Pub.DBFactory.ConnectionString).InitialCatalog
-        ExecuteNonQuery("BACKUP DATABASE " & QuotedName(db) & " TO DISK = " & BackupFileName(db) & " WITH INIT")
+        ExecuteNonQuery("BACKUP DATABASE " & QuotedName(db) & " TO DISK = @File WITH INIT", P("@File", db & ".bak"))
     End Sub
 
     ''' <summary>
@@ -124,7 +119,8 @@ Partial Public Class MSSQLDBStore
         SqlClient.SqlConnection.ClearAllPools()
         Using cn As New SqlClient.SqlConnection(csb.ConnectionString)
             cn.Open()
-            Using cmd As New SqlClient.SqlCommand("RESTORE DATABASE " & QuotedName(db) & " FROM DISK = " & BackupFileName(db) & " WITH REPLACE", cn)
+            Using cmd As New SqlClient.SqlCommand("RESTORE DATABASE " & QuotedName(db) & " FROM DISK = @File WITH REPLACE", cn)
+                cmd.Parameters.AddWithValue("@File", db & ".bak")
                 cmd.ExecuteNonQuery()
             End Using
         End Using
