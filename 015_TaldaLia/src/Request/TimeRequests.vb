@@ -71,6 +71,39 @@ Namespace Request
     End Class
 
     ''' <summary>
+    ''' Adds groups: 9 the count, then each group's 10 bytes (the block GetOneGroup answers with:
+    ''' group ID, the time zone of doors 1-8, one reserved byte) from 10.
+    ''' </summary>
+    Public Class AddGroupRequest
+        Inherits IRequest
+
+        Private _List As List(Of Byte())
+
+        Public Sub New(ByVal TerminalID As Integer, ByVal GroupDataList As List(Of Byte()))
+            Me.TerminalID = TerminalID
+            _List = GroupDataList
+        End Sub
+
+        Public Overrides ReadOnly Property ByteData() As Byte()
+            Get
+                Dim B() As Byte = NewFrame(1 + _List.Count * 10)
+                B(9) = CByte(_List.Count)
+                For i As Integer = 0 To _List.Count - 1
+                    Array.Copy(_List(i), 0, B, 10 + i * 10, 10)
+                Next
+                SetChecksum(B)
+                Return B
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property CommandType() As Define.CommandType
+            Get
+                Return Define.CommandType.AddGroup
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
     ''' Adds holidays, each in the record GetAllHoliday answers with: 9 the count, then 3 bytes a
     ''' holiday from 10: index, month, day.
     ''' </summary>
