@@ -71,6 +71,7 @@ namespace Splash
 			this.ReadTimeout = readTimeout;
 
 			if (mListenThread == null) {
+				this.Start();  // a port in use throws here, to the caller, not on the listen thread
 				mListenThread = new System.Threading.Thread(new ThreadStart(ListenThreadAction));
 				mListenThread.Start();
 			}

@@ -456,6 +456,7 @@ Class HanvonCenter
 
                     ElseIf ReceiveString.StartsWith("PostEmployee") Then
                         CurrentServer.Write(Me.strCommonReturnSuccess, Me.DeviceCodePage)
+                        TerminalSerialNo = Splash.FaceId_Item.GetKeyValue(ReceiveString, "sn")
                     ElseIf ReceiveString.StartsWith("Employee") Then
                         CurrentServer.Write(Me.strCommonReturnSuccess, Me.DeviceCodePage)
                         If Not TerminalCenter.SerialNoList.Contains(TerminalSerialNo) Then Continue Do
