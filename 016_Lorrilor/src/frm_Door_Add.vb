@@ -132,7 +132,6 @@ Public Class frm_Door_Add
 
                 RaiseEvent OnRefreshEvent()
 
-                Me.Dispose()
                 Me.Close()
             End If
 

@@ -27,6 +27,8 @@ Public Class DataStoreLogsTests
         Store.AddTerminal(New TaldaLia.Entity.TerminalEntity With {.TerminalID = 5, .Name = "Gate"})
         Dim d As New DateTime(2024, 3, 1, 8, 0, 0)
         SaveLogs(Log("E1", 1, 1, d), Log("E1", 1, 1, d.AddMinutes(1)), Log("E1", 1, 2, d.AddMinutes(2)), Log("", 9, 1, d.AddMinutes(3), 5), Log("E1", 1, 1, d.AddMinutes(4)))
+        ' a later download brings logs already stored again: they are not stored twice
+        SaveLogs(Log("E1", 1, 1, d), Log("E1", 1, 1, d.AddMinutes(4)))
 
         Dim total As Integer
         Dim page1 As DataTable = Store.LoadDoorlogPage(1, 2, " AND DoorLog.TerminalID=5 And DoorLog.DoorNo=1", total, "")
@@ -60,7 +62,7 @@ Public Class DataStoreLogsTests
         Dim d As New DateTime(2024, 3, 1, 8, 0, 0)
         SaveLogs(Log("E1", 1, 1, d.AddHours(9)), Log("E1", 1, 2, d), Log("E1", 1, 1, d.AddHours(4)),
                  Log("E2", 2, 1, d.AddMinutes(30)),
-                 Log("E1", 1, 1, d.AddDays(1)))
+                 Log("E1", 1, 1, d.AddDays(1)), Log("", 9, 1, d.AddHours(1), 5), Log("", 8, 1, d.AddHours(2)))
 
         Dim u As DataTable = Store.LoadUser_LogFirstAndLast("")
         ' E1 on day 1: the 08:00 and 17:00 records, not the one between; E2 and E1's day 2 once each
@@ -69,6 +71,8 @@ Public Class DataStoreLogsTests
         Assert.Equal(1, u.Select("EmployeeID='E2'").Length)
         Assert.Equal(1, u.Select("EmployeeID='E1' AND NewDate='2024-03-02'").Length)
         Assert.Equal("Name E1", u.Select("EmployeeID='E1'")(0)("Name"))
+        ' logs of no person (unknown card, door alarm) are not in the per-person report
+        Assert.Empty(u.Select("EmployeeID=''"))
 
         Dim dr As DataTable = Store.LoadDoor_LogFirstAndLast(" AND DoorLog.[DateTime] < '2024-03-02'")
         ' door 1 on day 1: 08:30 (E2) first and 17:00 (E1) last; door 2 its one record

@@ -23,14 +23,15 @@ Partial Public Class MSSQLDBStore
         Return lst
     End Function
 
-    ' A download brings thousands of logs: they are written over one connection.
+    ' A download brings thousands of logs: they are written over one connection. A log DoorLog
+    ' already holds (same terminal, door, log index and time) is not stored again.
     Private Sub InsertDoorLogs(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Dim logs As List(Of DoorLogEntity) = EntitiesOf(Ea).OfType(Of DoorLogEntity)().ToList()
         If logs.Count = 0 Then Return
         Using cn As Common.DbConnection = OpenConnection()
             For Each En As DoorLogEntity In logs
                 Dim tid As Integer = If(En.TerminalID <> 0, En.TerminalID, Ea.TerminalID)
-                Using cmd As Common.DbCommand = NewCommand(cn, "INSERT INTO DoorLog (TerminalID,DoorNo,[DateTime],LogIndex,UserID,EmployeeID,CardNo,EventID,EventAlarmCode,InOutIndication,VerificationSource,FKeyID,LogArrivalDateTime,IsExported) VALUES (@TerminalID,@DoorNo,@DateTime,@LogIndex,@UserID,@EmployeeID,@CardNo,@EventID,@EventID,@InOutIndication,@VerificationSource,@FKeyID,@LogArrivalDateTime,0)",
+                Using cmd As Common.DbCommand = NewCommand(cn, "IF NOT EXISTS (SELECT 1 FROM DoorLog WHERE TerminalID=@TerminalID AND DoorNo=@DoorNo AND LogIndex=@LogIndex AND [DateTime]=@DateTime) INSERT INTO DoorLog (TerminalID,DoorNo,[DateTime],LogIndex,UserID,EmployeeID,CardNo,EventID,EventAlarmCode,InOutIndication,VerificationSource,FKeyID,LogArrivalDateTime,IsExported) VALUES (@TerminalID,@DoorNo,@DateTime,@LogIndex,@UserID,@EmployeeID,@CardNo,@EventID,@EventID,@InOutIndication,@VerificationSource,@FKeyID,@LogArrivalDateTime,0)",
                     {P("@TerminalID", tid), P("@DoorNo", CInt(En.DoorNo)), P("@DateTime", En.EntryDate), P("@LogIndex", En.LogIndex), P("@UserID", CLng(En.UserID)),
                     P("@EmployeeID", If(En.EmployeeID, String.Empty)), P("@CardNo", If(En.CardNo, String.Empty)), P("@EventID", En.EventAlarmCodeInt32),
                     P("@InOutIndication", En.InOutIndicationInt32), P("@VerificationSource", En.VerificationSourceInt32), P("@FKeyID", En.FunctionKeyInt32), P("@LogArrivalDateTime", Now)})
@@ -138,7 +139,7 @@ Partial Public Class MSSQLDBStore
     End Function
 
     Public Function LoadUser_LogFirstAndLast(ByVal FindStr As String, Optional ByVal DisplayImage As Boolean = False) As DataTable Implements iDBStore.LoadUser_LogFirstAndLast
-        Dim dt As DataTable = GetDataTable(FirstAndLastSelect(DisplayImage) & FindStr)
+        Dim dt As DataTable = GetDataTable(FirstAndLastSelect(DisplayImage) & " AND DoorLog.EmployeeID<>''" & FindStr)
         Return FirstAndLast(dt, Function(r) r("NewDate") & vbTab & r("EmployeeID").ToString())
     End Function
 
