@@ -4,6 +4,12 @@
 ' keep-alive with its door states every KeepAliveSeconds. It keeps what the server sends it and answers
 ' every command in the reply layouts TaldaLia's GetEntity reads (DoorController.Answers.vb). A line on
 ' its input (see Usage) becomes a stored log and, while connected, a realtime transaction.
+' A card is judged as a controller does from what it was sent (Judge): registered, enabled, not
+' expired; then the user's groups (AddGroup: each door's time zone) or, with groups canceled, the
+' door bitmask and per-door time zones the user's record carries; then that time zone's row for
+' today (AddTimeZone; the holiday row on a day AddHoliday sent) and the time sets in it (AddTimeSet),
+' by the controller's clock. Inside one it grants, else answers "Not Allowed Door" or "Time Zone
+' Violation" (Define's event codes).
 ' Several can run at once, each with its own terminal ID, model ID and MAC address.
 Imports System.Net.Sockets
 Imports System.Threading
@@ -266,7 +272,7 @@ Partial Public Class DoorController
                     Dim UserID As UInteger = 0
                     Dim Code As Byte
                     SyncLock Store
-                        Code = Judge(Card, UserID)
+                        Code = Judge(Card, Door, UserID)
                     End SyncLock
                     Return Describe(AddLog(Door, Code, InOut, 1, UserID, Card))
                 Case "held"
@@ -306,9 +312,10 @@ Partial Public Class DoorController
     End Sub
 
     ''' <summary>
-    ''' The event of a card at a door: 0 access, 7 unregistered, 8 deactivated, 9 expired.
+    ''' The event of a card at a door: 0 access, 7 unregistered, 8 deactivated, 9 expired, &amp;HB a
+    ''' door the user may not open, &amp;H16 outside the user's time zone for the door.
     ''' </summary>
-    Private Function Judge(ByVal Card As ULong, ByRef UserID As UInteger) As Byte
+    Private Function Judge(ByVal Card As ULong, ByVal Door As Integer, ByRef UserID As UInteger) As Byte
         If Card = 0 OrElse Not FindCard(Card, UserID) Then Return 7
         Dim U() As Byte = Users(UserID)
         Dim At As Integer = UserFieldsAt(U)
@@ -321,7 +328,46 @@ Partial Public Class DoorController
                 Return 9
             End Try
         End If
-        Return 0
+        ' The time zones under which the user may open the door.
+        Dim Zones As New List(Of Integer)
+        If Num(U, At + 26, 8) <> 0 Then
+            ' Groups canceled (only then does a request carry the per-door time zones): the first
+            ' group byte is the door bitmask (bit 0 door 1), the eight bytes after the password each
+            ' door's time zone.
+            If (U(At + 13) And (1 << (Door - 1))) = 0 Then Return &HB
+            Zones.Add(U(At + 25 + Door))
+        Else
+            ' Up to four groups (0 none); a group's block holds the time zone of doors 1-8 (0 none).
+            ' Group 1, until one is sent, opens every door in time zone 1, as FuncInst.SetDoorAccession
+            ' reads it.
+            For Each G As Byte In Slice(U, At + 13, 4)
+                Dim Block() As Byte = Nothing
+                If Groups.TryGetValue(G, Block) Then
+                    If Block(Door) <> 0 Then Zones.Add(Block(Door))
+                ElseIf G = 1 Then
+                    Zones.Add(1)
+                End If
+            Next
+            If Zones.Count = 0 Then Return &HB
+        End If
+        Return If(Zones.Any(AddressOf InTimeZone), CByte(0), CByte(&H16))
+    End Function
+
+    ''' <summary>
+    ''' Whether the clock is inside a time set of the time zone's row for today (Monday to Sunday,
+    ''' the holiday row on a stored holiday); time zone 0 and time set 0 are none.
+    ''' </summary>
+    Private Function InTimeZone(ByVal ID As Integer) As Boolean
+        Dim Z() As Byte = Nothing
+        If ID = 0 OrElse Not TimeZones.TryGetValue(ID, Z) Then Return False
+        Dim T As Date = Clock()
+        Dim Row As Integer = If(Holidays.Values.Any(Function(H) H(1) = T.Month AndAlso H(2) = T.Day), 7, (CInt(T.DayOfWeek) + 6) Mod 7)
+        Dim Minute As Integer = T.Hour * 60 + T.Minute
+        For Each S As Byte In Slice(Z, 1 + Row * 16, 16)
+            Dim R() As Byte = Nothing
+            If S <> 0 AndAlso TimeSets.TryGetValue(S, R) AndAlso R(1) * 60 + R(2) <= Minute AndAlso Minute <= R(3) * 60 + R(4) Then Return True
+        Next
+        Return False
     End Function
 
     Private Shared Function UserDate(ByVal U() As Byte, ByVal At As Integer) As Date

@@ -116,26 +116,42 @@ Public Class TerminalTests
 
     <Fact>
     Public Sub SwipeArrivesAsRealtimeDoorLog()
-        Dim Got As TaldaLia.Entity.DoorLogEntity = Nothing
-        Dim Done As New ManualResetEventSlim
-        Dim Handler As New Events.OnRealtimeTransactionEventEventHandler(
-            Sub(Ea As ExecuteArgz)
-                If Ea.EntityList Is Nothing Then Exit Sub
-                For Each L As TaldaLia.Entity.DoorLogEntity In Ea.EntityList.OfType(Of TaldaLia.Entity.DoorLogEntity)()
-                    If L.TerminalID = TerminalFixture.TerminalID AndAlso L.CardNo = "99887766" Then
-                        Got = L
-                        Done.Set()
-                    End If
-                Next
-            End Sub)
-        AddHandler Events.OnRealtimeTransactionEvent, Handler
+        Assert.Equal(TaldaLia.Define.DoorNo.Door02, Swipe(2, "99887766").DoorNo)
+    End Sub
+
+    <Fact>
+    Public Sub SwipesAreJudgedByGroupTimeZoneAndTimeSet()
+        Dim T As Integer = TerminalFixture.TerminalID
+        ' Time set 11 is all day, 12 an hour two hours from now; time zones 21 and 22 hold them on
+        ' every row; group 31 opens door 1 in time zone 22, group 32 in 21.
+        Dim Later As Integer = (Now.Hour + 2) Mod 24
+        Assert.True(Ask(New TaldaLia.Request.AddTimeSetRequest(T, New List(Of TaldaLia.Entity.TimeSetEntity) From {
+            New TaldaLia.Entity.TimeSetEntity With {.Index = 11, .EndHour = 23, .EndMinute = 59},
+            New TaldaLia.Entity.TimeSetEntity With {.Index = 12, .StartHour = Later, .EndHour = Later, .EndMinute = 59}})).IsCompleted)
+        Assert.True(Ask(New TaldaLia.Request.AddTimeZoneRequest(T, New List(Of Byte()) From {Zone(21, 11), Zone(22, 12)})).IsCompleted)
+        Assert.True(Ask(New TaldaLia.Request.AddGroupRequest(T, New List(Of Byte()) From {
+            New Byte() {31, 22, 0, 0, 0, 0, 0, 0, 0, 0}, New Byte() {32, 21, 0, 0, 0, 0, 0, 0, 0, 0}})).IsCompleted)
+        Assert.True(Ask(New TaldaLia.Request.RegisterModifyUserDataRequest(T) With {.UserID = 41, .CardNo = "4101", .EnabledStatus = True, .Group01 = 31}).IsCompleted)
+        Assert.True(Ask(New TaldaLia.Request.RegisterModifyUserDataRequest(T) With {.UserID = 42, .CardNo = "4201", .EnabledStatus = True, .Group01 = 32}).IsCompleted)
+        Assert.Equal(&H16, Swipe(1, "4101").EventAlarmCodeInt32)
+        Assert.Equal(0, Swipe(1, "4201").EventAlarmCodeInt32)
+    End Sub
+
+    <Fact>
+    Public Sub WithGroupsCanceledTheDoorBitmaskDecides()
+        Dim T As Integer = TerminalFixture.TerminalID
+        Assert.True(Ask(New TaldaLia.Request.AddTimeSetRequest(T, New List(Of TaldaLia.Entity.TimeSetEntity) From {
+            New TaldaLia.Entity.TimeSetEntity With {.Index = 13, .EndHour = 23, .EndMinute = 59}})).IsCompleted)
+        Assert.True(Ask(New TaldaLia.Request.AddTimeZoneRequest(T, New List(Of Byte()) From {Zone(23, 13)})).IsCompleted)
+        ' As the server's setting turns it on for the client; FuncInst.SetDoorAccession fills the doors.
+        TaldaLia.Settings.GroupCanceled = True
         Try
-            F.Controller.TypeLine("swipe 2 99887766")
-            Assert.True(Done.Wait(10000), "no realtime log reached the client")
-            Assert.Equal(TaldaLia.Define.DoorNo.Door02, Got.DoorNo)
+            Assert.True(Ask(New TaldaLia.Request.RegisterModifyUserDataRequest(T) With {.UserID = 43, .CardNo = "4301", .EnabledStatus = True, .Door2 = True, .TimeZone2 = 23}).IsCompleted)
         Finally
-            RemoveHandler Events.OnRealtimeTransactionEvent, Handler
+            TaldaLia.Settings.GroupCanceled = False
         End Try
+        Assert.Equal(&HB, Swipe(1, "4301").EventAlarmCodeInt32)
+        Assert.Equal(0, Swipe(2, "4301").EventAlarmCodeInt32)
     End Sub
 
     <Fact>
@@ -182,6 +198,45 @@ Public Class TerminalTests
         Finally
             RemoveHandler Events.OnEntityDataArrivalEvent, One
             RemoveHandler Events.OnEntityListArrivalEvent, List
+        End Try
+        Return Got
+    End Function
+
+    ''' <summary>
+    ''' A time zone's block as frm_TimeZone sends it: its ID, then the time set in the first slot of
+    ''' each row (Monday to Sunday, holiday).
+    ''' </summary>
+    Private Shared Function Zone(ByVal ID As Byte, ByVal TimeSet As Byte) As Byte()
+        Dim B(128) As Byte
+        B(0) = ID
+        For Row As Integer = 0 To 7
+            B(1 + Row * 16) = TimeSet
+        Next
+        Return B
+    End Function
+
+    ''' <summary>
+    ''' A card at a door of the controller, and the realtime log of it that reaches the client.
+    ''' </summary>
+    Private Function Swipe(ByVal Door As Integer, ByVal Card As String) As TaldaLia.Entity.DoorLogEntity
+        Dim Got As TaldaLia.Entity.DoorLogEntity = Nothing
+        Dim Done As New ManualResetEventSlim
+        Dim Handler As New Events.OnRealtimeTransactionEventEventHandler(
+            Sub(Ea As ExecuteArgz)
+                If Ea.EntityList Is Nothing Then Exit Sub
+                For Each L As TaldaLia.Entity.DoorLogEntity In Ea.EntityList.OfType(Of TaldaLia.Entity.DoorLogEntity)()
+                    If L.TerminalID = TerminalFixture.TerminalID AndAlso L.CardNo = Card Then
+                        Got = L
+                        Done.Set()
+                    End If
+                Next
+            End Sub)
+        AddHandler Events.OnRealtimeTransactionEvent, Handler
+        Try
+            F.Controller.TypeLine("swipe " & Door & " " & Card)
+            Assert.True(Done.Wait(10000), "no realtime log reached the client")
+        Finally
+            RemoveHandler Events.OnRealtimeTransactionEvent, Handler
         End Try
         Return Got
     End Function
