@@ -3,8 +3,9 @@ Imports TaldaLia.Service
 
 ''' <summary>
 ''' The access groups (System->Group): each group opens chosen doors in a chosen time zone, kept in
-''' Group and GroupAccession. In lift mode (Lift->GroupAccession) the same groups carry the floors
-''' they reach (frm_Elevator_GroupAccession), which are sent to the lift terminals.
+''' Group and GroupAccession, and sent to the terminals with Upload. In lift mode
+''' (Lift->GroupAccession) the same groups carry the floors they reach (frm_Elevator_GroupAccession),
+''' which Upload sends to the lift terminals.
 ''' </summary>
 Public Class frm_Group
     Implements Pub.IForm
@@ -33,7 +34,6 @@ Public Class frm_Group
         btn_ShowDetail.Visible = Not IsLift
         ToolStripSeparator3.Visible = Not IsLift
         btn_Floor.Visible = IsLift
-        btn_UpLoad.Visible = IsLift
         Formator.SetToolbar(ToolStrip1)
         Formator.FormatDatagridview(DataGridView1)
         Formator.FormatDatagridview(dgv_Detail)
@@ -259,6 +259,14 @@ Public Class frm_Group
             End If
             HideEditor()
             Me.LoadData()
+            ' With Option/EditUploadMode/IsTimesetTimezoneGroup on, the saved group is sent as Upload
+            ' sends it.
+            If frm_Option.GetEditUpload_TimesetTimezoneGroup() AndAlso btn_UpLoad.Enabled Then
+                For Each row As DataGridViewRow In DataGridView1.Rows
+                    row.Selected = (CInt(row.Cells("GroupID").Value) = En.GroupID)
+                Next
+                btn_UpLoad_Click(Nothing, Nothing)
+            End If
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -289,7 +297,7 @@ Public Class frm_Group
     End Sub
 #End Region
 
-#Region "Lift"
+#Region "Lift and upload"
     Private Sub btn_Floor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Floor.Click
         If Not Verify.IsRowsSelected(DataGridView1) Then Exit Sub
         Dim frm As New frm_Elevator_GroupAccession
@@ -298,20 +306,34 @@ Public Class frm_Group
     End Sub
 
     ''' <summary>
-    ''' Sends each selected group's floors to the chosen terminals, one request per terminal and
-    ''' group.
+    ''' Sends each selected group to the chosen terminals, one request per terminal and group: its
+    ''' floors in lift mode, else its door access. The fixed groups 0 and 1 are not sent in door
+    ''' mode (the terminal knows group 1 as every door at any time).
     ''' </summary>
     Private Sub btn_UpLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_UpLoad.Click
         If Not Verify.IsRowsSelected(DataGridView1) Then Exit Sub
+        Dim Rows As New List(Of DataGridViewRow)
+        For Each row As DataGridViewRow In DataGridView1.SelectedRows
+            If _IsLift OrElse CInt(row.Cells("GroupID").Value) > 1 Then Rows.Add(row)
+        Next
+        If Rows.Count = 0 Then
+            MyBox.Show(Lang.GetString("Message_SystemDefinedItem_NotUploadable"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Dim Choose As New frm_ChooseTerminal
         If Choose.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         Try
             Dim ArgList As New List(Of ExecuteArgz)
             Dim Names As New List(Of String)
             For Each terminal As KeyValuePair(Of Integer, String) In Choose.SelectedTerminalList
-                For Each row As DataGridViewRow In DataGridView1.SelectedRows
+                For Each row As DataGridViewRow In Rows
                     Dim GroupID As Integer = CInt(row.Cells("GroupID").Value)
-                    Dim request As New TaldaLia.Request.SetAccessibleFloorForSpecifiedGroupRequest(terminal.Key, DBStore.GetFloorAccession(GroupID), GroupID)
+                    Dim request As TaldaLia.IRequest
+                    If _IsLift Then
+                        request = New TaldaLia.Request.SetAccessibleFloorForSpecifiedGroupRequest(terminal.Key, DBStore.GetFloorAccession(GroupID), GroupID)
+                    Else
+                        request = New TaldaLia.Request.AddGroupRequest(terminal.Key, New List(Of Byte()) From {GetGroupData(GroupID, terminal.Key)})
+                    End If
                     ArgList.Add(New ExecuteArgz(terminal.Value, request))
                     Names.Add(CStr(If(IsDBNull(row.Cells("NameColumn").Value), "", row.Cells("NameColumn").Value)))
                 Next
@@ -322,6 +344,22 @@ Public Class frm_Group
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The group as AddGroupRequest sends it: the group ID, the time zone of each of the terminal's
+    ''' doors 1-8 (0 where the group does not open it), one reserved byte.
+    ''' </summary>
+    Private Shared Function GetGroupData(ByVal GroupID As Integer, ByVal TerminalID As Integer) As Byte()
+        Dim B(9) As Byte
+        B(0) = CByte(GroupID)
+        For Each row As DataRow In DBStore.LoadGroupAccession(GroupID, True).Rows
+            Dim DoorIndex As Integer = CInt(row.Item("DoorIndex"))
+            If CInt(row.Item("TerminalID")) = TerminalID AndAlso CBool(row.Item("Accessible")) AndAlso DoorIndex >= 1 AndAlso DoorIndex <= 8 Then
+                B(DoorIndex) = CByte(row.Item("TimeZoneID"))
+            End If
+        Next
+        Return B
+    End Function
 #End Region
 
 #Region "IForm"

@@ -30,6 +30,7 @@ Partial Class frm_PersonGroup
         Me.btn_BatchModify = New System.Windows.Forms.ToolStripButton()
         Me.btn_FastReg = New System.Windows.Forms.ToolStripButton()
         Me.btn_Import = New System.Windows.Forms.ToolStripButton()
+        Me.btn_UpLoad = New System.Windows.Forms.ToolStripButton()
         Me.btn_DownloadByID = New System.Windows.Forms.ToolStripButton()
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.btn_RecycleBin = New System.Windows.Forms.ToolStripButton()
@@ -50,7 +51,7 @@ Partial Class frm_PersonGroup
         '
         Me.ToolStrip1.AutoSize = False
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btn_Add, Me.btn_Modify, Me.btn_Delete, Me.ToolStripSeparator1, Me.btn_Refresh, Me.btn_Find, Me.ToolStripSeparator2, Me.btn_BatchModify, Me.btn_FastReg, Me.btn_Import, Me.btn_DownloadByID, Me.ToolStripSeparator3, Me.btn_RecycleBin})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btn_Add, Me.btn_Modify, Me.btn_Delete, Me.ToolStripSeparator1, Me.btn_Refresh, Me.btn_Find, Me.ToolStripSeparator2, Me.btn_BatchModify, Me.btn_FastReg, Me.btn_Import, Me.btn_UpLoad, Me.btn_DownloadByID, Me.ToolStripSeparator3, Me.btn_RecycleBin})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.ShowItemToolTips = False
@@ -139,6 +140,15 @@ Partial Class frm_PersonGroup
         Me.btn_Import.Size = New System.Drawing.Size(45, 37)
         Me.btn_Import.Text = "Import"
         Me.btn_Import.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'btn_UpLoad
+        '
+        Me.btn_UpLoad.Image = My.Resources.Resources.upload
+        Me.btn_UpLoad.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.btn_UpLoad.Name = "btn_UpLoad"
+        Me.btn_UpLoad.Size = New System.Drawing.Size(45, 37)
+        Me.btn_UpLoad.Text = "Upload"
+        Me.btn_UpLoad.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
         '
         'btn_DownloadByID
         '
@@ -271,6 +281,7 @@ Partial Class frm_PersonGroup
     Friend WithEvents btn_BatchModify As System.Windows.Forms.ToolStripButton
     Friend WithEvents btn_FastReg As System.Windows.Forms.ToolStripButton
     Friend WithEvents btn_Import As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btn_UpLoad As System.Windows.Forms.ToolStripButton
     Friend WithEvents btn_DownloadByID As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents btn_RecycleBin As System.Windows.Forms.ToolStripButton

@@ -5,7 +5,7 @@ Imports Pub
 ''' the person groups. A group chosen on the left narrows the list to its members and is the group
 ''' that new and downloaded persons join. The list opens the person screens: add and modify
 ''' (frm_Person_Add), batch modify, fast registration, import from Excel, download from a terminal
-''' by user ID, the recycle bin, and the group dialog (frm_PersonGroupAdd).
+''' by user ID, upload to terminals, the recycle bin, and the group dialog (frm_PersonGroupAdd).
 ''' </summary>
 Public Class frm_PersonGroup
     Implements IForm
@@ -267,6 +267,7 @@ Public Class frm_PersonGroup
     End Sub
 
     Private Sub btn_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Add.Click
+        frm_Person_Add.MifareDeviceType = Para.GetMifareDeviceType()
         Dim frm As New frm_Person_Add
         frm.IsAdd = True
         frm.PersonGroupID = CurrentGroupID
@@ -281,6 +282,7 @@ Public Class frm_PersonGroup
                 LoadData()
                 Return
             End If
+            frm_Person_Add.MifareDeviceType = Para.GetMifareDeviceType()
             Dim frm As New frm_Person_Add
             frm.IsAdd = False
             SetPersonIntoForm(frm, En)
@@ -431,6 +433,67 @@ Public Class frm_PersonGroup
         Next
     End Sub
 
+    Private Sub btn_UpLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_UpLoad.Click
+        If Not Verify.IsRowsSelected(DataGridView1) Then Return
+        Try
+            UploadPersons(SelectedEmployeeIDList(), CurrentGroupID)
+        Catch ex As Exception
+            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sends the stored persons of EmployeeIDList that are on work with a user ID to the terminals
+    ''' chosen (those of the person group PersonGroupID, all for 0): one
+    ''' RegisterModifyUserDataRequest a person and terminal, filled as AutoRegisterUserControl fills
+    ''' it, with the person's card, fingerprints, veins and face, and the doors and time zones of the
+    ''' person's groups on that terminal (FuncInst.SetDoorAccession, used when groups are canceled).
+    ''' </summary>
+    Friend Shared Sub UploadPersons(ByVal EmployeeIDList As List(Of String), ByVal PersonGroupID As Integer)
+        Dim Persons As New List(Of DBData.PersonEntity)
+        For Each EmployeeID As String In EmployeeIDList
+            Dim En As DBData.PersonEntity = DBStore.GetPerson_OnePersonEntity(EmployeeID)
+            If Not IsNothing(En) AndAlso En.WorkStatus = "1" AndAlso En.UserID > 0 Then Persons.Add(En)
+        Next
+        If Persons.Count = 0 Then Return
+
+        Dim frmChoose As New frm_ChooseTerminal(PersonGroupID)
+        If frmChoose.ShowDialog() <> DialogResult.OK Then Return
+        Dim Access As New FuncInst
+        Dim lstEA As New List(Of TaldaLia.Service.ExecuteArgz)
+        Dim lstName As New List(Of String)
+        For Each kvp As KeyValuePair(Of Integer, String) In frmChoose.SelectedTerminalList
+            For Each En As DBData.PersonEntity In Persons
+                Dim req As New TaldaLia.Request.RegisterModifyUserDataRequest(kvp.Key)
+                req.EmployeeID = En.EmployeeID
+                req.UserID = En.UserID
+                req.CardNo = En.CardNo
+                req.UserName = En.Name
+                req.UserType = En.UserType
+                req.BypassTimeZoneLevel = En.BypassTimeZoneLevel
+                req.EnabledStatus = En.UserEnabled
+                req.CheckExpire = En.CheckExpire
+                req.ExpiredFrom = En.ExpireFrom
+                req.ExpiredTo = En.ExpireTo
+                req.PersonalPassword = En.PersonalPassword
+                req.Group01 = En.Group01
+                req.Group02 = En.Group02
+                req.Group03 = En.Group03
+                req.Group04 = En.Group04
+                req.OverWrite = True
+                req.FPList = En.FPList
+                req.FingerCheckSum = En.FingerCheckSum
+                req.VeinList = En.VeinList
+                req.FaceData = En.FaceData
+                Access.SetDoorAccession(kvp.Key, req)
+                lstEA.Add(New TaldaLia.Service.ExecuteArgz(kvp.Value, req))
+                lstName.Add(En.Name)
+            Next
+        Next
+        Dim frm As Form = Executor.CreateForm(lstEA, lstName, "")
+        frm.ShowDialog()
+    End Sub
+
     Private Sub btn_RecycleBin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_RecycleBin.Click
         Dim frm As New frm_Person_RecycleBin
         frm.ShowDialog()
@@ -472,6 +535,7 @@ Public Class frm_PersonGroup
         Me.btn_BatchModify.Text = Lang.GetString("Form_Person_Button_BatchModify")
         Me.btn_FastReg.Text = Lang.GetString("Form_FastRegUser")
         Me.btn_Import.Text = Lang.GetString("Form_Button_Import")
+        Me.btn_UpLoad.Text = Lang.GetString("Form_Button_Upload")
         Me.btn_DownloadByID.Text = Lang.GetString("Form_Person_Button_DownloadSpecifiedUser")
         Me.btn_RecycleBin.Text = Lang.GetString("Form_RecycleBin_Title")
 
@@ -507,6 +571,7 @@ Public Class frm_PersonGroup
             Next
         End If
 
+        If Not Smc.OperateTerminal Then Me.btn_UpLoad.Enabled = False
         ' Downloading from a terminal needs the terminal right and writes into the database.
         If Not Smc.OperateTerminal OrElse Not Smc.WriteDatabase Then
             Me.btn_DownloadByID.Enabled = False

@@ -160,6 +160,9 @@ Partial Public Class frm_Person_Add
                     DBStore.AddPerson(entity)
 
                     RaiseEvent OnRefreshEvent()
+                    ' With Option/EditUploadMode/IsPerson on, a saved person is sent as the person
+                    ' screen's Upload sends it.
+                    If frm_Option.GetEditUpload_Person() Then frm_PersonGroup.UploadPersons(New List(Of String)({entity.EmployeeID}), PersonGroupID)
 
                     ' After an add the form is cleared for the next entry. It closes only when
                     ' CloseAfterSave is set.
@@ -281,6 +284,7 @@ Partial Public Class frm_Person_Add
                     End If
 
                     RaiseEvent OnRefreshEvent()
+                    If frm_Option.GetEditUpload_Person() Then frm_PersonGroup.UploadPersons(New List(Of String)({entity.EmployeeID}), PersonGroupID)
 
                     ' This runs only when the status changed to an index other than 0, that is, to
                     ' not working.

@@ -15,6 +15,7 @@ Public Class StandIns
     Private ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "lorrilortests_" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Server As Process
     Public ReadOnly ClientPort As Integer = FreePort()
+    Public ReadOnly TerminalPort As Integer = FreePort()
     Public ReadOnly ConnectionString As String
     Private ReadOnly Ui As Thread
     Private UiControl As Control
@@ -23,7 +24,7 @@ Public Class StandIns
     Public Sub New()
         ConnectionString = "Initial Catalog=Lorrilor;User ID=sa;Password=pw;Pooling=false;Data Source=127.0.0.1," & Sql.Start(0, Folder)
         Dim Dir As String = AppDomain.CurrentDomain.BaseDirectory
-        Dim Args As String = String.Format("""{0}"" {1} {2} ""{3}""", IO.Path.Combine(Dir, "Server.exe"), ClientPort, FreePort(), ConnectionString)
+        Dim Args As String = String.Format("""{0}"" {1} {2} ""{3}""", IO.Path.Combine(Dir, "Server.exe"), ClientPort, TerminalPort, ConnectionString)
         Server = Process.Start(New ProcessStartInfo("mono", Args) With {.UseShellExecute = False, .WorkingDirectory = Dir})
         ' The server runs dbhelper's Updator at start; the default account comes with the schema.
         Dim Until As Date = Now.AddSeconds(90)
