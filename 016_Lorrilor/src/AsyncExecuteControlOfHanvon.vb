@@ -128,7 +128,7 @@ Public Class AsyncExecuteControlOfHanvon
                 End If
             ElseIf exec.IsCompleted = regive Then
                 '返回事件
-                If exec.CommandType = CommandType.GetLogList Then
+                If exec.CommandType = CommandType.GetLogList OrElse exec.CommandType = CommandType.RetrievingAllEntryExitLog Then
                     ' HandleEntityList advances the queue itself, so leaving here keeps the queue
                     ' from advancing twice.
                     Me.HandleEntityList(exec)
@@ -136,7 +136,7 @@ Public Class AsyncExecuteControlOfHanvon
                 End If
                 With exec
                     Select Case exec.DeviceType
-                        Case TypeOfDevice.AccessControl
+                        Case TypeOfDevice.AccessControl, TypeOfDevice.Hanvon
                             If Not (IsNothing(.CallbackObject)) Then
                                 Me.DoSend(.CallbackObject.ToString)
                             Else
@@ -182,7 +182,7 @@ Public Class AsyncExecuteControlOfHanvon
             Me._EntityList = Ea.EntityList
 
             Select Case Ea.CommandType
-                Case CommandType.GetLogList, CommandType.GetLogList_Special, CommandType.GetLogListN, CommandType.GetLogListN_Special
+                Case CommandType.GetLogList, CommandType.GetLogList_Special, CommandType.GetLogListN, CommandType.GetLogListN_Special, CommandType.RetrievingAllEntryExitLog
                     ' The bar's maximum becomes the log count, so the save progress from
                     ' SetSaveProgress runs from 0 to that count.
                     Me.SetProgressMaxValue(Me._EntityList.Count.ToString, Nothing)

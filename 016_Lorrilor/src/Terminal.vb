@@ -40,12 +40,18 @@ Public Class Terminal
 
         RemoveHandler sckClient.Events.OnServerDisconnected, AddressOf HandleOnServerDisconnected
 
+        RemoveHandler ThirdCenter.OnTerminalConnected, AddressOf Add
+        RemoveHandler ThirdCenter.OnTerminalDisconnected, AddressOf SetOffLine
+
         AddHandler ServiceModel.OnConnectedEvent, AddressOf Add
         AddHandler ServiceModel.OnDisconnectedEvent, AddressOf SetOffLine
 
         AddHandler sckClient.Events.OnTerminalListArrival, AddressOf HandleTerminalList
 
         AddHandler sckClient.Events.OnServerDisconnected, AddressOf HandleOnServerDisconnected
+
+        AddHandler ThirdCenter.OnTerminalConnected, AddressOf Add
+        AddHandler ThirdCenter.OnTerminalDisconnected, AddressOf SetOffLine
     End Sub
 #End Region
 

@@ -104,6 +104,7 @@ Public Class ThirdCenter
       Dim Msg As String = String.Empty
       ' Reset first, so a path that neither succeeds nor throws is reported as incomplete.
       Ea.IsCompleted = False
+      Ea.DeviceType = TypeOfDevice.Hanvon
 
       Dim EP As ExecutePara = New ExecutePara
       Terminal.SetExecutePara(EP, Ea.TerminalID)
@@ -404,6 +405,10 @@ Public Class ThirdCenter
       Dim T As New TaldaLia.Entity.TerminalEntity
       With T
         .TerminalID = En.TerminalID
+        ' Terminal's table keeps this address, and a face terminal's channel is its address and
+        ' port, so the screens that send only to rows with a channel reach it.
+        .IPAddress = En.IPaddress
+        .ChannelID = En.IPaddress & ":" & En.Port
         .SerialNo = En.SerialNo
         .DeviceType = En.DeviceType
         .MacAddress = En.MacAddress
@@ -454,6 +459,9 @@ Public Class ThirdCenter
       End With
 
       Pub.EventCenter.RaiseRealtimeDoorlog(Ea)
+      ' A face terminal pushes to this program, not through the server, so the log is stored here,
+      ' after the raise above has filled in the person.
+      DBStore.SaveDoorLogRealtimeTransaction(Ea)
 
     Catch ex As Exception
       Pub.Func.WriteLog("ThirdCenter.OnRealtimeLog", ex.Message)
@@ -466,8 +474,9 @@ Public Class ThirdCenter
   Public Shared Sub Dispose()
 
     Try
-      ' Errors on shutdown are ignored.
+      ' Errors on shutdown are ignored. ini may start the listener again afterwards.
       ThirdAPI.DataCenter.ExitApplication()
+      IsIni = False
     Catch ex As Exception
     End Try
 

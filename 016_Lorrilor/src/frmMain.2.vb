@@ -60,6 +60,7 @@ Partial Public Class frmMain
         ' a closed form.
         RemoveHandler Pub.LorrilorStatusBar.OnRefreshStatusBarEvent, AddressOf Me.SetStatusbarInfo
 
+        ThirdCenter.Dispose()
         MyFunc.WriteLog("Exit", "Success")
     End Sub
 #End Region
@@ -133,6 +134,7 @@ Partial Public Class frmMain
             MenuStrip1.BackgroundImage = Nothing
 
             MailCenter.ini()
+            ThirdCenter.ini(Net.IPAddress.Any.ToString)
             ' The connect and disconnect events only report later changes, so the current state is
             ' read once here.
             If sckClient.Current.IsServerConnected() Then

@@ -77,8 +77,8 @@ Public Class frm_AsyncExecuteCommand
             Next
 
             For Each Item As KeyValuePair(Of Integer, List(Of ExecuteArgz)) In CmdPar
-                ' The first command's device type picks the panel type for the whole group.
-                Select Case Item.Value(0).DeviceType
+                ' The terminal's type in Terminal's table picks the panel type for its group.
+                Select Case Terminal.GetDeviceTypeByTerminalID(Item.Key)
                     Case TaldaLia.Define.TypeOfDevice.SFM1, TaldaLia.Define.TypeOfDevice.Undefined
                         Dim ad As New AsyncExecuteControl(Item.Value, Item.Key)
                         ad.PersonGroupID = Me.PersonGroupID

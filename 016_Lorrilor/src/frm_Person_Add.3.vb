@@ -340,6 +340,10 @@ Partial Public Class frm_Person_Add
             End If
         End Try
 
+        ' The face tab downloads from a face terminal, named "[TerminalID] Name".
+        For Each dr As DataRow In Terminal.TerminalTable.Rows
+            If dr("TerminalType") = TaldaLia.Define.TypeOfDevice.Hanvon Then cmbTerminalListFace.Items.Add("[" & dr("TerminalID") & "] " & dr("Name"))
+        Next
 
     End Sub
 

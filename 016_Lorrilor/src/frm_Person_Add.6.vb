@@ -211,7 +211,7 @@ Partial Public Class frm_Person_Add
                     ' Catch below reports that.
                     Dim intI = terminalItem.IndexOf("]")
                     terminalItem = terminalItem.Substring(1, intI - 1)
-                    .IPaddress = Terminal.GetIPByTerminalID(CInt(terminalItem))
+                    Terminal.SetExecutePara(Q, CInt(terminalItem))
                     .Para1 = userID.ToString
                 End With
                 ' On failure this returns Nothing and sets err to the text that is shown.
