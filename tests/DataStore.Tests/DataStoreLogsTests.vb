@@ -53,6 +53,9 @@ Public Class DataStoreLogsTests
         Assert.Equal(4, Store.LoadDoorLog("").Rows.Count)
         Assert.True(Store.DeleteAllDoorlog())
         Assert.Equal(0, Store.LoadDoorLog("").Rows.Count)
+        ' a face terminal's logs all carry log index 0: two persons in the same second are two logs
+        SaveLogs(Log("E1", 1, 1, d), Log("E2", 2, 1, d))
+        Assert.Equal(2, Store.LoadDoorLog("").Rows.Count)
     End Sub
 
     <Fact>

@@ -24,14 +24,15 @@ Partial Public Class MSSQLDBStore
     End Function
 
     ' A download brings thousands of logs: they are written over one connection. A log DoorLog
-    ' already holds (same terminal, door, log index and time) is not stored again.
+    ' already holds (same terminal, door, log index, time and user: a face terminal's logs all
+    ' carry log index 0) is not stored again.
     Private Sub InsertDoorLogs(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Dim logs As List(Of DoorLogEntity) = EntitiesOf(Ea).OfType(Of DoorLogEntity)().ToList()
         If logs.Count = 0 Then Return
         Using cn As Common.DbConnection = OpenConnection()
             For Each En As DoorLogEntity In logs
                 Dim tid As Integer = If(En.TerminalID <> 0, En.TerminalID, Ea.TerminalID)
-                Using cmd As Common.DbCommand = NewCommand(cn, "IF NOT EXISTS (SELECT 1 FROM DoorLog WHERE TerminalID=@TerminalID AND DoorNo=@DoorNo AND LogIndex=@LogIndex AND [DateTime]=@DateTime) INSERT INTO DoorLog (TerminalID,DoorNo,[DateTime],LogIndex,UserID,EmployeeID,CardNo,EventID,EventAlarmCode,InOutIndication,VerificationSource,FKeyID,LogArrivalDateTime,IsExported) VALUES (@TerminalID,@DoorNo,@DateTime,@LogIndex,@UserID,@EmployeeID,@CardNo,@EventID,@EventID,@InOutIndication,@VerificationSource,@FKeyID,@LogArrivalDateTime,0)",
+                Using cmd As Common.DbCommand = NewCommand(cn, "IF NOT EXISTS (SELECT 1 FROM DoorLog WHERE TerminalID=@TerminalID AND DoorNo=@DoorNo AND LogIndex=@LogIndex AND [DateTime]=@DateTime AND UserID=@UserID) INSERT INTO DoorLog (TerminalID,DoorNo,[DateTime],LogIndex,UserID,EmployeeID,CardNo,EventID,EventAlarmCode,InOutIndication,VerificationSource,FKeyID,LogArrivalDateTime,IsExported) VALUES (@TerminalID,@DoorNo,@DateTime,@LogIndex,@UserID,@EmployeeID,@CardNo,@EventID,@EventID,@InOutIndication,@VerificationSource,@FKeyID,@LogArrivalDateTime,0)",
                     {P("@TerminalID", tid), P("@DoorNo", CInt(En.DoorNo)), P("@DateTime", En.EntryDate), P("@LogIndex", En.LogIndex), P("@UserID", CLng(En.UserID)),
                     P("@EmployeeID", If(En.EmployeeID, String.Empty)), P("@CardNo", If(En.CardNo, String.Empty)), P("@EventID", En.EventAlarmCodeInt32),
                     P("@InOutIndication", En.InOutIndicationInt32), P("@VerificationSource", En.VerificationSourceInt32), P("@FKeyID", En.FunctionKeyInt32), P("@LogArrivalDateTime", Now)})
