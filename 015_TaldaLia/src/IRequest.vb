@@ -115,6 +115,19 @@ Namespace Request
             SetCommand(B, CommandType)
             Return B
         End Function
+
+        ''' <summary>
+        ''' A closed frame of fixed-size blocks: the count at 9, then each block from 10.
+        ''' </summary>
+        Protected Function BlocksFrame(ByVal Blocks As List(Of Byte()), ByVal Size As Integer) As Byte()
+            Dim B() As Byte = NewFrame(1 + Blocks.Count * Size)
+            B(9) = CByte(Blocks.Count)
+            For i As Integer = 0 To Blocks.Count - 1
+                Array.Copy(Blocks(i), 0, B, 10 + i * Size, Size)
+            Next
+            SetChecksum(B)
+            Return B
+        End Function
     End Class
 
     ''' <summary>

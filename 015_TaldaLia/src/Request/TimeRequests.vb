@@ -53,13 +53,7 @@ Namespace Request
 
         Public Overrides ReadOnly Property ByteData() As Byte()
             Get
-                Dim B() As Byte = NewFrame(1 + _List.Count * 129)
-                B(9) = CByte(_List.Count)
-                For i As Integer = 0 To _List.Count - 1
-                    Array.Copy(_List(i), 0, B, 10 + i * 129, 129)
-                Next
-                SetChecksum(B)
-                Return B
+                Return BlocksFrame(_List, 129)
             End Get
         End Property
 
@@ -86,13 +80,7 @@ Namespace Request
 
         Public Overrides ReadOnly Property ByteData() As Byte()
             Get
-                Dim B() As Byte = NewFrame(1 + _List.Count * 10)
-                B(9) = CByte(_List.Count)
-                For i As Integer = 0 To _List.Count - 1
-                    Array.Copy(_List(i), 0, B, 10 + i * 10, 10)
-                Next
-                SetChecksum(B)
-                Return B
+                Return BlocksFrame(_List, 10)
             End Get
         End Property
 
