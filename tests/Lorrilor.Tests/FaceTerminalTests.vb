@@ -1,6 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Threading
 Imports Xunit
 Imports Lorrilor
@@ -65,14 +63,6 @@ Public Class FaceTerminalStandIns
             Cn.Open()
             Return Cmd.ExecuteScalar()
         End Using
-    End Function
-
-    Private Shared Function FreePort() As Integer
-        Dim L As New TcpListener(IPAddress.Loopback, 0)
-        L.Start()
-        Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
-        L.Stop()
-        Return Port
     End Function
 
     Private Sub DisposeAll() Implements IDisposable.Dispose

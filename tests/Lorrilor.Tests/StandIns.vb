@@ -114,7 +114,7 @@ Public Class StandIns
         End Try
     End Sub
 
-    Private Shared Function FreePort() As Integer
+    Protected Shared Function FreePort() As Integer
         Dim L As New TcpListener(IPAddress.Loopback, 0)
         L.Start()
         Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
