@@ -129,9 +129,9 @@ Public Class ThirdCenter
           If String.IsNullOrEmpty(d_s) Then
             '人脸数据为空就用数字板格式 否则用合众格式
             If Req.BypassTimeZoneLevel = BypassTimeZoneLevel.Level7 Then
-              d_s = ("id='" & Req.UserID.ToString & "' name='" & username & "' authority='0X11' card_num='0X" & GetHanvonCardNo(Req.CardNo) & "' calid='0' check_type='num&password' opendoor_type='num&password' password='" & Req.PersonalPassword & "'  type='F910' alg_edition='3.1' ").Replace("'", """")
+              d_s = ("id='" & Req.UserID.ToString & "' name='" & username & "' authority='0X11' card_num='" & If(Req.CardNo = String.Empty OrElse Req.CardNo = "0", "0Xffffffff", "0X" & GetHanvonCardNo(Req.CardNo)) & "' calid='0' check_type='num&password' opendoor_type='num&password' password='" & Req.PersonalPassword & "'  type='F910' alg_edition='3.1' ").Replace("'", """")
             Else
-              d_s = ("id='" & Req.UserID.ToString & "' name='" & username & "' authority='0X11' card_num='0X" & GetHanvonCardNo(Req.CardNo) & "' calid='0' check_type='card' opendoor_type='card' password=''  type='F910' alg_edition='3.1' ").Replace("'", """")
+              d_s = ("id='" & Req.UserID.ToString & "' name='" & username & "' authority='0X11' card_num='" & If(Req.CardNo = String.Empty OrElse Req.CardNo = "0", "0Xffffffff", "0X" & GetHanvonCardNo(Req.CardNo)) & "' calid='0' check_type='card' opendoor_type='card' password=''  type='F910' alg_edition='3.1' ").Replace("'", """")
             End If
 
           Else

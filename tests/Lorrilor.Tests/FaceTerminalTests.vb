@@ -135,6 +135,10 @@ Public Class FaceTerminalTests
         Dim Held As ThirdAPI.Entity.UserData = ThirdAPI.DataCenter.GetOneEmployeeData(P, "")
         Assert.Equal("Bob", Held.UserName)
         Assert.Contains("card_num=""0X78563412""", Held.FaceDataString)
+        ' Sent again with no card, as a person with no card is sent.
+        Req.CardNo = ""
+        Assert.True(Execute(Req).IsCompleted)
+        Assert.Contains("card_num=""0Xffffffff""", ThirdAPI.DataCenter.GetOneEmployeeData(P, "").FaceDataString)
 
         Assert.True(Execute(New TaldaLia.Request.UserDeletionRequest(2, 22)).IsCompleted)
         Assert.Null(ThirdAPI.DataCenter.GetOneEmployeeData(P, ""))
