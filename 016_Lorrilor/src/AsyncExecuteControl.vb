@@ -281,11 +281,12 @@ Public Class AsyncExecuteControl
     Private _EntityList As New List(Of TaldaLia.IEntity)
     Public PersonGroupID As Integer = 0
     ''' <summary>
-    ''' The timer repeats every timeout period until it is disposed or changed.
+    ''' The timer repeats every timeout period until it is disposed or changed, so a timeout releases
+    ''' the row as DoFinished does.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         InvokeNoteString("Error:Request timeout!", Nothing)
-
+        DoRelease()
         InvokeFinished(Nothing, Nothing)
     End Sub
 
