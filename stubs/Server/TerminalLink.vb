@@ -68,14 +68,16 @@ Friend Class TerminalLink
         End SyncLock
         Console.WriteLine("Server: terminal {0} connected", En.TerminalID)
         ClientLink.Push(Defpub.Tools.GetBytes(Defpub.Define.CommandType.TerminalConnected, ToTerminal(En)))
-        Threading.ThreadPool.QueueUserWorkItem(Sub(o) RecordDoors(En.TerminalID))
+        Threading.ThreadPool.QueueUserWorkItem(Sub(o) RecordDoors(En.TerminalID, En.IPAddress))
     End Sub
 
     ''' <summary>
-    ''' Writes a Door row (the next free DoorID, named terminal-door) for each door the terminal reports
-    ''' present (not off line) that has none yet: the client's door list has no Add of its own.
+    ''' Writes a Terminal row (named by its ID, with its IP and a door controller's TerminalType) when the
+    ''' terminal has none, as the client's door dialog lists the Terminal table; then a Door row (the next
+    ''' free DoorID, named terminal-door) for each door the terminal reports present (not off line) that
+    ''' has none yet: the client's door list has no Add of its own.
     ''' </summary>
-    Private Shared Sub RecordDoors(ByVal TerminalID As Integer)
+    Private Shared Sub RecordDoors(ByVal TerminalID As Integer, ByVal IP As String)
         Dim DoorNos As New List(Of Integer)
         SyncLock Service.ServiceModel.doorCollection
             If Service.ServiceModel.doorCollection.ContainsKey(TerminalID) Then DoorNos.AddRange(Service.ServiceModel.doorCollection(TerminalID).Where(Function(D) D.Alive <> Entity.DoorStatusEntity.AliveStatus.OffLine).Select(Function(D) D.DoorNo))
@@ -83,6 +85,15 @@ Friend Class TerminalLink
         Try
             Using Cn As New SqlClient.SqlConnection(ClientLink.ConnectionString)
                 Cn.Open()
+                Using Cmd As SqlClient.SqlCommand = Cn.CreateCommand
+                    Cmd.CommandText = "IF NOT EXISTS (SELECT * FROM Terminal WHERE TerminalID=@TerminalID) " &
+                        "INSERT INTO Terminal (TerminalID,Name,Note,IP,TerminalType) VALUES (@TerminalID,@Name,N'',@IP,@TerminalType)"
+                    Cmd.Parameters.AddWithValue("@TerminalID", TerminalID)
+                    Cmd.Parameters.AddWithValue("@Name", TerminalID.ToString)
+                    Cmd.Parameters.AddWithValue("@IP", IP)
+                    Cmd.Parameters.AddWithValue("@TerminalType", CInt(Define.TypeOfDevice.Undefined))
+                    Cmd.ExecuteNonQuery()
+                End Using
                 For Each No As Integer In DoorNos
                     Using Cmd As SqlClient.SqlCommand = Cn.CreateCommand
                         Cmd.CommandText = "IF NOT EXISTS (SELECT * FROM Door WHERE TerminalID=@TerminalID AND DoorIndex=@DoorIndex) " &

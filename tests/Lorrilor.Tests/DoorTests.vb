@@ -3,28 +3,27 @@ Imports Lorrilor
 
 ''' <summary>
 ''' System > Door related > Door: a door edited in frm_Door_Add, which frm_Door's Modify opens as a
-''' modal dialog over the main window.
+''' modal dialog over the main window. The door and its terminal are the rows the server stand-in
+''' writes for the connected controller, as after a first start.
 ''' </summary>
 Public Class DoorTests
-    Implements IClassFixture(Of StandIns)
+    Implements IClassFixture(Of UploadFixture)
 
     Private ReadOnly S As StandIns
 
-    Public Sub New(ByVal S As StandIns)
-        Me.S = S
+    Public Sub New(ByVal F As UploadFixture)
+        S = F.S
     End Sub
 
     <Fact>
     Public Sub EditedDoor_IsSaved_AndTheMainWindowIsEnabledAgain()
         Dim Main As frmMain = S.Main()
         Dim Store As New MSSQLDBStore()
-        Store.AddTerminal(New TaldaLia.Entity.TerminalEntity With {.TerminalID = 9, .Name = "Gate"})
-        Store.AddDoor(New DBData.DoorEntity With {.DoorID = 9, .Name = "Old", .TerminalID = 9, .DoorIndex = 1})
         Dim Enabled As Boolean = CBool(S.OnUi(Function()
                                                   Dim Screen As New frm_Door
                                                   Main.AttachControl(Screen)
                                                   Dim Grid As DataGridView = CType(Screen.Controls.Find("DataGridView1", True)(0), DataGridView)
-                                                  Grid.Rows.Cast(Of DataGridViewRow)().First(Function(R) CInt(R.Cells("DoorID").Value) = 9).Selected = True
+                                                  Grid.Rows.Cast(Of DataGridViewRow)().First(Function(R) CInt(R.Cells("TerminalID").Value) = UploadFixture.TerminalID AndAlso CInt(R.Cells("DoorIndex").Value) = 1).Selected = True
                                                   ' The user changes the name and clicks OK once the dialog shows.
                                                   Using Tick As New Timer With {.Interval = 200}
                                                       AddHandler Tick.Tick, Sub()
@@ -39,7 +38,7 @@ Public Class DoorTests
                                                   End Using
                                                   Return Main.Enabled
                                               End Function))
-        Assert.Equal("New", Store.LoadDoorName(9, 1))
+        Assert.Equal("New", Store.LoadDoorName(UploadFixture.TerminalID, 1))
         Assert.True(Enabled)
     End Sub
 
