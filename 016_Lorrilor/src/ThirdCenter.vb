@@ -335,6 +335,8 @@ Public Class ThirdCenter
               .IsCompleted = True
               .DeviceType = TypeOfDevice.Hanvon
             End With
+          Else
+            Ea.ErrorMessage = Msg
           End If
 
         Case Define.CommandType.DeletingAllEntryExitLog

@@ -182,4 +182,11 @@ Public Class FaceTerminalTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RecordDownload_FromAnUnreachableTerminal_GivesTheReason()
+        ' Terminal 3 is in no table: it has no address, so nothing answers.
+        Dim Req As New TaldaLia.Request.CommonRequest(3, TaldaLia.Define.CommandType.RetrievingAllEntryExitLog)
+        Assert.NotEmpty(ThirdCenter.ExecuteCommand(New ExecuteArgz("", Req)).ErrorMessage)
+    End Sub
+
 End Class
