@@ -1,6 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Threading
 
 ''' <summary>
@@ -113,14 +111,6 @@ Public Class StandIns
         Catch ex As IO.IOException
         End Try
     End Sub
-
-    Protected Shared Function FreePort() As Integer
-        Dim L As New TcpListener(IPAddress.Loopback, 0)
-        L.Start()
-        Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
-        L.Stop()
-        Return Port
-    End Function
 End Class
 
 ''' <summary>

@@ -70,14 +70,6 @@ Public Class TerminalFixture
         Catch ex As InvalidOperationException
         End Try
     End Sub
-
-    Private Shared Function FreePort() As Integer
-        Dim L As New TcpListener(IPAddress.Loopback, 0)
-        L.Start()
-        Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
-        L.Stop()
-        Return Port
-    End Function
 End Class
 
 ''' <summary>

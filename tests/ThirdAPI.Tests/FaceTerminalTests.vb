@@ -1,6 +1,4 @@
 Imports System.Collections.Concurrent
-Imports System.Net
-Imports System.Net.Sockets
 Imports ThirdAPI.Entity
 Imports Xunit
 
@@ -45,14 +43,6 @@ Public Class FaceTerminalProcess
          If Not Lines.TryTake(Line, 20000) Then Throw New TimeoutException("the face terminal said nothing")
       Loop While Line.Contains(" -> Return(")
       Return Line
-   End Function
-
-   Private Shared Function FreePort() As Integer
-      Dim L As New TcpListener(IPAddress.Loopback, 0)
-      L.Start()
-      Dim Port As Integer = CType(L.LocalEndpoint, IPEndPoint).Port
-      L.Stop()
-      Return Port
    End Function
 
    Public Sub Dispose() Implements IDisposable.Dispose
