@@ -27,6 +27,7 @@ namespace Splash
             {
                 // 启动一个后台监听的独立线程
                 mListenThread = new Thread(new ThreadStart(this.ListenThreadAction));
+                mListenThread.IsBackground = true;
                 mListenThread.Start();
             }
         }
