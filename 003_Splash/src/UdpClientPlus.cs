@@ -150,8 +150,9 @@ namespace Splash
                 {
                     break;
                 }
-                catch (SocketException)
+                catch (SocketException e)
                 {
+                    if (e.SocketErrorCode == SocketError.ConnectionReset) continue;
                     break;
                 }
                 catch (System.Exception)
