@@ -74,6 +74,11 @@ namespace NetDVR.Dahua
 
         private bool IsCapOK;
 
+        private uint m_nSerial;
+
+        [ThreadStatic]
+        private static uint m_RevSerial;
+
         private byte[] CapB;
 
         private Dictionary<string, int> IPDic = new Dictionary<string, int>();
@@ -150,7 +155,8 @@ namespace NetDVR.Dahua
             DaHuaDfn.SNAP_PARAMS sNAP_PARAM = new DaHuaDfn.SNAP_PARAMS();
             sNAP_PARAM.Channel = 0u;
             sNAP_PARAM.mode = 0;
-            sNAP_PARAM.CmdSerial = 1u;
+            this.m_nSerial++;
+            sNAP_PARAM.CmdSerial = this.m_nSerial;
             if (!DaHuaDfn.NETSnapPicture(this.m_nLoginID, sNAP_PARAM))
             {
                 Msg = "Capture failed";
@@ -226,6 +232,7 @@ namespace NetDVR.Dahua
 				Byte[] JpgB = new Byte[RevLen];
 				Marshal.Copy(pBuf, JpgB, 0, (Int32)RevLen);//copy img
 
+				m_RevSerial = CmdSerial;
 				capturedHandlers(lLoginID, JpgB);
 			}
 			catch
@@ -237,9 +244,9 @@ namespace NetDVR.Dahua
         {
             try
             {
-                // Every executor receives every snapshot, so only the one whose login ID matches
-                // accepts the bytes.
-                if (LoginID == this.m_nLoginID)
+                // Every executor receives every snapshot, so only the one whose login ID and
+                // request serial match accepts the bytes.
+                if (LoginID == this.m_nLoginID && m_RevSerial == this.m_nSerial)
                 {
                     // CapB is set before IsCapOK so the polling loop never sees the flag without
                     // the data.
