@@ -70,10 +70,7 @@ namespace NetDVR
          /// </summary>
          public void Dispose()
          {
-             if (m_lRealHandle >= 0)
-             {
-                 CHCNetSDK.NET_DVR_StopRealPlay(m_lRealHandle);
-             }
+             StopPreview();
              if (m_lUserID >= 0)
              {
                  CHCNetSDK.NET_DVR_Logout_V30(m_lUserID);
@@ -277,6 +274,13 @@ namespace NetDVR
              }
              // Reset even when nothing was playing, so Preview can start again.
              this.m_lRealHandle = -1;
+             if (m_lPort >= 0)
+             {
+                 PlayCtrl.PlayM4_Stop(m_lPort);
+                 PlayCtrl.PlayM4_CloseStream(m_lPort);
+                 PlayCtrl.PlayM4_FreePort(m_lPort);
+                 m_lPort = -1;
+             }
          }
 
         /// <summary>
@@ -307,13 +311,22 @@ namespace NetDVR
                 // 1024 = 786,432 bytes.
                 uint ds = 1024 * 1024*2;
                 B = new byte[ds];
-                IntPtr instruct = System.Runtime.InteropServices.Marshal.UnsafeAddrOfPinnedArrayElement(B, 0);
-                int outlen = 0;
-                bool res = CHCNetSDK.NET_DVR_CaptureJPEGPicture_NEW(m_lUserID, 1, ref lpJpegPara, instruct, 768 * 1024, ref outlen);
-                // Trimmed to the reported length. The copy runs before the result check, so B is
-                // replaced on failure too.
-                B = new byte[outlen];
-                System.Runtime.InteropServices.Marshal.Copy(instruct, B, 0, outlen);
+                System.Runtime.InteropServices.GCHandle hBuf = System.Runtime.InteropServices.GCHandle.Alloc(B, System.Runtime.InteropServices.GCHandleType.Pinned);
+                bool res;
+                try
+                {
+                    IntPtr instruct = hBuf.AddrOfPinnedObject();
+                    int outlen = 0;
+                    res = CHCNetSDK.NET_DVR_CaptureJPEGPicture_NEW(m_lUserID, 1, ref lpJpegPara, instruct, 768 * 1024, ref outlen);
+                    // Trimmed to the reported length. The copy runs before the result check, so B is
+                    // replaced on failure too.
+                    B = new byte[outlen];
+                    System.Runtime.InteropServices.Marshal.Copy(instruct, B, 0, outlen);
+                }
+                finally
+                {
+                    hBuf.Free();
+                }
                 if (!res)
                 {
                     uint iLastErr = CHCNetSDK.NET_DVR_GetLastError();
