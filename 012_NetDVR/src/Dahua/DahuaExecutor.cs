@@ -152,24 +152,24 @@ namespace NetDVR.Dahua
                 Msg = "Login failed";
                 return false;
             }
-            DaHuaDfn.SNAP_PARAMS sNAP_PARAM = new DaHuaDfn.SNAP_PARAMS();
-            sNAP_PARAM.Channel = 0u;
-            sNAP_PARAM.mode = 0;
+            DaHuaDfn.SNAP_PARAMS snapParams = new DaHuaDfn.SNAP_PARAMS();
+            snapParams.Channel = 0u;
+            snapParams.mode = 0;
             this.m_nSerial++;
-            sNAP_PARAM.CmdSerial = this.m_nSerial;
-            if (!DaHuaDfn.NETSnapPicture(this.m_nLoginID, sNAP_PARAM))
+            snapParams.CmdSerial = this.m_nSerial;
+            if (!DaHuaDfn.NETSnapPicture(this.m_nLoginID, snapParams))
             {
                 Msg = "Capture failed";
                 return false;
             }
-            int num = 0;
+            int waited = 0;
             // Polls every 50 ms and gives up once the total passes MaxWaitTime; with 5000 that is
             // about 101 sleeps, roughly 5 seconds, before "Timeout".
             while (!this.IsCapOK)
             {
                 Thread.Sleep(50);
-                num += 50;
-                if (num > this.MaxWaitTime)
+                waited += 50;
+                if (waited > this.MaxWaitTime)
                 {
                     break;
                 }
@@ -202,10 +202,10 @@ namespace NetDVR.Dahua
         {
             try
             {
-                string value = pchDVRIP.ToString();
+                string ip = pchDVRIP.ToString();
                 // Throws if no executor has subscribed; the empty catch stops any exception from
                 // reaching the native caller.
-                DahuaExecutor.disconnectHandlers(value);
+                DahuaExecutor.disconnectHandlers(ip);
             }
             catch
             {
@@ -261,9 +261,9 @@ namespace NetDVR.Dahua
 
         public bool Login()
         {
-            DaHuaDfn.NET_DEVICEINFO nET_DEVICEINFO = default(DaHuaDfn.NET_DEVICEINFO);
-            int value = default(int);
-            this.m_nLoginID = DaHuaDfn.NETLogin(this.IP, (ushort)this.Port, this.UserName, this.Password, ref nET_DEVICEINFO, ref value);
+            DaHuaDfn.NET_DEVICEINFO deviceInfo = default(DaHuaDfn.NET_DEVICEINFO);
+            int error = default(int);
+            this.m_nLoginID = DaHuaDfn.NETLogin(this.IP, (ushort)this.Port, this.UserName, this.Password, ref deviceInfo, ref error);
             // The SDK returns a positive handle on success; anything else counts as a failed
             // login.
             return this.m_nLoginID > 0;
