@@ -137,7 +137,7 @@ Public Class Current
                 Throw New Exception("Connection was denied by remote socket")
             Else
                 ' Trims the buffer to the reply, e.g. 57 bytes read gives indices 0 to 56.
-                ReDim Preserve B1(Convert.ToInt32(L - 1))
+                ReDim Preserve B1(L - 1)
 
                 '发起认证请求
                 Dim A As Entity.ClientKeepAlive = Entity.ClientKeepAlive.GetInstance

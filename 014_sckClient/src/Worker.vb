@@ -159,7 +159,7 @@ BeginRead:      Array.Clear(state.Buffer, 0, state.Buffer.Length)
             End If
             Dim Ea As New ExecuteArgz
             Ea.RemoteIPEndPoint = Me.WorkSocket.RemoteEndPoint
-            Ea.CommandType = CType(Tools.GetCommandType(B), Defpub.Define.CommandType)
+            Ea.CommandType = Tools.GetCommandType(B)
             If B(8) = 0 Then
                 Ea.IsCompleted = True
             Else
