@@ -166,7 +166,7 @@ Public Class GetBuffer
                 ' HH is the 24-hour clock. In a .NET custom format the "/" becomes the current
                 ' culture's date separator, so the text depends on the thread culture. With a "/"
                 ' culture, 16 Jul 2019 9:38:07 PM gives "2019/07/16 21:38:07".
-                Case "datetime" : xe.InnerText = CStr(En.DateTime.ToString("yyyy/MM/dd HH:mm:ss"))
+                Case "datetime" : xe.InnerText = En.DateTime.ToString("yyyy/MM/dd HH:mm:ss")
                 Case "terminalid" : xe.InnerText = CStr(En.TerminalID)
                 Case "doorname" : xe.InnerText = CStr(En.DoorName)
                 Case "doorid" : xe.InnerText = CStr(En.DoorID)
@@ -174,7 +174,7 @@ Public Class GetBuffer
                 Case "eventdescription" : xe.InnerText = CStr(En.EventDescription)
                 Case "verification" : xe.InnerText = CStr(En.Verification)
                 Case "functionkey" : xe.InnerText = CStr(En.FunctionKey)
-                Case "eventid" : xe.InnerText = CStr(En.EventID.ToString)
+                Case "eventid" : xe.InnerText = En.EventID.ToString
             End Select
 
             xeRoot.AppendChild(xe)
@@ -281,7 +281,7 @@ Public Class GetBuffer
                 Case "onlinestatus" : xe.InnerText = CStr(IIf(En.IsOnline, "1", "0"))
                 Case "door_sensor_status" : xe.InnerText = CStr(En.DoorSensorStatus)
                 Case "door_security_status" : xe.InnerText = CStr(En.DoorSecurityStatus)
-                Case "terminalid" : xe.InnerText = CStr(En.TerminalID.ToString)
+                Case "terminalid" : xe.InnerText = En.TerminalID.ToString
             End Select
 
             xeRoot.AppendChild(xe)
@@ -413,10 +413,10 @@ Public Class GetBuffer
             xe = Doc.CreateElement(col)
 
             Select Case col
-                Case "totalpages" : xe.InnerText = CStr(LogEn.TotalPages.ToString)
-                Case "currentpage" : xe.InnerText = CStr(LogEn.CurrentPage.ToString)
-                Case "total_log_amount" : xe.InnerText = CStr(LogEn.TotalLogAmount.ToString)
-                Case "currentpage_log_amount" : xe.InnerText = CStr(LogEn.CurrentPageLogAmount.ToString)
+                Case "totalpages" : xe.InnerText = LogEn.TotalPages.ToString
+                Case "currentpage" : xe.InnerText = LogEn.CurrentPage.ToString
+                Case "total_log_amount" : xe.InnerText = LogEn.TotalLogAmount.ToString
+                Case "currentpage_log_amount" : xe.InnerText = LogEn.CurrentPageLogAmount.ToString
             End Select
 
             xeRoot.AppendChild(xe)
@@ -459,7 +459,7 @@ Public Class GetBuffer
                     Case "logid" : xe.InnerText = CStr(En.LogID)
                     ' Uses the same format as Get_0x20, so this is also subject to the current
                     ' culture's date separator.
-                    Case "datetime" : xe.InnerText = CStr(En.DateTime.ToString("yyyy/MM/dd HH:mm:ss"))
+                    Case "datetime" : xe.InnerText = En.DateTime.ToString("yyyy/MM/dd HH:mm:ss")
                     Case "userid" : xe.InnerText = CStr(En.UserID)
                     Case "username" : xe.InnerText = CStr(En.UserName)
                     Case "employeeid" : xe.InnerText = CStr(En.EmployeeID)
@@ -470,7 +470,7 @@ Public Class GetBuffer
                     Case "inout_indication" : xe.InnerText = CStr(En.InOutIndication)
                     Case "verification_source" : xe.InnerText = CStr(En.Verification)
                     Case "event_description" : xe.InnerText = CStr(En.EventDescription)
-                    Case "eventid" : xe.InnerText = CStr(En.EventID.ToString)
+                    Case "eventid" : xe.InnerText = En.EventID.ToString
                     Case "functionkey" : xe.InnerText = CStr(En.FunctionKey)
                 End Select
                 xeData.AppendChild(xe)
@@ -501,10 +501,10 @@ Public Class GetBuffer
             xe = Doc.CreateElement(col)
 
             Select Case col
-                Case "totalpages" : xe.InnerText = CStr(LogEn.TotalPages.ToString)
-                Case "currentpage" : xe.InnerText = CStr(LogEn.CurrentPage.ToString)
-                Case "total_log_amount" : xe.InnerText = CStr(LogEn.TotalLogAmount.ToString)
-                Case "currentpage_log_amount" : xe.InnerText = CStr(LogEn.CurrentPageLogAmount.ToString)
+                Case "totalpages" : xe.InnerText = LogEn.TotalPages.ToString
+                Case "currentpage" : xe.InnerText = LogEn.CurrentPage.ToString
+                Case "total_log_amount" : xe.InnerText = LogEn.TotalLogAmount.ToString
+                Case "currentpage_log_amount" : xe.InnerText = LogEn.CurrentPageLogAmount.ToString
             End Select
 
             xeRoot.AppendChild(xe)
@@ -533,7 +533,7 @@ Public Class GetBuffer
 
                 xe = Doc.CreateElement(col)
                 Select Case col
-                    Case "date" : xe.InnerText = CStr(Func.ToDateString(En.Datetime))
+                    Case "date" : xe.InnerText = Func.ToDateString(En.Datetime)
                     Case "userid" : xe.InnerText = CStr(En.UserID)
                     Case "username" : xe.InnerText = CStr(En.UserName)
                     Case "employeeid" : xe.InnerText = CStr(En.EmployeeID)
@@ -543,14 +543,14 @@ Public Class GetBuffer
                         ' A time still at Date.MinValue is sent as an empty element. The matching
                         ' door field is sent as stored either way.
                         If En.FirstInTime > Date.MinValue Then
-                            xe.InnerText = CStr(Func.ToTimeString(En.FirstInTime))
+                            xe.InnerText = Func.ToTimeString(En.FirstInTime)
                         Else
                             xe.InnerText = String.Empty
                         End If
                     Case "firstin_door" : xe.InnerText = CStr(En.FirstInDoor)
                     Case "lastout_time"
                         If En.LastOutTime > Date.MinValue Then
-                            xe.InnerText = CStr(Func.ToTimeString(En.LastOutTime))
+                            xe.InnerText = Func.ToTimeString(En.LastOutTime)
                         Else
                             xe.InnerText = String.Empty
                         End If
