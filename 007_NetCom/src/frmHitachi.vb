@@ -28,7 +28,7 @@ Class frmHitachi
     ''' <summary>
     ''' Form_Load
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmHitachi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         With SerialPort1
             '波特率
             .BaudRate = 9600
