@@ -16,13 +16,13 @@ Public Class frm_sync_Setting_Record
         ReadConfig()
     End Sub
     Public Sub ReadConfig()
-        Dim strKeyName As String
+        Dim strKeyValue As String
         Dim colChildrenValues As System.Collections.Generic.List(Of String)
         Dim DoorNo As String
         Try
             ' Any value other than "0", including a missing or empty one, falls back to all doors.
-            strKeyName = cls_Function.GetNodeValue("Download/Record/IsAllDoor")
-            Select Case strKeyName
+            strKeyValue = cls_Function.GetNodeValue("Download/Record/IsAllDoor")
+            Select Case strKeyValue
                 Case "0"
                     rad_selectDoor.Checked = True
                 Case "1"
@@ -39,8 +39,8 @@ Public Class frm_sync_Setting_Record
                 lst_Door.Items.Add(DoorNo)
             Next
 
-            strKeyName = cls_Function.GetNodeValue("Download/Record/IsOnlyNormalRecord")
-            Select Case strKeyName
+            strKeyValue = cls_Function.GetNodeValue("Download/Record/IsOnlyNormalRecord")
+            Select Case strKeyValue
                 Case "0"
                     chk_OnlyNormalRecord.Checked = False
                 Case "1"
