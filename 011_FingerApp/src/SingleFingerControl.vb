@@ -145,12 +145,12 @@ Class SingleFingerControl
                     Dim g As Graphics = Graphics.FromImage(bmp)
                     ' Location is mapped relative to pic_Finger itself; subtracting Left/Top
                     ' yields its own screen origin, e.g. (4,28) minus (4,28).
-                    Dim rect As Point = pic_Finger.PointToScreen(pic_Finger.Location)
-                    rect.X -= pic_Finger.Left
-                    rect.Y -= pic_Finger.Top
+                    Dim origin As Point = pic_Finger.PointToScreen(pic_Finger.Location)
+                    origin.X -= pic_Finger.Left
+                    origin.Y -= pic_Finger.Top
                     ' Copies whatever is visible there, so an overlapping window ends up in the
                     ' image.
-                    g.CopyFromScreen(rect.X, rect.Y, 0, 0, New Size(pic_Finger.Width, pic_Finger.Height))
+                    g.CopyFromScreen(origin.X, origin.Y, 0, 0, New Size(pic_Finger.Width, pic_Finger.Height))
                     Dim Hdc2 As IntPtr = g.GetHdc()
                     g.ReleaseHdc()
 
