@@ -16,8 +16,7 @@ Public Class AppTool
     ''' Requires a live connection: while CurrentWorker is Nothing, this Send call throws.
     ''' </summary>
     Public Shared Sub DoGetTerminalList()
-        Dim Cmd As Define.CommandType = Define.CommandType.GetTerminalList
-        Dim B() As Byte = Tools.GetBytes(Cmd)
+        Dim B() As Byte = Tools.GetBytes(Define.CommandType.GetTerminalList)
         Current.CurrentWorker.Send(B)
     End Sub
 End Class
