@@ -666,11 +666,11 @@ Public Class Terminal
                 If row("TerminalID") = TID Then
                     Dim _modelId = row("ModelID")
 
-                    If CBool(_modelId = 0 OrElse _modelId = 1 OrElse _modelId = 10 OrElse _modelId = 11) Then
+                    If _modelId = 0 OrElse _modelId = 1 OrElse _modelId = 10 OrElse _modelId = 11 Then
                         Return LorrilorDefine.ModelType.DORTAVO
-                    ElseIf CBool(_modelId = 2 OrElse _modelId = 12) Then
+                    ElseIf _modelId = 2 OrElse _modelId = 12 Then
                         Return LorrilorDefine.ModelType.DortavoS3
-                    ElseIf CBool(_modelId = 20 OrElse _modelId = 21 OrElse _modelId = 53) Then
+                    ElseIf _modelId = 20 OrElse _modelId = 21 OrElse _modelId = 53 Then
                         Return LorrilorDefine.ModelType.Webpass
                     ElseIf _modelId = 30 Then
                         Return LorrilorDefine.ModelType.BF830W
@@ -680,19 +680,19 @@ Public Class Terminal
                         Return LorrilorDefine.ModelType.BFMiniW
                     ElseIf _modelId = 33 Then
                         Return LorrilorDefine.ModelType.BioSense
-                    ElseIf CBool(_modelId = 34 OrElse _modelId = 50) Then
+                    ElseIf _modelId = 34 OrElse _modelId = 50 Then
                         Return LorrilorDefine.ModelType.BF670W
-                    ElseIf CBool(_modelId = 35 OrElse _modelId = 51) Then
+                    ElseIf _modelId = 35 OrElse _modelId = 51 Then
                         Return LorrilorDefine.ModelType.BF870W
-                    ElseIf CBool(_modelId = 36 OrElse _modelId = 38 OrElse _modelId = 42) Then
+                    ElseIf _modelId = 36 OrElse _modelId = 38 OrElse _modelId = 42 Then
                         Return LorrilorDefine.ModelType.BiosenseTA
-                    ElseIf CBool(_modelId = 37 OrElse _modelId = 39 OrElse _modelId = 43) Then
+                    ElseIf _modelId = 37 OrElse _modelId = 39 OrElse _modelId = 43 Then
                         Return LorrilorDefine.ModelType.BiosenseAC
-                    ElseIf CBool(_modelId = 40 OrElse _modelId = 41) Then
+                    ElseIf _modelId = 40 OrElse _modelId = 41 Then
                         Return LorrilorDefine.ModelType.BiosenseCOMBO
-                    ElseIf CBool(_modelId = 44 OrElse _modelId = 47 OrElse _modelId = 48) Then
+                    ElseIf _modelId = 44 OrElse _modelId = 47 OrElse _modelId = 48 Then
                         Return LorrilorDefine.ModelType.BiosenseT
-                    ElseIf CBool(_modelId = 14 OrElse _modelId = 15 OrElse _modelId = 16) Then
+                    ElseIf _modelId = 14 OrElse _modelId = 15 OrElse _modelId = 16 Then
                         Return LorrilorDefine.ModelType.DortavoD
                     End If
 
