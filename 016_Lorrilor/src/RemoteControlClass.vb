@@ -89,9 +89,9 @@ Public Class RemoteControlClass
 
             ' Terminals without a channel are left out, and the others still receive the request.
             For Each TID In TIDList
-                Dim TerminalChannelID As String = Lorrilor.Terminal.GetChannelID(CInt(TID))
+                Dim TerminalChannelID As String = Lorrilor.Terminal.GetChannelID(TID)
                 If Not String.IsNullOrEmpty(TerminalChannelID) Then
-                    Dim Request As New ChangeAlarmDefenseStateRequest(CInt(TID), AlarmType, EnableStatus)
+                    Dim Request As New ChangeAlarmDefenseStateRequest(TID, AlarmType, EnableStatus)
                     executorsList.Add(New TaldaLia.Service.ExecuteArgz(TerminalChannelID, Request))
                 End If
             Next
