@@ -475,7 +475,7 @@ Public Class AutoRegisterUserControl
                         End If
                     Next
 
-                    For Each Row As DataRow In CType(myTable.Rows, System.Collections.IEnumerable)
+                    For Each Row As DataRow In myTable.Rows
                         '-----Deletion Record Step 1
                         If Row.Item("Action") = iDBStore.AutoRegisterUserAction.DeleteOnTerminal Then
                             OnlyTerminalDeletionList.Add(Row.Item("ID"))
