@@ -126,7 +126,7 @@ Public Class LightControl
                         Me.pic_Image.Image = My.Resources.lightRedBlink
                     ' 0 is the constructor's default type. A type matching no case keeps the
                     ' current image.
-                    Case CType(0, DoorStatusEntity.BF50AliveType)
+                    Case DoorStatusEntity.BF50AliveType.NotFound
                         Me.pic_Image.Image = My.Resources.lightRedBlink
                 End Select
             Case AnimationStyle.HighColor
