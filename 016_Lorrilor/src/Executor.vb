@@ -13,8 +13,7 @@ Public Class Executor
             End If
             Return F
         Else
-            Dim F As New frm_AsyncExecuteCommand(ExecuteArgzList)
-            Return F
+            Return New frm_AsyncExecuteCommand(ExecuteArgzList)
         End If
     End Function
 
