@@ -104,7 +104,6 @@ Public Class AsyncExecuteControlOfHanvon
         End If
     End Sub
     Public Sub HandleCommand(ByVal exec As ExecuteArgz)
-        Dim regive As Boolean = True
         Try
             If Not (exec.IsCompleted) Then
                 If EnableReExecute Then
@@ -126,7 +125,7 @@ Public Class AsyncExecuteControlOfHanvon
                     ' appended to the message.
                     Me.DoFinished(exec.ErrorMessage & str)
                 End If
-            ElseIf exec.IsCompleted = regive Then
+            ElseIf exec.IsCompleted Then
                 '返回事件
                 If exec.CommandType = CommandType.GetLogList OrElse exec.CommandType = CommandType.RetrievingAllEntryExitLog Then
                     ' HandleEntityList advances the queue itself, so leaving here keeps the queue
