@@ -15,7 +15,7 @@ Public Class DatabaseSizeCheckControl
     ''' </summary>
     Private myTimer As System.Threading.Timer = Nothing
     Private _TenM As Integer = 10 * 60 * 1000
-    Private _OneM As Integer = 120000
+    Private _TwoM As Integer = 120000
 
     Private Sub New()
         InitializeComponent()
@@ -51,9 +51,9 @@ Public Class DatabaseSizeCheckControl
             Select Case Pub.DBFactory.DBType
                 Case Pub.DBFactory.DatabaseType.ACCESS2007
                     If Not IsNothing(Me.myTimer) Then
-                        Me.myTimer.Change(Me._OneM, -1)
+                        Me.myTimer.Change(Me._TwoM, -1)
                     Else
-                        Me.myTimer = New System.Threading.Timer(AddressOf DoCheck, Nothing, Me._OneM, -1)
+                        Me.myTimer = New System.Threading.Timer(AddressOf DoCheck, Nothing, Me._TwoM, -1)
                     End If
                     Dim tmpString As String = Pub.Func.GetNodeValue("Connection/FilePath")
                     If String.IsNullOrEmpty(tmpString) Then
@@ -64,10 +64,10 @@ Public Class DatabaseSizeCheckControl
                     DBTypeString = "Microsoft Access"
                 Case Pub.DBFactory.DatabaseType.SQLEXPRESS2005
                     If Not IsNothing(Me.myTimer) Then
-                        Me.myTimer.Change(Me._OneM, -1)
+                        Me.myTimer.Change(Me._TwoM, -1)
 
                     Else
-                        Me.myTimer = New System.Threading.Timer(AddressOf DoCheck, Nothing, Me._OneM, -1)
+                        Me.myTimer = New System.Threading.Timer(AddressOf DoCheck, Nothing, Me._TwoM, -1)
                     End If
                     Dim tmpString As String = Pub.Func.GetNodeValue("Connection/FilePath")
                     If String.IsNullOrEmpty(tmpString) Then
@@ -131,7 +131,7 @@ Public Class DatabaseSizeCheckControl
 
                 ' While the file is still over the limit, the warning returns 120000 ms after it
                 ' is closed.
-                Me.myTimer.Change(Me._OneM, -1)
+                Me.myTimer.Change(Me._TwoM, -1)
             Else
                 Me.myTimer.Change(Me._TenM, -1)
             End If
