@@ -13,8 +13,8 @@ Public Class MifareCenter
         Dim Res(15) As Byte
         Card = String.Empty
         Msg = String.Empty
-        Dim OW As String
-        Dim Str As Integer
+        Dim Bits As String
+        Dim Floor As Integer
         Dim i As Integer
         Dim s As Integer
         Dim t As Integer
@@ -28,19 +28,19 @@ Public Class MifareCenter
             ReDim Preserve En.FloorData(MaxFloorNo - 1)
         End If
         For t = 0 To 11
-            OW = String.Empty
-            Str = 0
+            Bits = String.Empty
+            Floor = 0
             For s = 0 To 7
-                Str = t * 8 + s
+                Floor = t * 8 + s
                 ' Any non-zero value counts as access. Floor t*8+s becomes bit s of byte 4+t; for
                 ' example, floors 0 and 2 give "00000101", which is 0x05.
-                If En.FloorData(Str) = 0 Then
-                    OW = "0" & OW
+                If En.FloorData(Floor) = 0 Then
+                    Bits = "0" & Bits
                 Else
-                    OW = "1" & OW
+                    Bits = "1" & Bits
                 End If
             Next
-            Res(4 + t) = Convert.ToByte(OW, 2)
+            Res(4 + t) = Convert.ToByte(Bits, 2)
         Next
 
         For i = 0 To Res.Length - 1
@@ -60,7 +60,7 @@ Public Class MifareCenter
         Dim Card As String = String.Empty
         If Not Mifare.Current.Ini(Msg, Card) Then Throw New Exception(Msg)
         Read_Floor = New DBData.PersonFloorAccessionEntity
-        Dim OW As String
+        Dim Bits As String
         If Not Mifare.Current.ReadBlock(5, Msg, False) Then Throw New Exception(Msg)
         Dim result(15) As Byte
         For i As Integer = 0 To result.Length - 1
@@ -68,14 +68,14 @@ Public Class MifareCenter
             result(i) = Convert.ToByte(Msg.Substring(i * 2, 2), 16)
         Next
         ReDim Read_Floor.FloorData(MaxFloorNo - 1)
-        OW = String.Empty
+        Bits = String.Empty
         For i As Integer = 4 To result.Length - 1 'get binary strings
             ' Prepending puts byte 15 first and byte 4 last, so floor i sits at position 95-i; for
             ' example, byte 4 = 0x05 sets floors 0 and 2.
-            OW = Convert.ToString(result(i), 2).PadLeft(8, "0") & OW
+            Bits = Convert.ToString(result(i), 2).PadLeft(8, "0") & Bits
         Next
         For i As Integer = 0 To Read_Floor.FloorData.Length - 1
-            Read_Floor.FloorData(i) = OW.Substring(MaxFloorNo - 1 - i, 1)
+            Read_Floor.FloorData(i) = Bits.Substring(MaxFloorNo - 1 - i, 1)
         Next
 
         Mifare.Current.Beep(10)
