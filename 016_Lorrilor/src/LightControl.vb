@@ -56,7 +56,7 @@ Public Class LightControl
 
     Private Shared _LatchedTime As Integer = 6
     Private _startPoint As Point = Point.Empty
-    Public Sub New(ByVal Editable As EditMode, Optional ByVal Types As DoorStatusEntity.BF50AliveType = 0)
+    Public Sub New(ByVal Editable As EditMode, Optional ByVal Types As DoorStatusEntity.BF50AliveType = DoorStatusEntity.BF50AliveType.NotFound)
         MyBase.New()
 
         ' 此调用是设计器所必需的。
