@@ -621,7 +621,7 @@ Public Class MyFunc
 End Class
 
 
-Module Module1
+Module Globals
     ''' <summary>
     ''' Created once when the module loads. GenerateUserID reads free IDs through this store.
     ''' </summary>

@@ -106,7 +106,7 @@ Partial Public Class MainInitialize
 
     Private Sub Tree_menu_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
         ' This runs on every click, group nodes included, before the matching form is opened.
-        Module1.Formator.SetCommonBackColor(frm.Tree_menu)
+        Globals.Formator.SetCommonBackColor(frm.Tree_menu)
 
         ' Each Case label must match a node Name set in the tree builders below exactly. Group
         ' nodes such as "system", "report", "lift" or "kq" match no Case, so clicking them opens

@@ -39,9 +39,9 @@ Partial Public Class frmMain
         pnl_Control.Dock = DockStyle.Fill
         SetLang()
 
-        Module1.Formator.SetCommonBackColor(Me)
-        Module1.Formator.SetMenu(MenuStrip1)
-        Module1.Formator.SetCommonBackColor(StatusStrip1)
+        Globals.Formator.SetCommonBackColor(Me)
+        Globals.Formator.SetMenu(MenuStrip1)
+        Globals.Formator.SetCommonBackColor(StatusStrip1)
         ' The logo picture takes the left panel's width.
         pic_LogoMenu.Width = SplitContainer1.Panel1.Width
 
@@ -211,7 +211,7 @@ Partial Public Class frmMain
                     End Try
             End Select
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message)
+            Globals.MyBox.Show(ex.Message)
             Me.pic_LogoMenu.Visible = False
             pnl_Menu.AutoSize = True
         End Try

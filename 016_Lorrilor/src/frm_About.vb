@@ -9,7 +9,7 @@ Public Class frm_About
 
         Me.Icon = Pub.PubDefine.ApplicationIcon
         SetLang()
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
     End Sub
 
     Public Sub SetLang()

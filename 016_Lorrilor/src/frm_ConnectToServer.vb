@@ -12,7 +12,7 @@ Public Class frm_ConnectToServer
         InitializeComponent()
 
         SetLang()
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
 
         ' Remove first so a handler is never attached twice to the shared events.
         RemoveHandler sckClient.Events.OnServerDisconnected, AddressOf HandleDisConnected

@@ -1,5 +1,5 @@
 Imports Defpub.Entity
-Imports Lorrilor.Module1
+Imports Lorrilor.Globals
 Imports TaldaLia.Entity
 
 Imports Pub

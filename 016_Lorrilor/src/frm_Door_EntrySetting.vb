@@ -18,7 +18,7 @@ Public Class frm_Door_EntrySetting
         ' Add any initialization after the InitializeComponent() call.
         _TerminalID = TerminalID
         _DoorNo = DoorNo
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
         SetLang()
         Dim MT As LorrilorDefine.ModelType = Terminal.GetModelType(TerminalID)
         ' Disabled panels are still filled by Read, and their values are still sent by Write.
@@ -50,7 +50,7 @@ Public Class frm_Door_EntrySetting
     Sub ini()
         Try
             Application.DoEvents()
-            Using dt As DataTable = Module1.DBStore.LoadTimeZone("")
+            Using dt As DataTable = Globals.DBStore.LoadTimeZone("")
                 For Each dr As DataRow In dt.Rows
                     ' For example, TimeZoneID 3 named Night becomes "[3]:Night".
                     Dim zoneText As String = "[" & dr("TimeZoneID") & "]:" & dr("Name")

@@ -23,7 +23,7 @@ Public Class frm_Door_EntrySettingB
         _ModelType = ModelType
         _TerminalID = TerminalID
         _DoorNo = DoorNo
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
         SetLang()
         Select Case ModelType
             Case LorrilorDefine.ModelType.BioSense

@@ -17,14 +17,14 @@ Public Class frm_Elevator_FirstFloor
             Me.btnOK.Enabled = False
         End If
         SetLang()
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
     End Sub
 
     Private Sub frm_Lift_FirstFloor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             txt_Value.Text = Para.StartFloorNumber
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message)
+            Globals.MyBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -42,7 +42,7 @@ Public Class frm_Elevator_FirstFloor
             End If
             ' Stored before anything is sent; if storing throws, nothing is sent and the dialog
             ' stays open.
-            Module1.DBStore.UpdateElevatorStartFloor(value)
+            Globals.DBStore.UpdateElevatorStartFloor(value)
             Para.StartFloorNumber = value
 
             Dim elements As New List(Of ExecuteArgz)
@@ -59,7 +59,7 @@ Public Class frm_Elevator_FirstFloor
             ' Closes only after the progress dialog returns.
             Me.Close()
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message)
+            Globals.MyBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -9,7 +9,7 @@ Public Class frm_LogonSetting
         ' Add any initialization after the InitializeComponent() call.
         ' Modify the language pack
         Setlang()
-        Call Module1.Formator.FormatForm(Me)
+        Call Globals.Formator.FormatForm(Me)
     End Sub
 
     Private Sub frm_LogonSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

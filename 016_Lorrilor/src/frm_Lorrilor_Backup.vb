@@ -30,11 +30,11 @@ Public Partial Class frm_Lorrilor_Backup
         '加载语言
         SetLang()
         '设置窗体样式
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
         '设置按钮样式
         For Each ctr As Control In Me.pnl_Bottom.Controls
             If TypeOf ctr Is Button Then
-                Module1.Formator.FormatButton(CType(ctr, Button))
+                Globals.Formator.FormatButton(CType(ctr, Button))
             End If
         Next
     End Sub
@@ -108,7 +108,7 @@ Public Partial Class frm_Lorrilor_Backup
                     Me.btn_Cancel_Click(Nothing, Nothing)
             End Select
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             ' After a failure only Cancel is re-enabled, so the user can still close the form.
             ' Next and Previous stay as they were.
             btn_Cancel.Enabled = True
@@ -128,7 +128,7 @@ Public Partial Class frm_Lorrilor_Backup
                     End If
             End Select
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -36,9 +36,9 @@ Public Class frm_Monitor_Map
         Me.Pic_MainMap.Dock = DockStyle.Fill
 
 
-        Module1.Formator.SetCommonBackColor(Me)
-        Module1.Formator.SetCommonBackColor(Me.Tree_MapName)
-        Module1.Formator.SetToolbar(Me.ToolStrip1)
+        Globals.Formator.SetCommonBackColor(Me)
+        Globals.Formator.SetCommonBackColor(Me.Tree_MapName)
+        Globals.Formator.SetToolbar(Me.ToolStrip1)
         SetLang()
         Try
             ' DoorTable is loaded only here. LoadData and iniMap join against this copy.

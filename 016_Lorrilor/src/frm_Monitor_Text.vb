@@ -65,7 +65,7 @@ Public Class frm_Monitor_Text
 
             DataGridView1.DataSource = mainTable
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -103,9 +103,9 @@ Public Class frm_Monitor_Text
                 Me.LogShownAtTop = False
             End If
 
-            lstColor = Module1.DBStore.LoadRealtimeImageEventColor
+            lstColor = Globals.DBStore.LoadRealtimeImageEventColor
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -185,7 +185,7 @@ Public Class frm_Monitor_Text
             Catch ex As Exception
                 ' An exception ends the loop, so the remaining entities in this batch are not
                 ' shown.
-                Module1.MyBox.Show(ex.ToString)
+                Globals.MyBox.Show(ex.ToString)
 
                 MyFunc.WriteLog("Monitor.Text.InvokeMainTable", ex.Message)
             End Try

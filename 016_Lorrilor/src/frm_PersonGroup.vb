@@ -54,12 +54,12 @@ Public Class frm_PersonGroup
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         Try
-            Dim LoadHandle As New MultiPageDatagridviewControl.DoPagingHandler(AddressOf Module1.DBStore.LoadPersonPage)
+            Dim LoadHandle As New MultiPageDatagridviewControl.DoPagingHandler(AddressOf Globals.DBStore.LoadPersonPage)
             MultiPageDatagridviewControl1 = New MultiPageDatagridviewControl(LoadHandle)
             MultiPageDatagridviewControl1.Dock = DockStyle.Fill
             SplitContainer1.Panel2.Controls.Add(Me.MultiPageDatagridviewControl1)
 
-            Module1.Formator.SetToolbar(Me.ToolStrip1)
+            Globals.Formator.SetToolbar(Me.ToolStrip1)
 
             ini()
 
@@ -72,7 +72,7 @@ Public Class frm_PersonGroup
             AddHandler frm_Person_Add.OnRefreshEvent, AddressOf OnPersonChanged
             AddHandler frm_Person_FastReg.OnRefresh, AddressOf OnPersonChanged
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -150,7 +150,7 @@ Public Class frm_PersonGroup
             tv_Group.SelectedNode = SelectNode
         Catch ex As Exception
             tv_Group.EndUpdate()
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -191,7 +191,7 @@ Public Class frm_PersonGroup
             DBStore.DeletePersonGroup(pg)
             LoadGroup(0)
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
@@ -216,7 +216,7 @@ Public Class frm_PersonGroup
             MultiPageDatagridviewControl1.LoadFirstPage(Filter, "")
             MyFunc.SetStatusBarOfMainForm(CStr(DataGridView1.RowCount), frmMain.StatusItemType.ItemCount)
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text + "(LoadData)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text + "(LoadData)", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             MyFunc.SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfReady)
         End Try
@@ -288,7 +288,7 @@ Public Class frm_PersonGroup
             SetPersonIntoForm(frm, En)
             frm.ShowDialog()
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -391,7 +391,7 @@ Public Class frm_PersonGroup
             DBStore.Person_MoveToRecycleBin(SelectedEmployeeIDList())
             LoadData()
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -438,7 +438,7 @@ Public Class frm_PersonGroup
         Try
             UploadPersons(SelectedEmployeeIDList(), CurrentGroupID)
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -25,12 +25,12 @@ Public Class frm_PersonLift
             DetailCtr.Dock = DockStyle.Fill
             Panel1.Controls.Add(DetailCtr)
 
-            Dim LoadHandle As New MultiPageDatagridviewControl.DoPagingHandler(AddressOf Module1.DBStore.LoadPersonPage)
+            Dim LoadHandle As New MultiPageDatagridviewControl.DoPagingHandler(AddressOf Globals.DBStore.LoadPersonPage)
             MultiPageDatagridviewControl1 = New MultiPageDatagridviewControl(LoadHandle)
             MultiPageDatagridviewControl1.Dock = DockStyle.Fill
             SplitContainer1.Panel1.Controls.Add(Me.MultiPageDatagridviewControl1)
 
-            Module1.Formator.SetToolbar(Me.ToolStrip1)
+            Globals.Formator.SetToolbar(Me.ToolStrip1)
 
             ini()
 
@@ -41,7 +41,7 @@ Public Class frm_PersonLift
 
             Me.SetLang()
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -196,7 +196,7 @@ Public Class frm_PersonLift
             End Try
 
         Catch ex1 As Exception
-            Module1.MyBox.Show(ex1.Message, Me.Text + "(LoadData)", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex1.Message, Me.Text + "(LoadData)", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The status returns to Ready even when loading throws.
             MyFunc.SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfReady)
@@ -218,7 +218,7 @@ Public Class frm_PersonLift
                 MultiPageDatagridviewControl1.LoadFirstPage(FindStr & " AND WorkStatus=1", "")
             End If
         Catch ex As Exception
-            Module1.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             MyFunc.SetStatusBarOfMainForm(Nothing, frmMain.StatusItemType.MainInfoOfReady)
         End Try
@@ -257,7 +257,7 @@ Public Class frm_PersonLift
             Dim frm As New frm_PersonLift_BatchModify(schemaTable)
             ' The floor rights of the first selected row are the starting value for every person
             ' in the batch.
-            Dim Data As Byte() = Module1.DBStore.GetPersonFloorData(CStr(DataGridView1.SelectedRows(0).Cells("EmployeeID").Value))
+            Dim Data As Byte() = Globals.DBStore.GetPersonFloorData(CStr(DataGridView1.SelectedRows(0).Cells("EmployeeID").Value))
             frm.SetValue(Data)
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ' After OK the floor panel is read again, so it shows the saved rights.
@@ -356,7 +356,7 @@ Public Class frm_PersonLift
         If MultiPageDatagridviewControl1.SelectedRows.Count <= 0 Then
             DetailCtr.Clear()
         Else
-            Dim data As Byte() = Module1.DBStore.GetPersonFloorData(CStr(MultiPageDatagridviewControl1.SelectedRows(0).Cells("EmployeeID").Value))
+            Dim data As Byte() = Globals.DBStore.GetPersonFloorData(CStr(MultiPageDatagridviewControl1.SelectedRows(0).Cells("EmployeeID").Value))
             DetailCtr.SetValueForRead(data)
         End If
     End Sub

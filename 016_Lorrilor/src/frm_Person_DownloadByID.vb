@@ -14,7 +14,7 @@ Public Class frm_Person_DownloadByID
         InitializeComponent()
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
         Me.Tid = Tid
         Me.ChannelID = ChannelID
 

@@ -4,7 +4,7 @@ Public Class frm_RingBell
     Implements IForm
     Public Sub New()
         InitializeComponent()
-        Module1.Formator.SetToolbar(ToolStrip1)
+        Globals.Formator.SetToolbar(ToolStrip1)
         SetLang()
         TerminalListControl1.Dock = DockStyle.Fill
     End Sub

@@ -7,7 +7,7 @@ Public Class frm_TimeZone_Add
     Private TIDList As New List(Of Integer)
     Public Sub New()
         InitializeComponent()
-        Module1.Formator.FormatForm(Me)
+        Globals.Formator.FormatForm(Me)
         SetLang()
     End Sub
 

@@ -1,4 +1,4 @@
-' MSSQLDBStore: the data store every screen reads and writes through (Module1.DBStore), over the
+' MSSQLDBStore: the data store every screen reads and writes through (Globals.DBStore), over the
 ' connection Pub.DBFactory hands out (the string the server gives at logon). The class is split by
 ' table group over DataStore/MSSQLDBStore.*.vb; this file holds what every part shares:
 '   OpenConnection() As DbConnection                    an open connection from Pub.DBFactory
