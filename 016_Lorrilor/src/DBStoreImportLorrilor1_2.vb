@@ -189,7 +189,7 @@ Public Class DBStoreImportLorrilor1_2
         Dim e As DBData.MapEntity
         Dim ep As List(Of DBData.MapPointEntity)
         Dim dr1 As System.Data.SqlClient.SqlDataReader
-        Dim dr2 As DBData.MapPointEntity
+        Dim mp As DBData.MapPointEntity
         ' Fill opens and closes a closed connection by itself, but ExecuteReader needs it
         ' open. It therefore stays open across the whole loop and is closed after it.
         If Conn.State <> ConnectionState.Open Then
@@ -218,19 +218,19 @@ Public Class DBStoreImportLorrilor1_2
             Cmd.Parameters.AddWithValue("@MapZoneId", dr("MapZoneId"))
             dr1 = Cmd.ExecuteReader
             Do While dr1.Read = True
-                dr2 = New DBData.MapPointEntity
-                dr2.X = dr1("X")
-                dr2.Y = dr1("Y")
-                dr2.MapID = e.MapID
-                dr2.DoorID = dr1("DoorId")
+                mp = New DBData.MapPointEntity
+                mp.X = dr1("X")
+                mp.Y = dr1("Y")
+                mp.MapID = e.MapID
+                mp.DoorID = dr1("DoorId")
                 ' Every point in ep carries this map's MapID, so this inner loop dedupes by
                 ' DoorID. For example, reader rows for doors 5, 5 and 7 yield two points.
                 For Each mpe As DBData.MapPointEntity In ep
-                    If mpe.DoorID = dr2.DoorID AndAlso mpe.MapID = dr2.MapID Then
+                    If mpe.DoorID = mp.DoorID AndAlso mpe.MapID = mp.MapID Then
                         Continue Do
                     End If
                 Next
-                ep.Add(dr2)
+                ep.Add(mp)
             Loop
             ' The reader must be closed before the next ExecuteReader on the same connection.
             dr1.Close()
