@@ -297,14 +297,14 @@ Public Class DBStoreRestoreLorrilor
             g.Note = GetNodeValue(ele, "Note")
             Dim ele2 As Xml.XmlElement = ele.SelectSingleNode("GroupAccession ")
             For Each ele3 As Xml.XmlElement In ele2.ChildNodes
-                Dim gg As New DBData.GroupEntity.GroupAccession
+                Dim ga As New DBData.GroupEntity.GroupAccession
                 ' Each accession entry carries the GroupID of the group that encloses it.
-                gg.GroupID = g.GroupID
-                gg.DoorID = GetNodeValue(ele3, "DoorID")
-                gg.Accessible = GetNodeValue(ele3, "Accessible")
-                gg.TimeZoneID = GetNodeValue(ele3, "TimeZoneID")
-                gg.DoorID = GetNodeValue(ele3, "DoorID")
-                g.AccessionList.Add(gg)
+                ga.GroupID = g.GroupID
+                ga.DoorID = GetNodeValue(ele3, "DoorID")
+                ga.Accessible = GetNodeValue(ele3, "Accessible")
+                ga.TimeZoneID = GetNodeValue(ele3, "TimeZoneID")
+                ga.DoorID = GetNodeValue(ele3, "DoorID")
+                g.AccessionList.Add(ga)
             Next
             ' A group is added together with all of its accession entries, or not at all when its
             ' GroupID exists.
