@@ -95,9 +95,9 @@ Friend Class DB_MSSQL
     ''' that value.
     ''' </summary>
     Public Sub PatchIPCameraCaptured(En As IPCameraCapturedInJPEGEntity) Implements iDB.PatchIPCameraCaptured '依据UserID项填充UserName, Photo进行Join型取值
-        Dim ConnectionString As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-        ConnectionString.Open()
-        Dim Cmd As System.Data.Common.DbCommand = ConnectionString.CreateCommand
+        Dim Cn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
+        Cn.Open()
+        Dim Cmd As System.Data.Common.DbCommand = Cn.CreateCommand
         Cmd.CommandText = "SELECT EmployeeID,Department,Name,CardNo FROM Person WHERE UserID=" & En.UserID & " AND IsDeleted=0"
         Dim R As System.Data.Common.DbDataReader = Cmd.ExecuteReader
         While R.Read()
@@ -127,8 +127,8 @@ Friend Class DB_MSSQL
             Exit While
         End While
         R.Close()
-        ConnectionString.Close()
-        ConnectionString.Dispose()
+        Cn.Close()
+        Cn.Dispose()
     End Sub
 
     Public Sub WriteLog(Action As String, Detail As String) Implements iDB.WriteLog
@@ -148,9 +148,9 @@ Friend Class DB_MSSQL
                 Exit Sub
             Case Else
         End Select
-        Dim ConnectionString As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-        ConnectionString.Open()
-        Dim Cmd As System.Data.Common.DbCommand = ConnectionString.CreateCommand
+        Dim Cn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
+        Cn.Open()
+        Dim Cmd As System.Data.Common.DbCommand = Cn.CreateCommand
         Dim R As System.Data.Common.DbDataReader = Nothing
 
         ' InOutID is compared with the numeric value of LogType, and DoorNo with RelayNo.
@@ -167,7 +167,7 @@ Friend Class DB_MSSQL
         End While
         R.Close()
         R = Nothing
-        ConnectionString.Close()
-        ConnectionString.Dispose()
+        Cn.Close()
+        Cn.Dispose()
     End Sub
 End Class
