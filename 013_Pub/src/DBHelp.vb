@@ -18,7 +18,6 @@ Public Class DBHelp
         cmd.CommandText = "SELECT Person_Photo.Photo FROM [Person_Photo] WHERE Person_Photo.EmployeeID=@EmployeeID"
         Dim Reader As System.Data.Common.DbDataReader = cmd.ExecuteReader
         While Reader.Read()
-            Dim mdata() As Byte = Reader(0)
             ' The stream is not disposed; an Image made by FromStream keeps reading from its
             ' stream.
             Dim mstream As New System.IO.MemoryStream(CType(Reader(0), Byte()))
@@ -71,7 +70,6 @@ Public Class DBHelp
 
         Dim Reader As System.Data.Common.DbDataReader = cmd.ExecuteReader
         While Reader.Read()
-            Dim mdata() As Byte = Reader(0)
             Dim mstream As New System.IO.MemoryStream(CType(Reader(0), Byte()))
             img = Image.FromStream(mstream)
             Exit While

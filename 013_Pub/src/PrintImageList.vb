@@ -43,7 +43,6 @@ Friend Class PrintImageList
 
     Public Shared Sub Print(ByVal ImageLst As List(Of System.Drawing.Image), ByVal ReportName As String)
         ReportTitle = ReportName
-        Dim bGenerateSummary As Boolean = True
 
         ' IsIni is cleared only here, so the left offset is worked out once per Print call and
         ' reused by both the preview pass and the print pass.
