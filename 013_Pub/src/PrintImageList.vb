@@ -133,22 +133,22 @@ Friend Class PrintImageList
                 ' The offset is based on the first image's width only, so the grid is centred
                 ' exactly when every image shares that width. An empty list throws here and ends
                 ' in the error box.
-                Dim NeedPics As Integer = ImageList(0).Size.Width  '图片大小
-                Dim PageSize As Integer = e.PageBounds.Width
-                Dim JudgePages As Integer = 1
+                Dim ImageWidth As Integer = ImageList(0).Size.Width  '图片大小
+                Dim PageWidth As Integer = e.PageBounds.Width
+                Dim ColumnCount As Integer = 1
                 ' Finds the first column count whose leftover width is at most one image width,
                 ' then splits that leftover in two. Example: width 200 on a page 827 wide: 3
                 ' columns leave 827 - (600 + 40) = 187, so IniLeft = 94, because CInt rounds 93.5
                 ' to even.
                 Do
-                    Dim RestOfPage = PageSize - (JudgePages * NeedPics + (JudgePages - 1) * 20)
-                    If RestOfPage <= NeedPics Then
+                    Dim RestOfPage = PageWidth - (ColumnCount * ImageWidth + (ColumnCount - 1) * 20)
+                    If RestOfPage <= ImageWidth Then
                         IniLeft = CInt(RestOfPage / 2)
                         Exit Do
                     End If
 
-                    JudgePages += 1
-                    If JudgePages > 20 Then Exit Do
+                    ColumnCount += 1
+                    If ColumnCount > 20 Then Exit Do
                 Loop
 
                 ' A leftover of zero or less falls back to the left margin.
