@@ -299,17 +299,17 @@ Public Class DortavoDefine
     ''' Cached after the first successful build, so a later change to the configured language has no
     ''' effect while the process runs.
     ''' </summary>
-    Private Shared tmpCultureInfo As CultureInfo = Nothing
+    Private Shared _CultureInfo As CultureInfo = Nothing
     Public Shared Sub SetCurrentCulture()
         Try
-            If tmpCultureInfo Is Nothing Then
+            If _CultureInfo Is Nothing Then
                 Dim strLang As String = Func.GetNodeLanguage()
                 strLang = GetCultureName(strLang)
-                tmpCultureInfo = New CultureInfo(strLang)
+                _CultureInfo = New CultureInfo(strLang)
             End If
             ' Sets the UI culture only for the calling thread. Other threads keep their own
             ' culture. If anything fails, the error is logged and the culture is left unchanged.
-            Thread.CurrentThread.CurrentUICulture = tmpCultureInfo
+            Thread.CurrentThread.CurrentUICulture = _CultureInfo
         Catch ex As Exception
             Func.WriteLog("DortavoDefine.SetCurrentCulture", ex.Message)
         End Try
