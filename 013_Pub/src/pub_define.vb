@@ -54,7 +54,7 @@ Public Class DortavoDefine
             Case Else
                 ' Hex gives uppercase digits with no prefix, so 26 becomes "Code:1A" and -1
                 ' becomes "Code:FFFFFFFF".
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
@@ -105,7 +105,7 @@ Public Class DortavoDefine
                 strTemp = Lang.GetString("Dortavo_VerificationSource_Face")
             ' Flag combinations not listed here, such as 19 or 23, are shown as raw hex.
             Case Else
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
@@ -231,7 +231,7 @@ Public Class DortavoDefine
             Case 64
                 strTemp = Lang.GetString("Dortavo_EventAlarmCode_DegradeRegPass")
             Case Else
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
