@@ -93,7 +93,7 @@ Public Class EventCenter
                         DBWorker.PatchDoorlog(IEn, Cmd)
                         ' Only RelayType 3 goes through SoftVerify, which reuses the same open
                         ' command.
-                        If IEn.RelayType = 3 Then
+                        If IEn.RelayType = RelayMode.Software Then
                             SoftVerify.DoCheck(IEn, Cmd, Ea.ChannelID)
                         End If
 

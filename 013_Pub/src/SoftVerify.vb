@@ -233,7 +233,7 @@ Public Class SoftVerify
     ''' The caller owns cmd and its connection. Its CommandText is overwritten here.
     ''' </summary>
     Public Shared Sub DoCheck(ByVal Log As TaldaLia.Entity.DoorLogEntity, ByVal cmd As System.Data.Common.DbCommand, ByVal ChannelID As String)
-        If Log.RelayType <> 3 Then Exit Sub
+        If Log.RelayType <> TaldaLia.Define.RelayMode.Software Then Exit Sub
         If String.IsNullOrEmpty(Log.EmployeeID) Then
             ' Returns without sending any open or deny request.
             Log.EventAlarmCodeInt32 = 7
