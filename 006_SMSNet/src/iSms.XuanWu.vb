@@ -97,7 +97,7 @@ Friend Class XuanWu
     ''' <param name="Result">Left Amount.</param>
     ''' <param name="Message">Success or Failed,if failed,then the reason.</param>
     ''' <returns>True if succeed. Otherwise,False.</returns>
-    Public Function QuerySMSAmountLeft1(ByVal P As Para, ByRef Result As Integer, ByRef Message As String) As Boolean Implements iSMS.QuerySMSAmountLeft
+    Public Function QuerySMSAmountLeft(ByVal P As Para, ByRef Result As Integer, ByRef Message As String) As Boolean Implements iSMS.QuerySMSAmountLeft
         Try
             Message = "No Support"
             Return False
