@@ -160,7 +160,6 @@ Public Class DBFactory
     Private Shared Function GetInternetConnString() As String
         Dim DBConnectionStr As String = String.Empty
         Dim Dbfilename As String = String.Empty
-        Dim PortIndex As Integer
         Dim ServerName As String
         Dim DatabaseName As String
         Dim Account As String
@@ -180,7 +179,6 @@ Public Class DBFactory
             _DBtype = DatabaseType.SQLServer
             ' A "host,port" value goes into Data Source unchanged.
             ServerName = Func.GetNodeValue("Connection/InternetIP")
-            PortIndex = ServerName.IndexOf(",")
             DatabaseName = Func.GetNodeValue("Connection/DatabaseName")
             Dim ConnType As String = Func.GetNodeValue("Connection/IsNT")
 

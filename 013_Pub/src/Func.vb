@@ -91,7 +91,7 @@ Public Class Func
     Public Shared Sub WriteConfig(ByVal Values As Dictionary(Of String, String), ByVal ParentKey As String)
         SyncLock LockObj
             Dim doc As XmlDocument = LoadDocument()
-            Dim parent As XmlElement = GetOrCreate(doc, ParentKey)
+            GetOrCreate(doc, ParentKey)
             For Each kv As KeyValuePair(Of String, String) In Values
                 GetOrCreate(doc, If(String.IsNullOrEmpty(ParentKey), kv.Key, ParentKey & "/" & kv.Key)).InnerText = If(kv.Value, String.Empty)
             Next
