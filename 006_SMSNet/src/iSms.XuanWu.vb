@@ -34,10 +34,9 @@ Friend Class XuanWu
             'Encode Chinese Character
             Content = HttpUtility.UrlEncode(Content, myEncode)
             'Configer Web Message
-            Dim weburl As String = urlRoot
             Dim strCommand As String = "?username=" + HttpUtility.UrlEncode(Account, myEncode) + "&password=" + HttpUtility.UrlEncode(Password, myEncode) + "&to=" + HttpUtility.UrlEncode(Phone, myEncode) + "&text=" + Content + "&subid=&msgtype=1"
             'Get Message , 0 is success,others is something wrong.
-            Dim strResult As String = Func.GetHttpGet(weburl + strCommand)
+            Dim strResult As String = Func.GetHttpGet(urlRoot + strCommand)
             If strResult = "0" Then
                 Return True
             Else
@@ -117,10 +116,9 @@ Friend Class XuanWu
             'Encode Chinese Character
             Dim Content As String = HttpUtility.UrlEncode(P.Content, myEncode)
 
-            Dim weburl As String = urlRoot
             Dim strCommand As String = "?username=" + HttpUtility.UrlEncode(P.UserName, myEncode) + "&password=" + HttpUtility.UrlEncode(P.Password, myEncode) + "&to=" + HttpUtility.UrlEncode(P.Phone, myEncode) + "&text=" + Content + "&subid=&msgtype=1"
             'Get Message , 0 is success,others is something wrong.
-            Dim strResult As String = Func.GetHttpGet(weburl + strCommand)
+            Dim strResult As String = Func.GetHttpGet(urlRoot + strCommand)
             If strResult = "0" Then
                 Return True
             Else
