@@ -45,10 +45,10 @@ Public Class Symmetric
 
         Dim cryptBuf() As Byte = myEncoding.GetBytes(Value)
         Dim memStr As New System.IO.MemoryStream()
-        Dim decStr As System.Security.Cryptography.CryptoStream = New System.Security.Cryptography.CryptoStream(memStr, trans, System.Security.Cryptography.CryptoStreamMode.Write)
-        decStr.Write(cryptBuf, 0, cryptBuf.Length)
-        decStr.FlushFinalBlock()
-        decStr.Close()
+        Dim encStr As System.Security.Cryptography.CryptoStream = New System.Security.Cryptography.CryptoStream(memStr, trans, System.Security.Cryptography.CryptoStreamMode.Write)
+        encStr.Write(cryptBuf, 0, cryptBuf.Length)
+        encStr.FlushFinalBlock()
+        encStr.Close()
         Dim bRet() As Byte = memStr.ToArray
         Return Convert.ToBase64String(bRet)
     End Function
