@@ -54,7 +54,7 @@ Public Class DortavoDefine
             Case Else
                 ' Hex gives uppercase digits with no prefix, so 26 becomes "Code:1A" and -1
                 ' becomes "Code:FFFFFFFF".
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
@@ -105,7 +105,7 @@ Public Class DortavoDefine
                 strTemp = Lang.GetString("Dortavo_VerificationSource_Face")
             ' Flag combinations not listed here, such as 19 or 23, are shown as raw hex.
             Case Else
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
@@ -231,7 +231,7 @@ Public Class DortavoDefine
             Case 64
                 strTemp = Lang.GetString("Dortavo_EventAlarmCode_DegradeRegPass")
             Case Else
-                strTemp = "Code:" & Hex(intN).ToString
+                strTemp = "Code:" & Hex(intN)
         End Select
         Return strTemp
     End Function
@@ -299,17 +299,17 @@ Public Class DortavoDefine
     ''' Cached after the first successful build, so a later change to the configured language has no
     ''' effect while the process runs.
     ''' </summary>
-    Private Shared tmpCultureInfo As CultureInfo = Nothing
+    Private Shared _CultureInfo As CultureInfo = Nothing
     Public Shared Sub SetCurrentCulture()
         Try
-            If tmpCultureInfo Is Nothing Then
+            If _CultureInfo Is Nothing Then
                 Dim strLang As String = Func.GetNodeLanguage()
                 strLang = GetCultureName(strLang)
-                tmpCultureInfo = New CultureInfo(strLang)
+                _CultureInfo = New CultureInfo(strLang)
             End If
             ' Sets the UI culture only for the calling thread. Other threads keep their own
             ' culture. If anything fails, the error is logged and the culture is left unchanged.
-            Thread.CurrentThread.CurrentUICulture = tmpCultureInfo
+            Thread.CurrentThread.CurrentUICulture = _CultureInfo
         Catch ex As Exception
             Func.WriteLog("DortavoDefine.SetCurrentCulture", ex.Message)
         End Try
