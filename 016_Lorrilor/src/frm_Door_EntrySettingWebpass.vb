@@ -74,7 +74,7 @@ Public Class frm_Door_EntrySettingWebpass
             Me.cbo_AccessLogRecord.Items.Add(Lang.GetString("Form_Door_EntryLogRecordable_Record"))
             Me.cbo_AccessLogRecord.Items.Add(Lang.GetString("Form_Door_EntryLogRecordable_TA"))
 
-            ' Index 0 means not needed and 1 means needed, as written with parameter 11.
+            ' Index 0 means not needed and 1 means needed, as written with LockReleaseTimeZoneIndex.
             Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.Items.Add(Lang.GetString("Form_Door_LockRelease_TimeZone_FirstCard_NotNeeded"))
             Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.Items.Add(Lang.GetString("Form_Door_LockRelease_TimeZone_FirstCard_Needed"))
         Catch ex As Exception
@@ -206,21 +206,21 @@ Public Class frm_Door_EntrySettingWebpass
             Dim ParaLst As New List(Of Request.DoorSettingRequest.DoorPara)
             ' A combo with no selection gives Zonelst(-1), which throws; the catch below shows the
             ' message and nothing is sent.
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(7, Zonelst(Me.cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(8, Zonelst(Me.cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(9, Zonelst(Me.cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(10, Zonelst(Me.cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0))
-            ' Parameter 11 carries the first-card choice as its second value, so the two
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.CardAndPersonalPasswordTimeZoneIndex, Zonelst(Me.cbo_CardAndPersonalPasswordTimeZoneIndex.SelectedIndex), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.CommonPasswordTimeZoneIndex, Zonelst(Me.cbo_CommonPasswordTimeZoneIndex.SelectedIndex), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.CardOnlyTimeZoneIndex, Zonelst(Me.cbo_CardOnlyTimeZoneIndex.SelectedIndex), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.CardOrCommonPasswordTimeZoneIndex, Zonelst(Me.cbo_CardOrCommonPasswordTimeZoneIndex.SelectedIndex), 0))
+            ' LockReleaseTimeZoneIndex carries the first-card choice as its second value, so the two
             ' lock-release combos are written together.
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(11, Zonelst(Me.cbo_LockReleaseTimeZoneIndex.SelectedIndex), Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(12, Zonelst(Me.cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
-            ' Parameter 13 carries both anti-passback levels, in first and out second.
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(13, CInt(Me.nup_AntiPassBackINLevel.Value), CInt(Me.nup_AntiPassBackOutLevel.Value)))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(16, CInt(Me.nup_LockReleaseTime.Value), 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(17, CInt(Me.nup_DoorOpenDelayTime.Value), 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(18, Me.cbo_AccessLogRecord.SelectedIndex, 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(20, Me.cbo_DoorSensorMode.SelectedIndex, 0))
-            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(21, CInt(Me.nup_DoorRelayDelayTime.Value), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.LockReleaseTimeZoneIndex, Zonelst(Me.cbo_LockReleaseTimeZoneIndex.SelectedIndex), Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.ExitButtonTimeZoneIndex, Zonelst(Me.cbo_ExitButtonTimeZoneIndex.SelectedIndex), 0))
+            ' AntiPassBackLevel carries both anti-passback levels, in first and out second.
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.AntiPassBackLevel, CInt(Me.nup_AntiPassBackINLevel.Value), CInt(Me.nup_AntiPassBackOutLevel.Value)))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.LockReleaseTime, CInt(Me.nup_LockReleaseTime.Value), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.DoorOpenDelayTime, CInt(Me.nup_DoorOpenDelayTime.Value), 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.AccessLogRecord, Me.cbo_AccessLogRecord.SelectedIndex, 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.DoorSensorMode, Me.cbo_DoorSensorMode.SelectedIndex, 0))
+            ParaLst.Add(New Request.DoorSettingRequest.DoorPara(Request.DoorSettingRequest.ParameterType.StillOpenDelayTime, CInt(Me.nup_DoorRelayDelayTime.Value), 0))
             Dim reqObj As New Request.DoorSettingRequest(_TerminalID, CByte(_DoorNo), ParaLst)
             Dim Ea As New Service.ExecuteArgz(chnlID, reqObj)
             Dim lst As New List(Of Service.ExecuteArgz)
