@@ -139,8 +139,8 @@ Public Class frm_Door_EntrySettingBF670W
     Public Sub HandleGetDataEntity(ByVal Ea As Service.ExecuteArgz)
         Try
             ' Replies of any other command type are ignored, and the handler stays subscribed
-            ' until a 145 reply or the timeout.
-            If CInt(Ea.CommandType) <> 145 Then
+            ' until a GetDoorSettingForBF reply or the timeout.
+            If Ea.CommandType <> Define.CommandType.GetDoorSettingForBF Then
                 Return
             End If
             RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
