@@ -164,7 +164,7 @@ Public Class frm_Door_EntrySettingBF670W
     Public Sub DisplayAsync(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim Ea As Service.ExecuteArgz = CType(sender, Service.ExecuteArgz)
-            Dim Entity As GetDoorSettingForBFEntity = CType(CObj(Ea.CallbackEntity), GetDoorSettingForBFEntity)
+            Dim Entity As GetDoorSettingForBFEntity = CType(Ea.CallbackEntity, GetDoorSettingForBFEntity)
             If Ea.IsCompleted Then
                 ' A zone ID from the device that is not in Zonelst leaves its combo unselected
                 ' (index -1). Clicking OK afterwards then makes Zonelst.Item(-1) throw, and the
@@ -236,9 +236,9 @@ Public Class frm_Door_EntrySettingBF670W
                 ' ini must match the device's encoding. A value past the last item throws
                 ' ArgumentOutOfRangeException. The Catch below then stops filling, and every field
                 ' after it keeps its old content.
-                Me.cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex = CInt(Entity.MultipleBadgeTimeZoneIndex_DoubleTriple)
-                Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex = CInt(Entity.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple)
-                Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex = CInt(Entity.LockReleaseTimeZoneIndex_AfterFirstCardNeeded)
+                Me.cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex = Entity.MultipleBadgeTimeZoneIndex_DoubleTriple
+                Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex = Entity.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple
+                Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex = Entity.LockReleaseTimeZoneIndex_AfterFirstCardNeeded
 
 
                 ' NumericUpDown.Value throws when outside Minimum/Maximum. The anti-passback
@@ -249,14 +249,14 @@ Public Class frm_Door_EntrySettingBF670W
                 Me.nup_LockReleaseTime.Value = Entity.LockReleaseTime
                 Me.nup_DoorOpenDelayTime.Value = Entity.DoorOpenDelayTime
 
-                Me.cbo_AccessLogRecord.SelectedIndex = CInt(Entity.AccessLogRecord)
-                Me.cbo_DoorSensorMode.SelectedIndex = CInt(Entity.DoorSensorMode)
-                Me.cbo_DualInterlockingChecking.SelectedIndex = CInt(Entity.DualInterlockingChecking)
+                Me.cbo_AccessLogRecord.SelectedIndex = Entity.AccessLogRecord
+                Me.cbo_DoorSensorMode.SelectedIndex = Entity.DoorSensorMode
+                Me.cbo_DualInterlockingChecking.SelectedIndex = Entity.DualInterlockingChecking
                 Me.nup_LockReleaseTime_Out.Value = Entity.LockReleaseTime_Out
                 Me.nup_DoorOpenDelayTime_Out.Value = Entity.DoorOpenDelayTime_Out
                 Me.cbo_DoorRelayEnergied.SelectedIndex = CInt(Entity.DoorRelayEnergized)
-                Me.cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex = CInt(Entity.MultipleBadgeTimeZoneIndex_DoubleTriple_Out)
-                Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex = CInt(Entity.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple_Out)
+                Me.cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex = Entity.MultipleBadgeTimeZoneIndex_DoubleTriple_Out
+                Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex = Entity.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple_Out
             Else
                 MyBox.Show(Ea.ErrorMessage, "", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
