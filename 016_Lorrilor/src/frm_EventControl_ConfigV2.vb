@@ -269,7 +269,7 @@ Public Class frm_EventControl_ConfigV2
                 e.Graphics.FillRectangle(New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor), e.CellBounds)
 
                 e.Graphics.DrawLine(gridLinePen, e.CellBounds.Left, _
-             e.CellBounds.Bottom - CInt(1), e.CellBounds.Right - CInt(1), e.CellBounds.Bottom - CInt(1))
+             e.CellBounds.Bottom - 1, e.CellBounds.Right - 1, e.CellBounds.Bottom - 1)
 
                 If e.ColumnIndex = 1 Then
                     Dim s As String = Pub.Lang.GetString("Form_EventControl_EventName")
@@ -290,10 +290,10 @@ Public Class frm_EventControl_ConfigV2
                         e.Graphics.FillRectangle(New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor), e.CellBounds)
 
                         e.Graphics.DrawLine(gridLinePen, e.CellBounds.Left, _
-                     e.CellBounds.Bottom - CInt(1), e.CellBounds.Right - CInt(1), e.CellBounds.Bottom - CInt(1))
+                     e.CellBounds.Bottom - 1, e.CellBounds.Right - 1, e.CellBounds.Bottom - 1)
 
                         ''draw the grid line at the right side of the cell
-                        e.Graphics.DrawLine(gridLinePen, e.CellBounds.Right - CInt(1), e.CellBounds.Top, e.CellBounds.Right - CInt(1), e.CellBounds.Bottom)
+                        e.Graphics.DrawLine(gridLinePen, e.CellBounds.Right - 1, e.CellBounds.Top, e.CellBounds.Right - 1, e.CellBounds.Bottom)
 
                         If Not IsNothing(e.Value) Then
                             Using ForeBrush As Brush = New SolidBrush(Me.DataGridView1.ForeColor)
