@@ -132,7 +132,7 @@ Public Class frm_EventControl_ConfigV2
             For i As Integer = -2 To 13
                 Dim row As DataRow = myTable.NewRow
                 row.Item("EventID") = i
-                Select Case i - -2
+                Select Case i + 2
                     Case 0
                         row.Item("EventName") = Pub.Lang.GetString("Form_EventControl_TimeLast")
                     Case 1
