@@ -338,23 +338,17 @@ Public Class frm_LogExport
                         Dim DateFlag As Boolean = True
                         Select Case m_Element.FeildName
                             Case "Year"
-                                Dim TempValue As Integer = dt.Year
-                                temp = TempValue.ToString.PadLeft(4, "0"c)
+                                temp = dt.Year.ToString.PadLeft(4, "0"c)
                             Case "Month"
-                                Dim TempValue As Integer = dt.Month
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Month.ToString.PadLeft(2, "0"c)
                             Case "Day"
-                                Dim TempValue As Integer = dt.Day
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Day.ToString.PadLeft(2, "0"c)
                             Case "Hour"
-                                Dim TempValue As Integer = dt.Hour
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Hour.ToString.PadLeft(2, "0"c)
                             Case "Minute"
-                                Dim TempValue As Integer = dt.Minute
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Minute.ToString.PadLeft(2, "0"c)
                             Case "Second"
-                                Dim TempValue As Integer = dt.Second
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Second.ToString.PadLeft(2, "0"c)
                             Case Else
                                 DateFlag = False
                         End Select
