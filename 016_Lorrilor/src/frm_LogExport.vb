@@ -307,7 +307,7 @@ Public Class frm_LogExport
                     ' A missing or non-numeric Digit leaves the width at 0, so padded ID fields
                     ' and date parts come out as empty text.
                     If IsNumeric(m_Element.Digit) Then
-                        digit = CInt(m_Element.Digit)
+                        digit = m_Element.Digit
                     End If
 
                     If VisibleColList.Contains(m_Element.FeildName) Then
