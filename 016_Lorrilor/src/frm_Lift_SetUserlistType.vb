@@ -54,10 +54,10 @@ Public Class frm_Lift_SetUserlistType
             Dim EA = CType(Sender, ExecuteArgz)
             If EA.IsCompleted = True Then
                 Dim liftUserlistTypeEntity = CType(EA.CallbackEntity, LiftUserlistTypeEntity)
-                Select Case CInt(liftUserlistTypeEntity.UserlistType)
-                    Case 0
+                Select Case liftUserlistTypeEntity.UserlistType
+                    Case SetLiftUserlistTypeRequest.LiftUserType.BlackList
                         Me.radBlacklist.Checked = True
-                    Case 1
+                    Case SetLiftUserlistTypeRequest.LiftUserType.WhiteList
                         Me.radWhitelist.Checked = True
                     ' For any other value neither option is checked, and OK then sends nothing
                     ' until the operator picks one.
