@@ -184,7 +184,7 @@ Public Class frm_IPCameraConfig
 
             ' Requests for all terminals are built before any is sent. A bad port in any row
             ' aborts the whole write and keeps the form open.
-            Dim arraykk As New List(Of ExecuteArgz), Form As Form, tmp As ConfigureSystemParameterRequest
+            Dim EaList As New List(Of ExecuteArgz), Form As Form, tmp As ConfigureSystemParameterRequest
             For i = 0 To TIDList.Count - 1
                 _TerminalID = TIDList(i)
                 _ChannelID = Terminal.GetChannelID(_TerminalID)
@@ -195,42 +195,42 @@ Public Class frm_IPCameraConfig
                     Case LorrilorDefine.ModelType.DORTAVO
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "1|" & txt_IP1.Text.Trim & "|" & CInt(txt_Port1.Text.Trim) & "|" & cbo_Type1.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "2|" & txt_IP2.Text.Trim & "|" & CInt(txt_Port2.Text.Trim) & "|" & cbo_Type2.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "3|" & txt_IP3.Text.Trim & "|" & CInt(txt_Port3.Text.Trim) & "|" & cbo_Type3.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "4|" & txt_IP4.Text.Trim & "|" & CInt(txt_Port4.Text.Trim) & "|" & cbo_Type4.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "5|" & txt_IP5.Text.Trim & "|" & CInt(txt_Port5.Text.Trim) & "|" & cbo_Type5.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "6|" & txt_IP6.Text.Trim & "|" & CInt(txt_Port6.Text.Trim) & "|" & cbo_Type6.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "7|" & txt_IP7.Text.Trim & "|" & CInt(txt_Port7.Text.Trim) & "|" & cbo_Type7.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
 
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "8|" & txt_IP8.Text.Trim & "|" & CInt(txt_Port8.Text.Trim) & "|" & cbo_Type8.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
                     Case Else
                         tmp = New ConfigureSystemParameterRequest(_TerminalID, ConfigureSystemParameterRequest.ParameterType.IPCameraIP)
                         tmp.Value = "1|" & txt_IP1.Text.Trim & "|" & CInt(txt_Port1.Text.Trim) & "|" & cbo_Type1.SelectedIndex.ToString()
-                        arraykk.Add(New Service.ExecuteArgz(_ChannelID, tmp))
+                        EaList.Add(New Service.ExecuteArgz(_ChannelID, tmp))
                 End Select
             Next
-            Form = Executor.CreateForm(arraykk, Nothing, "")
+            Form = Executor.CreateForm(EaList, Nothing, "")
             Form.ShowDialog()
             ' Closes only after the executor dialog has been closed.
             Me.Close()
