@@ -46,8 +46,7 @@ Public Class frm_ChooseTerminal
 
         ' A group ID of zero or less leaves the filter as Nothing.
         If PersonGroupID > 0 Then
-            Dim terlist = DBStore.GetPersonGroupTerminalListByGroupID(PersonGroupID)
-            _TidFilter = terlist
+            _TidFilter = DBStore.GetPersonGroupTerminalListByGroupID(PersonGroupID)
         End If
 
     End Sub
