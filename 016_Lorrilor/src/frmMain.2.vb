@@ -192,8 +192,7 @@ Partial Public Class frmMain
                 Case Para.LogoDisplay.Customized
                     pnl_Menu.AutoSize = False
                     Me.pic_LogoMenu.Visible = True
-                    Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(Para.LogoDisplay_ImagePath)
-                    Me.pic_LogoMenu.Image = img
+                    Me.pic_LogoMenu.Image = System.Drawing.Image.FromFile(Para.LogoDisplay_ImagePath)
                 Case Para.LogoDisplay.UnDefined
                     pnl_Menu.AutoSize = False
                     Me.pic_LogoMenu.Visible = True
