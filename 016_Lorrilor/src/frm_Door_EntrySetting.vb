@@ -242,12 +242,12 @@ Public Class frm_Door_EntrySetting
                 ' NumericUpDown.Value throws when a value falls outside Minimum and Maximum. Lock
                 ' release and door open times allow 1 to 65535, so a 0 from the controller ends
                 ' the fill at that field.
-                Me.nup_AntiPassBackINLevel.Value = CType(ent.AntiPassBackINLevel, Decimal)
-                Me.nup_AntiPassBackOutLevel.Value = CType(ent.AntiPassBackOutLevel, Decimal)
+                Me.nup_AntiPassBackINLevel.Value = ent.AntiPassBackINLevel
+                Me.nup_AntiPassBackOutLevel.Value = ent.AntiPassBackOutLevel
                 Me.cbo_DualInterlockingChecking.SelectedIndex = ent.DualInterlockingChecking
                 Me.cbo_RemoteGrantNeeded.SelectedIndex = ent.RemoteGrantNeeded
-                Me.nup_LockReleaseTime.Value = CType(ent.LockReleaseTime, Decimal)
-                Me.nup_DoorOpenDelayTime.Value = CType(ent.DoorOpenDelayTime, Decimal)
+                Me.nup_LockReleaseTime.Value = ent.LockReleaseTime
+                Me.nup_DoorOpenDelayTime.Value = ent.DoorOpenDelayTime
                 Me.cbo_AccessLogRecord.SelectedIndex = ent.AccessLogRecord
                 Me.cbo_DoorSensorMode.SelectedIndex = ent.DoorSensorMode
                 Me.nup_DoorRelayDelayTime.Value = ent.StillOpenDelayTime
