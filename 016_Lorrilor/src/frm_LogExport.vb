@@ -307,7 +307,7 @@ Public Class frm_LogExport
                     ' A missing or non-numeric Digit leaves the width at 0, so padded ID fields
                     ' and date parts come out as empty text.
                     If IsNumeric(m_Element.Digit) Then
-                        digit = CInt(m_Element.Digit)
+                        digit = m_Element.Digit
                     End If
 
                     If VisibleColList.Contains(m_Element.FeildName) Then
@@ -338,23 +338,17 @@ Public Class frm_LogExport
                         Dim DateFlag As Boolean = True
                         Select Case m_Element.FeildName
                             Case "Year"
-                                Dim TempValue As Integer = dt.Year
-                                temp = TempValue.ToString.PadLeft(4, "0"c)
+                                temp = dt.Year.ToString.PadLeft(4, "0"c)
                             Case "Month"
-                                Dim TempValue As Integer = dt.Month
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Month.ToString.PadLeft(2, "0"c)
                             Case "Day"
-                                Dim TempValue As Integer = dt.Day
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Day.ToString.PadLeft(2, "0"c)
                             Case "Hour"
-                                Dim TempValue As Integer = dt.Hour
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Hour.ToString.PadLeft(2, "0"c)
                             Case "Minute"
-                                Dim TempValue As Integer = dt.Minute
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Minute.ToString.PadLeft(2, "0"c)
                             Case "Second"
-                                Dim TempValue As Integer = dt.Second
-                                temp = TempValue.ToString.PadLeft(2, "0"c)
+                                temp = dt.Second.ToString.PadLeft(2, "0"c)
                             Case Else
                                 DateFlag = False
                         End Select
