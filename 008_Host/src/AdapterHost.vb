@@ -13,7 +13,7 @@ Public Class SendingQueue
 
         Select Case Ea.CommandType
             Case TaldaLia.Define.CommandType.RegisterModifyUserData '更新员工数据包含员工和卡，员工和指纹，员工和人脸
-                Dim Tmp As TaldaLia.Request.RegisterModifyUserDataRequest
+                Dim UserRequest As TaldaLia.Request.RegisterModifyUserDataRequest
                 ' A terminal missing from the live list reports Unkown and falls to Case Else,
                 ' which sends the employee-ID format. The BF models go there too.
                 Select Case Terminals.GetModelType(Ea.TerminalID)
@@ -22,17 +22,17 @@ Public Class SendingQueue
                     Case Terminals.ModelType.TA
                         ' Under late binding this assignment throws InvalidCastException if
                         ' the request is not a RegisterModifyUserDataRequest.
-                        Tmp = Ea.Request
-                        En.BytesData = Tmp.GetBytesDataOfTA
+                        UserRequest = Ea.Request
+                        En.BytesData = UserRequest.GetBytesDataOfTA
                     Case Terminals.ModelType.AC
-                        Tmp = Ea.Request
-                        En.BytesData = Tmp.GetBytesDataOfAC
+                        UserRequest = Ea.Request
+                        En.BytesData = UserRequest.GetBytesDataOfAC
                     Case Terminals.ModelType.FVein
                         Dim Req As TaldaLia.Request.RegisterModifyUserDataRequest = Ea.Request
                         En.BytesData = Req.GetBytesDataWithEmployeeIDAndFVein
                     Case Else
-                        Tmp = Ea.Request
-                        En.BytesData = Tmp.GetBytesDataWithEmployeeID(Terminals.GetModelID(Ea.TerminalID))
+                        UserRequest = Ea.Request
+                        En.BytesData = UserRequest.GetBytesDataWithEmployeeID(Terminals.GetModelID(Ea.TerminalID))
                 End Select
             Case Else
                 En.BytesData = Ea.Request.ByteData
