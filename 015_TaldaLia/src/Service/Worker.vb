@@ -254,7 +254,7 @@ Norm:
                 exargz.CommandType = Func.GetCommandType(B)
                 exargz.ChannelID = ChannelID
                 Select Case B(8)
-                    Case 0
+                    Case Define.ResultCode.Success
                         exargz.IsCompleted = True
                     Case 3
                         If exargz.CommandType = Define.CommandType.UserDeletion Then
@@ -848,7 +848,7 @@ Norm:
                         Case 1, 2, 12, &HF, &H10, &H1F, &H20, &H27
                             mu = False
                             SendDoorSensorRequest()
-                        Case 18, &H3C
+                        Case Define.OPEventLogtype.Fire, &H3C
                             mu = False
                             SendDoorRelayRequest()
                         Case Else

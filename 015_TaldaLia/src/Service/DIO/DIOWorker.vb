@@ -191,7 +191,7 @@ Namespace Service.DIO
                 ExeObj.MacAddress = MacAddress
                 ExeObj.CommandType = GetCommandType(B)
                 ExeObj.ChannelID = ChannelID
-                If B(8) = &H0 Then
+                If B(8) = ResultCode.Success Then
                     ExeObj.IsCompleted = True
                 Else
                     ExeObj.IsCompleted = False
