@@ -352,7 +352,7 @@ Public Class ConfigureSystemParameterRequest
         ' checksum positions depend on B.Length.
         SetLength(B)
         SetTerminlID(B, TerminalID)
-        B(8) = 22
+        B(8) = Define.CommandType.ConfigureSystemParameter
         B(9) = _TerminalParameter
         ' Computed last, after every other byte is set; any later write would invalidate it.
         B(B.Length - 2) = GetCheckSum(B)

@@ -44,7 +44,7 @@ Public Class GetSystemParameterRequest
             SetACK_STX_ETX(B)
             SetLength(B)
             SetTerminlID(B, TerminalID)
-            B(8) = 23
+            B(8) = Define.CommandType.GetSystemParameter
             B(9) = _TerminalParameter
             B(10) = GetCheckSum(B)
         Else
@@ -52,7 +52,7 @@ Public Class GetSystemParameterRequest
             SetACK_STX_ETX(B)
             SetLength(B)
             SetTerminlID(B, TerminalID)
-            B(8) = 23
+            B(8) = Define.CommandType.GetSystemParameter
             B(9) = _TerminalParameter
             B(10) = IPCameraIndex
             B(11) = GetCheckSum(B)
