@@ -325,12 +325,12 @@ Partial Class GetEntity
         Select Case B(8)
             Case Define.ResultCode.Success
                 Select Case B(16)
-                    Case 0
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SaveConfiguration
 
-                    Case 1 ' TerminalID
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACID ' TerminalID
                         Entity.TerminalID = Func.GetInt32FromBytes(B, 17, 2)
 
-                    Case 2 ' WG Reader Format
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WGReaderFormat ' WG Reader Format
                         ' 0 = 26bit
                         ' 1 = 34bit
                         Select Case B(17)
@@ -341,19 +341,19 @@ Partial Class GetEntity
                                 Entity.WGReaderFormat = Define.WGReaderType.WG34
                         End Select
 
-                    Case 3 ' DORTAVO IP
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACIPAddress ' DORTAVO IP
                         Entity.DortavoIPAddress = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 4 ' DORTAVO Subnet Mask
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DORTAVOSubnetMask ' DORTAVO Subnet Mask
                         Entity.DortavoSubnetMask = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 5 ' DORTAVO Gateway
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DORTAVOGateway ' DORTAVO Gateway
                         Entity.DortavoGateway = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 6 ' DORTAVO DNS
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACDNSServer ' DORTAVO DNS
                         Entity.DortavoDNS = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 7   ' control Mode
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ControlMode   ' control Mode
                         Select Case B(17)
                             Case 0
                                 Entity.ControlMode = TaldaLia.Request.ConfigureSystemParameterRequest.ControlMode.TwoDoorOneWay
@@ -361,9 +361,9 @@ Partial Class GetEntity
                                 Entity.ControlMode = TaldaLia.Request.ConfigureSystemParameterRequest.ControlMode.OneDoorTwoWay
                         End Select
 
-                    Case 8   ' Listen Port
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ListenPortNumber   ' Listen Port
                         Entity.ListenPort = Func.GetInt32FromBytes(B, 17, 2)
-                    Case 9 ' Anti-pass-back (1-Byte AntiPassBack data + 2-byte Tolerance time information)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AntiPassBack ' Anti-pass-back (1-Byte AntiPassBack data + 2-byte Tolerance time information)
 
                         If B(17) = 0 Then
                             Entity.AntiPassBack = Define.EnabledDisabledType.Disabled
@@ -374,7 +374,7 @@ Partial Class GetEntity
                         ' A 2-byte tolerance time follows the flag byte at offset 18.
                         Entity.AntiPassBackToleranceTime = Func.GetInt32FromBytes(B, 18, 2)
 
-                    Case 10 ' AntiDuress  (1-Byte AntiDuress data +3-byte password)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AntiDuress ' AntiDuress  (1-Byte AntiDuress data +3-byte password)
 
                         If B(17) = 0 Then
                             Entity.AntiDuress = Define.EnabledDisabledType.Disabled
@@ -386,25 +386,25 @@ Partial Class GetEntity
                             Entity.AntiDuressPassword &= Convert.ToChar(B(ByteIndex))
                         Next
 
-                    Case 11
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.Reserved
 
-                    Case 12  ' WebManagement Port
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WebManagementPort  ' WebManagement Port
                         Entity.WebManagementPort = Func.GetInt32FromBytes(B, 17, 2)
 
-                    Case 13 'Alarm trigger level
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AlarmTriggerLevel 'Alarm trigger level
                         Entity.AlarmTriggerLevel = B(17)
 
-                    Case 14 '  software updating IP (XXX.XXX.XXX.XXX)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoftwareIPAddress '  software updating IP (XXX.XXX.XXX.XXX)
                         ' The text runs from offset 17 up to, but not including, the last two
                         ' bytes of the packet, as in the ID-list readers.
                         For ByteIndex As Int32 = 17 To B.Length - 3
                             Entity.SoftwareIPAddress &= Convert.ToChar(B(ByteIndex))
                         Next
 
-                    Case 15 'DORTAVO IP of next level
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.NextSEMACIP 'DORTAVO IP of next level
                         Entity.NextDortavoIP = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 16 'IP CAMERA
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.IPCameraIP 'IP CAMERA
 
                         Entity.IPCameraIndex = B(17)
 
@@ -428,7 +428,7 @@ Partial Class GetEntity
                         End If
 
 
-                    Case 17
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WorkingMode
                         ' Values other than 0, 1 and 2 leave WorkingMode at its default.
                         Select Case B(17)
                             Case 0
@@ -438,10 +438,10 @@ Partial Class GetEntity
                             Case 2
                                 Entity.WorkingMode = TaldaLia.Request.ConfigureSystemParameterRequest.WorkingMode.DummyReader
                         End Select
-                    Case 18
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.TitleOnLCD
                         Entity.TitleOnLCD = Func.GetStringFromBytes(B, 17, 32)
 
-                    Case 20
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DoubleClockInControl
                         Select Case B(17)
                             Case 0
                                 Entity.DoubleClockInControl = Define.EnabledDisabledType.Disabled
@@ -449,10 +449,10 @@ Partial Class GetEntity
                                 Entity.DoubleClockInControl = Define.EnabledDisabledType.Enabled
                         End Select
 
-                    Case 21
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DoubleClockInterval
                         Entity.DoubleClockInterval = Func.GetInt32FromBytes(B, 17, 4)
 
-                    Case 22
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.CardNoDisplay
                         Select Case B(17)
                             Case 0
                                 Entity.CardNoDisplay = TaldaLia.Request.ConfigureSystemParameterRequest.CardNoDisplayType.Type10
@@ -460,7 +460,7 @@ Partial Class GetEntity
                                 Entity.CardNoDisplay = TaldaLia.Request.ConfigureSystemParameterRequest.CardNoDisplayType.Type16
                         End Select
 
-                    Case 23
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.CardIDDisplayFormat
                         Select Case B(17)
                             Case 0
                                 Entity.CardIDDisplayFormat = TaldaLia.Request.ConfigureSystemParameterRequest.CardIDDisplayFormatType.RawData
@@ -468,7 +468,7 @@ Partial Class GetEntity
                                 Entity.CardIDDisplayFormat = TaldaLia.Request.ConfigureSystemParameterRequest.CardIDDisplayFormatType.FacilityCodeAndCardNo
                         End Select
 
-                    Case 24
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.FunctionKeyTriggerMode
                         Select Case B(17)
                             Case 0
                                 Entity.FunctionKeyTriggerMode = TaldaLia.Request.ConfigureSystemParameterRequest.FunctionKeyTriggerModeType.Auto
@@ -476,41 +476,41 @@ Partial Class GetEntity
                                 Entity.FunctionKeyTriggerMode = TaldaLia.Request.ConfigureSystemParameterRequest.FunctionKeyTriggerModeType.Manual
                         End Select
 
-                    Case 25
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SecurityLevelSetting
                         Entity.SecurityLevelSetting = B(17)
 
-                    Case 26
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.VerifyMode
                         Entity.VerifyMode = B(17)
 
-                    Case 27
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoundForVerifyCard
                         Entity.SoundForVerifyCard = B(17)
 
-                    Case 28
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.RecordIllegalFPAccess
                         Entity.RecordIllegalFPAccess = B(17)
 
-                    Case 29
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ExternalReader
                         Entity.ExternalReader = B(17)
 
-                    Case 30
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AddUserCard
                         ' The card number is 8 bytes, returned as hexadecimal text.
                         Entity.AddUserCard = Func.GetInt64ofHexFromBytes(B, 17, 8)
 
-                    Case 31
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DeleteUserCard
                         Entity.DeleteUserCard = Func.GetInt64ofHexFromBytes(B, 17, 8)
 
-                    Case 32
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.BypassMode
                         Entity.BypassMode = B(17)
                         Entity.BypassModeBlackListEnabled = B(18)
 
-                    Case 33
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.LCDSleepTime
                         Entity.LCDSleepTime = B(17)
 
-                    Case 35
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoundForKeyPad
                         Entity.SoundForKeyPad = B(17)
 
-                    Case 36
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.RelayModeControl
 
-                    Case 37
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AnnouncementOnLCD
                         ' Two fixed 30-byte lines, the second starting at offset 47.
                         Entity.AnnouncementOnLCD1 = Func.GetStringFromBytes(B, 17, 30)
                         Entity.AnnouncementOnLCD2 = Func.GetStringFromBytes(B, 47, 30)
