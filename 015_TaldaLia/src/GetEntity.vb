@@ -548,9 +548,9 @@ Partial Class GetEntity
                 For Count = 0 To Math.Min(CInt(B(16)), (B.Length - 17) \ 13) - 1
                     Record = New Request.SetMultiBadgeIDRequest.MultiBadgeUserID
                     Record.Index = CInt(B(16 + Count * 13 + 1))
-                    Record.UserID01 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 2, 4), UInt32)
-                    Record.UserID02 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 6, 4), UInt32)
-                    Record.UserID03 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 10, 4), UInt32)
+                    Record.UserID01 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 2, 4)
+                    Record.UserID02 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 6, 4)
+                    Record.UserID03 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 10, 4)
                     Entity.ValueList.Add(Record)
                 Next
         End Select
@@ -995,7 +995,7 @@ Partial Class GetEntity
                 ' a whole record still fits, so trailing bytes shorter than 7 are ignored.
                 For Count = 16 To B.Length - 7 Step 7
                     Record = New Request.SetAlarmLevelRequestV2.AlarmGroup(B(Count))
-                    Record.LatchedTime = CType(Func.GetUInt16FromBytes(B, Count + 1), UInt16)
+                    Record.LatchedTime = Func.GetUInt16FromBytes(B, Count + 1)
 
                     Dim UnregisteredUser As UInt16 = Func.GetUInt16FromBytes(B, Count + 3)
                     ' The flag word is turned into a 16-character binary string, most significant

@@ -154,7 +154,7 @@ Namespace Request
 
             ' This must stay the last write, because anything stored after the checksum would not
             ' be covered by it.
-            ByteData((ByteData.Length - 2)) = CType(GetCheckSum(ByteData), Byte)
+            ByteData((ByteData.Length - 2)) = GetCheckSum(ByteData)
 
             Return ByteData
         End Function
@@ -315,7 +315,7 @@ Namespace Request
                 Array.Copy(FaceBuffer, 0, lByteData, lStartPos, FaceBuffer.Length)
             End If
 
-            lByteData((lByteData.Length - 2)) = CType(GetCheckSum(lByteData), Byte)
+            lByteData((lByteData.Length - 2)) = GetCheckSum(lByteData)
             Return lByteData
         End Function
 
@@ -429,7 +429,7 @@ Namespace Request
                 Next
             End If
 
-            byteData((byteData.Length - 2)) = CType(GetCheckSum(byteData), Byte)
+            byteData((byteData.Length - 2)) = GetCheckSum(byteData)
 
             Return byteData
         End Function
@@ -526,7 +526,7 @@ Namespace Request
                 Next
             End If
 
-            byteData((byteData.Length - 2)) = CType(GetCheckSum(byteData), Byte)
+            byteData((byteData.Length - 2)) = GetCheckSum(byteData)
 
             Return byteData
         End Function
@@ -620,7 +620,7 @@ Namespace Request
                 Next
             End If
 
-            byteData((byteData.Length - 2)) = CType(GetCheckSum(byteData), Byte)
+            byteData((byteData.Length - 2)) = GetCheckSum(byteData)
 
             Return byteData
         End Function
@@ -710,7 +710,7 @@ Namespace Request
                 ByteData(14) = 1
             End If
 
-            ByteData((ByteData.Length - 2)) = CType(GetCheckSum(ByteData), Byte)
+            ByteData((ByteData.Length - 2)) = GetCheckSum(ByteData)
 
             Return ByteData
         End Function
@@ -770,7 +770,7 @@ Namespace Request
                 End If
             Next
 
-            ByteData((ByteData.Length - 2)) = CType(GetCheckSum(ByteData), Byte)
+            ByteData((ByteData.Length - 2)) = GetCheckSum(ByteData)
 
             Return ByteData
         End Function
