@@ -303,7 +303,7 @@ Public Class Define
 
             ' Hex prints uppercase with no padding, and a negative value prints as two's
             ' complement, e.g. -1 gives "FFFFFFFF".
-            Case Else : strReturn = "Code:" & Hex(intN).ToString()
+            Case Else : strReturn = "Code:" & Hex(intN)
 
         End Select
 
@@ -337,7 +337,7 @@ Public Class Define
             Case &H18 : strReturn = "Fingerprint + AdminPassword"
             Case &H19 : strReturn = "Card + Fingerprint + AdminPassword"
 
-            Case Else : strReturn = "Code:" & Hex(intN).ToString()
+            Case Else : strReturn = "Code:" & Hex(intN)
 
         End Select
 
@@ -413,7 +413,7 @@ Public Class Define
 
             ' This is the only lookup that pads to two hex digits, so an unlisted &H3A gives
             ' "Code:3A" and any value below &H10 would gain a leading zero.
-            Case Else : strReturn = "Code:" & Hex(intN).ToString().PadLeft(2, "0"c)
+            Case Else : strReturn = "Code:" & Hex(intN).PadLeft(2, "0"c)
         End Select
         ' Trim removes the trailing space in the &H1B text.
         Return strReturn.Trim()
@@ -551,12 +551,12 @@ Public Class Define
             Case &HFA : strReturn = "Not Connected"
             Case &HFF : strReturn = "Unknown Error"
 
-            Case Else : strReturn = "Code:" & Hex(intN).ToString()
+            Case Else : strReturn = "Code:" & Hex(intN)
 
         End Select
 
         ' Any empty text becomes the hex code, so the result is never empty.
-        If String.IsNullOrEmpty(strReturn) Then strReturn = "Code:" & Hex(intN).ToString()
+        If String.IsNullOrEmpty(strReturn) Then strReturn = "Code:" & Hex(intN)
         If (TerminalID > 0) Then
             strReturn = "[" & TerminalID & "]" & strReturn
         End If

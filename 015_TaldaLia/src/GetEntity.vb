@@ -170,7 +170,7 @@ Partial Class GetEntity
             ' The serial number is 3 bytes at offset 17 and is shown in decimal and as 6-digit
             ' hex. For example, 1193046 becomes "1193046(123456)", and 255 becomes "255(0000FF)".
             Dim SerialNumberInt As Int32 = Func.GetInt32FromBytes(srcB, 17, 3)
-            Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).ToString.PadLeft(6, "0"c) & ")"
+            Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).PadLeft(6, "0"c) & ")"
             Entity.RegisteredUserNo = Func.GetInt32FromBytes(srcB, 20, 4)
             Entity.MaxUserCapacity = Func.GetInt32FromBytes(srcB, 24, 4)
             ' The firmware text takes at most 16 bytes from offset 28 and stops at the first zero
@@ -570,7 +570,7 @@ Partial Class GetEntity
                 End If
 
                 Dim SerialNumberInt As Int32 = Func.GetInt32FromBytes(B, 17, 3)
-                Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).ToString.PadLeft(6, "0"c) & ")"
+                Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).PadLeft(6, "0"c) & ")"
                 Entity.RegisteredUserNo = Func.GetInt32FromBytes(B, 20, 4)
                 Entity.MaxUserCapacity = Func.GetInt32FromBytes(B, 24, 4)
                 ' All 20 bytes are appended, including any zero bytes. This differs from
