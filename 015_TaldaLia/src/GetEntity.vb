@@ -618,9 +618,7 @@ Partial Class GetEntity
                 Case Else
                     UserType = Request.SetLiftUserlistTypeRequest.LiftUserType.WhiteList
             End Select
-            Dim Entity As New Entity.LiftUserlistTypeEntity(UserType)
-
-            Return Entity
+            Return New Entity.LiftUserlistTypeEntity(UserType)
         End If
         Return Nothing
     End Function

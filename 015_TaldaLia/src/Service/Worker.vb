@@ -434,7 +434,7 @@ Norm:
         Private Sub SendCallback(ByVal ar As IAsyncResult)
             Try
                 Dim handler As Socket = CType(ar.AsyncState, Socket)
-                Dim Amount As Int32 = handler.EndSend(ar)
+                handler.EndSend(ar)
             Catch ex As Exception
             End Try
         End Sub

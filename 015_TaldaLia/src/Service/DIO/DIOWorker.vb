@@ -141,8 +141,7 @@ Namespace Service.DIO
                         RecAmount = 0
                     End Try
                     Array.Clear(state.Buffer, 0, state.Buffer.Length)
-                    Dim flags As SocketFlags = SocketFlags.None
-                    handler.BeginReceive(state.Buffer, 0, state.BufferSize, flags, New AsyncCallback(AddressOf ReadCallback), state)
+                    handler.BeginReceive(state.Buffer, 0, state.BufferSize, SocketFlags.None, New AsyncCallback(AddressOf ReadCallback), state)
                 End If
             Catch ex As Exception
 
@@ -161,8 +160,8 @@ Namespace Service.DIO
                     End If
                     If B.Length > NewLength Then
                         Dim d As Integer = B.Length - NewLength
-                        Dim T(d - 1) As Byte, _tempByte() As Byte = B
-                        Array.Copy(_tempByte, NewLength, T, 0, d)
+                        Dim T(d - 1) As Byte
+                        Array.Copy(B, NewLength, T, 0, d)
                         B = T
                         SplitData(B)
                     Else
@@ -257,7 +256,7 @@ Namespace Service.DIO
         Private Sub SendCallback(ByVal ar As IAsyncResult)
             Try
                 Dim handler As Socket = CType(ar.AsyncState, Socket)
-                Dim bytesSent As Integer = handler.EndSend(ar)
+                handler.EndSend(ar)
             Catch ex As Exception
 
             End Try
