@@ -799,7 +799,7 @@ Partial Class GetEntity
                 For Count = 0 To Math.Min(CInt(B(16)), (B.Length - 17) \ 6) - 1
                     Record = New Request.SetAlarmLevelRequest.AlarmLevel
                     Record.Index = CInt(B(16 + Count * 6 + 1))
-                    Record.e = CInt(B(16 + Count * 6 + 2))
+                    Record.Level = CInt(B(16 + Count * 6 + 2))
                     Record.LatchedTime = CType(Func.GetInt32FromBytes(B, 16 + Count * 6 + 3, 2), UInt16)
                     If B(16 + Count * 6 + 5) = 0 Then
                         Record.Alarm = TaldaLia.Request.SetAlarmLevelRequest.IsActive.Deactivated

@@ -204,7 +204,7 @@ Public Class frm_EventControl_Config
                     ' no row and are dropped.
                     If itm.Item("EventID") = levelEntity.ValueList(J).Index Then
 
-                        itm.Item("EventLevel") = levelEntity.ValueList(J).e
+                        itm.Item("EventLevel") = levelEntity.ValueList(J).Level
                         ' The device value indexes cbo_YesNo.Items, so 0 shows the Disabled text
                         ' and 1 the Enabled text, and any other value throws out of range.
                         ' btn_Write maps the text back to the same index.
@@ -319,9 +319,9 @@ Public Class frm_EventControl_Config
                     End If
 
                     If String.IsNullOrEmpty(CStr(row.Item("EventLevel"))) Then
-                        l.e = 0
+                        l.Level = 0
                     Else
-                        l.e = CUShort(CInt(row.Item("EventLevel")))
+                        l.Level = CUShort(CInt(row.Item("EventLevel")))
                     End If
 
                     If String.IsNullOrEmpty(CStr(row.Item("Alarm"))) Then

@@ -108,7 +108,7 @@ Public Class RequestTests
             .UnregisteredUser = SetAlarmLevelRequestV2.IsActive.True, .NotAllowedDoor = SetAlarmLevelRequestV2.IsActive.True, .FireAlarmOn = SetAlarmLevelRequestV2.IsActive.True}
         Assert.Equal(New Byte() {2, 1, 2, &H20, 5, 0, 0}, Slice(Frame(New SetAlarmLevelRequestV2(3, G), 3, 18), 9, 7))
 
-        Dim L As New SetAlarmLevelRequest.AlarmLevel With {.Index = SetAlarmLevelRequest.AlarmIndexType.DoorOpenTooLong, .e = 4, .LatchedTime = 30, .Alarm = SetAlarmLevelRequest.IsActive.Active}
+        Dim L As New SetAlarmLevelRequest.AlarmLevel With {.Index = SetAlarmLevelRequest.AlarmIndexType.DoorOpenTooLong, .Level = 4, .LatchedTime = 30, .Alarm = SetAlarmLevelRequest.IsActive.Active}
         Assert.Equal(New Byte() {1, 7, 4, 0, 30, 1, 0}, Slice(Frame(New SetAlarmLevelRequest(3, New List(Of SetAlarmLevelRequest.AlarmLevel) From {L}), 3, 18), 9, 7))
     End Sub
 

@@ -87,7 +87,7 @@ Namespace Request
 
     ''' <summary>
     ''' Sets alarm levels, in the records GetAllAlarmLevel answers with: 9 the count, then 6 bytes
-    ''' a record from 10: index, level (e), latched time (2 bytes), alarm, IP camera.
+    ''' a record from 10: index, level, latched time (2 bytes), alarm, IP camera.
     ''' </summary>
     Public Class SetAlarmLevelRequest
         Inherits IRequest
@@ -120,7 +120,7 @@ Namespace Request
 
         Public Class AlarmLevel
             Public Index As AlarmIndexType
-            Public e As Integer
+            Public Level As Integer
             Public LatchedTime As UInt16
             Public Alarm As IsActive
             Public IPCamera As IsActive
@@ -140,7 +140,7 @@ Namespace Request
                 For i As Integer = 0 To _List.Count - 1
                     Dim At As Integer = 10 + i * 6
                     B(At) = CByte(_List(i).Index)
-                    B(At + 1) = CByte(_List(i).e)
+                    B(At + 1) = CByte(_List(i).Level)
                     SetShortIntoBytes(B, At + 2, _List(i).LatchedTime)
                     B(At + 4) = CByte(_List(i).Alarm)
                     B(At + 5) = CByte(_List(i).IPCamera)
