@@ -11,11 +11,11 @@ Public Class SetLiftUserlistTypeRequest
         WhiteList = 1
     End Enum
 
-    Private _T As LiftUserType = LiftUserType.BlackList
+    Private _UserType As LiftUserType = LiftUserType.BlackList
 
     Public Sub New(ByVal TerminalID As Integer, ByVal UserType As LiftUserType)
         Me.TerminalID = TerminalID
-        _T = UserType
+        _UserType = UserType
     End Sub
 
     Private Function GetByteData() As Byte()
@@ -26,7 +26,7 @@ Public Class SetLiftUserlistTypeRequest
         ParentRequest.SetLength(bytData)
         ParentRequest.SetTerminlID(bytData, TerminalID)
         bytData(8) = CommandType
-        bytData(9) = _T
+        bytData(9) = _UserType
         bytData(bytData.Length - 2) = ParentRequest.GetCheckSum(bytData)
         Return bytData
     End Function
