@@ -772,7 +772,7 @@ Norm:
                 If DoorLogList Is Nothing Then Exit Sub
                 If Not ServiceModel.doorCollection.ContainsKey(TerminalID) Then Exit Sub
                 For Each RTD As Entity.DoorLogEntity In DoorLogList
-                    Dim mu As Boolean = True
+                    Dim Modified As Boolean = True
                     Select Case RTD.EventAlarmCodeInt32
                         Case 3
                             SyncLock ServiceModel.doorCollection
@@ -846,15 +846,15 @@ Norm:
                                 Next
                             End SyncLock
                         Case 1, 2, 12, &HF, &H10, &H1F, &H20, &H27
-                            mu = False
+                            Modified = False
                             SendDoorSensorRequest()
                         Case Define.OPEventLogtype.Fire, &H3C
-                            mu = False
+                            Modified = False
                             SendDoorRelayRequest()
                         Case Else
-                            mu = False
+                            Modified = False
                     End Select
-                    If mu Then
+                    If Modified Then
                         Events.RaiseDoorStatusEvents(TerminalID)
                         SendDoorSensorRequest()
                     End If
