@@ -995,27 +995,27 @@ Partial Class GetEntity
                     Record = New Request.SetAlarmLevelRequestV2.AlarmGroup(B(Count))
                     Record.LatchedTime = Func.GetUInt16FromBytes(B, Count + 1)
 
-                    Dim UnregisteredUser As UInt16 = Func.GetUInt16FromBytes(B, Count + 3)
+                    Dim FlagWord As UInt16 = Func.GetUInt16FromBytes(B, Count + 3)
                     ' The flag word is turned into a 16-character binary string, most significant
                     ' bit first. Substring(15) is bit 0, Substring(14) is bit 1, and so on. For
                     ' example, a value of 5 (...0101) sets UnregisteredUser and NotAllowedDoor.
                     ' Bits 14 and 15 are not mapped.
-                    Dim FourByteString As String = Convert.ToString(CInt(UnregisteredUser), 2).PadLeft(16, "0"c)
+                    Dim FlagBits As String = Convert.ToString(CInt(FlagWord), 2).PadLeft(16, "0"c)
 
-                    Record.UnregisteredUser = CInt(IIf(FourByteString.Substring(15, 1) = "1", 1, 0))
-                    Record.DeactivatedUser = CInt(IIf(FourByteString.Substring(14, 1) = "1", 1, 0))
-                    Record.NotAllowedDoor = CInt(IIf(FourByteString.Substring(13, 1) = "1", 1, 0))
-                    Record.MultiBadgeViolation = CInt(IIf(FourByteString.Substring(12, 1) = "1", 1, 0))
-                    Record.TimeZoneViolation = CInt(IIf(FourByteString.Substring(11, 1) = "1", 1, 0))
-                    Record.ExpiredUser = CInt(IIf(FourByteString.Substring(10, 1) = "1", 1, 0))
-                    Record.AntiPassbackViolation = CInt(IIf(FourByteString.Substring(9, 1) = "1", 1, 0))
-                    Record.DoorOpenTooLong = CInt(IIf(FourByteString.Substring(8, 1) = "1", 1, 0))
-                    Record.BackupPowerUsed = CInt(IIf(FourByteString.Substring(7, 1) = "1", 1, 0))
-                    Record.TamperSwitchBreakdown = CInt(IIf(FourByteString.Substring(6, 1) = "1", 1, 0))
-                    Record.BF50ConnectionDown = CInt(IIf(FourByteString.Substring(5, 1) = "1", 1, 0))
-                    Record.DoorIntruded = CInt(IIf(FourByteString.Substring(4, 1) = "1", 1, 0))
-                    Record.DuressAlarmOn = CInt(IIf(FourByteString.Substring(3, 1) = "1", 1, 0))
-                    Record.FireAlarmOn = CInt(IIf(FourByteString.Substring(2, 1) = "1", 1, 0))
+                    Record.UnregisteredUser = CInt(IIf(FlagBits.Substring(15, 1) = "1", 1, 0))
+                    Record.DeactivatedUser = CInt(IIf(FlagBits.Substring(14, 1) = "1", 1, 0))
+                    Record.NotAllowedDoor = CInt(IIf(FlagBits.Substring(13, 1) = "1", 1, 0))
+                    Record.MultiBadgeViolation = CInt(IIf(FlagBits.Substring(12, 1) = "1", 1, 0))
+                    Record.TimeZoneViolation = CInt(IIf(FlagBits.Substring(11, 1) = "1", 1, 0))
+                    Record.ExpiredUser = CInt(IIf(FlagBits.Substring(10, 1) = "1", 1, 0))
+                    Record.AntiPassbackViolation = CInt(IIf(FlagBits.Substring(9, 1) = "1", 1, 0))
+                    Record.DoorOpenTooLong = CInt(IIf(FlagBits.Substring(8, 1) = "1", 1, 0))
+                    Record.BackupPowerUsed = CInt(IIf(FlagBits.Substring(7, 1) = "1", 1, 0))
+                    Record.TamperSwitchBreakdown = CInt(IIf(FlagBits.Substring(6, 1) = "1", 1, 0))
+                    Record.BF50ConnectionDown = CInt(IIf(FlagBits.Substring(5, 1) = "1", 1, 0))
+                    Record.DoorIntruded = CInt(IIf(FlagBits.Substring(4, 1) = "1", 1, 0))
+                    Record.DuressAlarmOn = CInt(IIf(FlagBits.Substring(3, 1) = "1", 1, 0))
+                    Record.FireAlarmOn = CInt(IIf(FlagBits.Substring(2, 1) = "1", 1, 0))
 
                     ' A record whose group index matches none of these types is dropped. If two
                     ' records carry the same group, the later one overwrites the earlier.
