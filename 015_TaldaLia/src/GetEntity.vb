@@ -170,7 +170,7 @@ Partial Class GetEntity
             ' The serial number is 3 bytes at offset 17 and is shown in decimal and as 6-digit
             ' hex. For example, 1193046 becomes "1193046(123456)", and 255 becomes "255(0000FF)".
             Dim SerialNumberInt As Int32 = Func.GetInt32FromBytes(srcB, 17, 3)
-            Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).ToString.PadLeft(6, "0"c) & ")"
+            Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).PadLeft(6, "0"c) & ")"
             Entity.RegisteredUserNo = Func.GetInt32FromBytes(srcB, 20, 4)
             Entity.MaxUserCapacity = Func.GetInt32FromBytes(srcB, 24, 4)
             ' The firmware text takes at most 16 bytes from offset 28 and stops at the first zero
@@ -325,12 +325,12 @@ Partial Class GetEntity
         Select Case B(8)
             Case Define.ResultCode.Success
                 Select Case B(16)
-                    Case 0
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SaveConfiguration
 
-                    Case 1 ' TerminalID
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACID ' TerminalID
                         Entity.TerminalID = Func.GetInt32FromBytes(B, 17, 2)
 
-                    Case 2 ' WG Reader Format
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WGReaderFormat ' WG Reader Format
                         ' 0 = 26bit
                         ' 1 = 34bit
                         Select Case B(17)
@@ -341,19 +341,19 @@ Partial Class GetEntity
                                 Entity.WGReaderFormat = Define.WGReaderType.WG34
                         End Select
 
-                    Case 3 ' DORTAVO IP
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACIPAddress ' DORTAVO IP
                         Entity.DortavoIPAddress = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 4 ' DORTAVO Subnet Mask
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DORTAVOSubnetMask ' DORTAVO Subnet Mask
                         Entity.DortavoSubnetMask = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 5 ' DORTAVO Gateway
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DORTAVOGateway ' DORTAVO Gateway
                         Entity.DortavoGateway = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 6 ' DORTAVO DNS
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SEMACDNSServer ' DORTAVO DNS
                         Entity.DortavoDNS = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 7   ' control Mode
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ControlMode   ' control Mode
                         Select Case B(17)
                             Case 0
                                 Entity.ControlMode = TaldaLia.Request.ConfigureSystemParameterRequest.ControlMode.TwoDoorOneWay
@@ -361,9 +361,9 @@ Partial Class GetEntity
                                 Entity.ControlMode = TaldaLia.Request.ConfigureSystemParameterRequest.ControlMode.OneDoorTwoWay
                         End Select
 
-                    Case 8   ' Listen Port
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ListenPortNumber   ' Listen Port
                         Entity.ListenPort = Func.GetInt32FromBytes(B, 17, 2)
-                    Case 9 ' Anti-pass-back (1-Byte AntiPassBack data + 2-byte Tolerance time information)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AntiPassBack ' Anti-pass-back (1-Byte AntiPassBack data + 2-byte Tolerance time information)
 
                         If B(17) = 0 Then
                             Entity.AntiPassBack = Define.EnabledDisabledType.Disabled
@@ -374,7 +374,7 @@ Partial Class GetEntity
                         ' A 2-byte tolerance time follows the flag byte at offset 18.
                         Entity.AntiPassBackToleranceTime = Func.GetInt32FromBytes(B, 18, 2)
 
-                    Case 10 ' AntiDuress  (1-Byte AntiDuress data +3-byte password)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AntiDuress ' AntiDuress  (1-Byte AntiDuress data +3-byte password)
 
                         If B(17) = 0 Then
                             Entity.AntiDuress = Define.EnabledDisabledType.Disabled
@@ -386,25 +386,25 @@ Partial Class GetEntity
                             Entity.AntiDuressPassword &= Convert.ToChar(B(ByteIndex))
                         Next
 
-                    Case 11
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.Reserved
 
-                    Case 12  ' WebManagement Port
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WebManagementPort  ' WebManagement Port
                         Entity.WebManagementPort = Func.GetInt32FromBytes(B, 17, 2)
 
-                    Case 13 'Alarm trigger level
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AlarmTriggerLevel 'Alarm trigger level
                         Entity.AlarmTriggerLevel = B(17)
 
-                    Case 14 '  software updating IP (XXX.XXX.XXX.XXX)
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoftwareIPAddress '  software updating IP (XXX.XXX.XXX.XXX)
                         ' The text runs from offset 17 up to, but not including, the last two
                         ' bytes of the packet, as in the ID-list readers.
                         For ByteIndex As Int32 = 17 To B.Length - 3
                             Entity.SoftwareIPAddress &= Convert.ToChar(B(ByteIndex))
                         Next
 
-                    Case 15 'DORTAVO IP of next level
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.NextSEMACIP 'DORTAVO IP of next level
                         Entity.NextDortavoIP = B(17).ToString & "." & B(18).ToString & "." & B(19).ToString & "." & B(20).ToString
 
-                    Case 16 'IP CAMERA
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.IPCameraIP 'IP CAMERA
 
                         Entity.IPCameraIndex = B(17)
 
@@ -428,7 +428,7 @@ Partial Class GetEntity
                         End If
 
 
-                    Case 17
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.WorkingMode
                         ' Values other than 0, 1 and 2 leave WorkingMode at its default.
                         Select Case B(17)
                             Case 0
@@ -438,10 +438,10 @@ Partial Class GetEntity
                             Case 2
                                 Entity.WorkingMode = TaldaLia.Request.ConfigureSystemParameterRequest.WorkingMode.DummyReader
                         End Select
-                    Case 18
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.TitleOnLCD
                         Entity.TitleOnLCD = Func.GetStringFromBytes(B, 17, 32)
 
-                    Case 20
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DoubleClockInControl
                         Select Case B(17)
                             Case 0
                                 Entity.DoubleClockInControl = Define.EnabledDisabledType.Disabled
@@ -449,10 +449,10 @@ Partial Class GetEntity
                                 Entity.DoubleClockInControl = Define.EnabledDisabledType.Enabled
                         End Select
 
-                    Case 21
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DoubleClockInterval
                         Entity.DoubleClockInterval = Func.GetInt32FromBytes(B, 17, 4)
 
-                    Case 22
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.CardNoDisplay
                         Select Case B(17)
                             Case 0
                                 Entity.CardNoDisplay = TaldaLia.Request.ConfigureSystemParameterRequest.CardNoDisplayType.Type10
@@ -460,7 +460,7 @@ Partial Class GetEntity
                                 Entity.CardNoDisplay = TaldaLia.Request.ConfigureSystemParameterRequest.CardNoDisplayType.Type16
                         End Select
 
-                    Case 23
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.CardIDDisplayFormat
                         Select Case B(17)
                             Case 0
                                 Entity.CardIDDisplayFormat = TaldaLia.Request.ConfigureSystemParameterRequest.CardIDDisplayFormatType.RawData
@@ -468,7 +468,7 @@ Partial Class GetEntity
                                 Entity.CardIDDisplayFormat = TaldaLia.Request.ConfigureSystemParameterRequest.CardIDDisplayFormatType.FacilityCodeAndCardNo
                         End Select
 
-                    Case 24
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.FunctionKeyTriggerMode
                         Select Case B(17)
                             Case 0
                                 Entity.FunctionKeyTriggerMode = TaldaLia.Request.ConfigureSystemParameterRequest.FunctionKeyTriggerModeType.Auto
@@ -476,41 +476,41 @@ Partial Class GetEntity
                                 Entity.FunctionKeyTriggerMode = TaldaLia.Request.ConfigureSystemParameterRequest.FunctionKeyTriggerModeType.Manual
                         End Select
 
-                    Case 25
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SecurityLevelSetting
                         Entity.SecurityLevelSetting = B(17)
 
-                    Case 26
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.VerifyMode
                         Entity.VerifyMode = B(17)
 
-                    Case 27
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoundForVerifyCard
                         Entity.SoundForVerifyCard = B(17)
 
-                    Case 28
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.RecordIllegalFPAccess
                         Entity.RecordIllegalFPAccess = B(17)
 
-                    Case 29
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.ExternalReader
                         Entity.ExternalReader = B(17)
 
-                    Case 30
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AddUserCard
                         ' The card number is 8 bytes, returned as hexadecimal text.
                         Entity.AddUserCard = Func.GetInt64ofHexFromBytes(B, 17, 8)
 
-                    Case 31
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.DeleteUserCard
                         Entity.DeleteUserCard = Func.GetInt64ofHexFromBytes(B, 17, 8)
 
-                    Case 32
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.BypassMode
                         Entity.BypassMode = B(17)
                         Entity.BypassModeBlackListEnabled = B(18)
 
-                    Case 33
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.LCDSleepTime
                         Entity.LCDSleepTime = B(17)
 
-                    Case 35
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.SoundForKeyPad
                         Entity.SoundForKeyPad = B(17)
 
-                    Case 36
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.RelayModeControl
 
-                    Case 37
+                    Case Request.ConfigureSystemParameterRequest.ParameterType.AnnouncementOnLCD
                         ' Two fixed 30-byte lines, the second starting at offset 47.
                         Entity.AnnouncementOnLCD1 = Func.GetStringFromBytes(B, 17, 30)
                         Entity.AnnouncementOnLCD2 = Func.GetStringFromBytes(B, 47, 30)
@@ -548,9 +548,9 @@ Partial Class GetEntity
                 For Count = 0 To Math.Min(CInt(B(16)), (B.Length - 17) \ 13) - 1
                     Record = New Request.SetMultiBadgeIDRequest.MultiBadgeUserID
                     Record.Index = CInt(B(16 + Count * 13 + 1))
-                    Record.UserID01 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 2, 4), UInt32)
-                    Record.UserID02 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 6, 4), UInt32)
-                    Record.UserID03 = CType(Func.GetUInt32FromBytes(B, 16 + Count * 13 + 10, 4), UInt32)
+                    Record.UserID01 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 2, 4)
+                    Record.UserID02 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 6, 4)
+                    Record.UserID03 = Func.GetUInt32FromBytes(B, 16 + Count * 13 + 10, 4)
                     Entity.ValueList.Add(Record)
                 Next
         End Select
@@ -570,7 +570,7 @@ Partial Class GetEntity
                 End If
 
                 Dim SerialNumberInt As Int32 = Func.GetInt32FromBytes(B, 17, 3)
-                Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).ToString.PadLeft(6, "0"c) & ")"
+                Entity.SerialNo = SerialNumberInt.ToString & "(" & Hex(SerialNumberInt).PadLeft(6, "0"c) & ")"
                 Entity.RegisteredUserNo = Func.GetInt32FromBytes(B, 20, 4)
                 Entity.MaxUserCapacity = Func.GetInt32FromBytes(B, 24, 4)
                 ' All 20 bytes are appended, including any zero bytes. This differs from
@@ -618,9 +618,7 @@ Partial Class GetEntity
                 Case Else
                     UserType = Request.SetLiftUserlistTypeRequest.LiftUserType.WhiteList
             End Select
-            Dim Entity As New Entity.LiftUserlistTypeEntity(UserType)
-
-            Return Entity
+            Return New Entity.LiftUserlistTypeEntity(UserType)
         End If
         Return Nothing
     End Function
@@ -801,7 +799,7 @@ Partial Class GetEntity
                 For Count = 0 To Math.Min(CInt(B(16)), (B.Length - 17) \ 6) - 1
                     Record = New Request.SetAlarmLevelRequest.AlarmLevel
                     Record.Index = CInt(B(16 + Count * 6 + 1))
-                    Record.e = CInt(B(16 + Count * 6 + 2))
+                    Record.Level = CInt(B(16 + Count * 6 + 2))
                     Record.LatchedTime = CType(Func.GetInt32FromBytes(B, 16 + Count * 6 + 3, 2), UInt16)
                     If B(16 + Count * 6 + 5) = 0 Then
                         Record.Alarm = TaldaLia.Request.SetAlarmLevelRequest.IsActive.Deactivated
@@ -995,29 +993,29 @@ Partial Class GetEntity
                 ' a whole record still fits, so trailing bytes shorter than 7 are ignored.
                 For Count = 16 To B.Length - 7 Step 7
                     Record = New Request.SetAlarmLevelRequestV2.AlarmGroup(B(Count))
-                    Record.LatchedTime = CType(Func.GetUInt16FromBytes(B, Count + 1), UInt16)
+                    Record.LatchedTime = Func.GetUInt16FromBytes(B, Count + 1)
 
-                    Dim UnregisteredUser As UInt16 = Func.GetUInt16FromBytes(B, Count + 3)
+                    Dim FlagWord As UInt16 = Func.GetUInt16FromBytes(B, Count + 3)
                     ' The flag word is turned into a 16-character binary string, most significant
                     ' bit first. Substring(15) is bit 0, Substring(14) is bit 1, and so on. For
                     ' example, a value of 5 (...0101) sets UnregisteredUser and NotAllowedDoor.
                     ' Bits 14 and 15 are not mapped.
-                    Dim FourByteString As String = Convert.ToString(CInt(UnregisteredUser), 2).PadLeft(16, "0"c)
+                    Dim FlagBits As String = Convert.ToString(CInt(FlagWord), 2).PadLeft(16, "0"c)
 
-                    Record.UnregisteredUser = CInt(IIf(FourByteString.Substring(15, 1) = "1", 1, 0))
-                    Record.DeactivatedUser = CInt(IIf(FourByteString.Substring(14, 1) = "1", 1, 0))
-                    Record.NotAllowedDoor = CInt(IIf(FourByteString.Substring(13, 1) = "1", 1, 0))
-                    Record.MultiBadgeViolation = CInt(IIf(FourByteString.Substring(12, 1) = "1", 1, 0))
-                    Record.TimeZoneViolation = CInt(IIf(FourByteString.Substring(11, 1) = "1", 1, 0))
-                    Record.ExpiredUser = CInt(IIf(FourByteString.Substring(10, 1) = "1", 1, 0))
-                    Record.AntiPassbackViolation = CInt(IIf(FourByteString.Substring(9, 1) = "1", 1, 0))
-                    Record.DoorOpenTooLong = CInt(IIf(FourByteString.Substring(8, 1) = "1", 1, 0))
-                    Record.BackupPowerUsed = CInt(IIf(FourByteString.Substring(7, 1) = "1", 1, 0))
-                    Record.TamperSwitchBreakdown = CInt(IIf(FourByteString.Substring(6, 1) = "1", 1, 0))
-                    Record.BF50ConnectionDown = CInt(IIf(FourByteString.Substring(5, 1) = "1", 1, 0))
-                    Record.DoorIntruded = CInt(IIf(FourByteString.Substring(4, 1) = "1", 1, 0))
-                    Record.DuressAlarmOn = CInt(IIf(FourByteString.Substring(3, 1) = "1", 1, 0))
-                    Record.FireAlarmOn = CInt(IIf(FourByteString.Substring(2, 1) = "1", 1, 0))
+                    Record.UnregisteredUser = CInt(IIf(FlagBits.Substring(15, 1) = "1", 1, 0))
+                    Record.DeactivatedUser = CInt(IIf(FlagBits.Substring(14, 1) = "1", 1, 0))
+                    Record.NotAllowedDoor = CInt(IIf(FlagBits.Substring(13, 1) = "1", 1, 0))
+                    Record.MultiBadgeViolation = CInt(IIf(FlagBits.Substring(12, 1) = "1", 1, 0))
+                    Record.TimeZoneViolation = CInt(IIf(FlagBits.Substring(11, 1) = "1", 1, 0))
+                    Record.ExpiredUser = CInt(IIf(FlagBits.Substring(10, 1) = "1", 1, 0))
+                    Record.AntiPassbackViolation = CInt(IIf(FlagBits.Substring(9, 1) = "1", 1, 0))
+                    Record.DoorOpenTooLong = CInt(IIf(FlagBits.Substring(8, 1) = "1", 1, 0))
+                    Record.BackupPowerUsed = CInt(IIf(FlagBits.Substring(7, 1) = "1", 1, 0))
+                    Record.TamperSwitchBreakdown = CInt(IIf(FlagBits.Substring(6, 1) = "1", 1, 0))
+                    Record.BF50ConnectionDown = CInt(IIf(FlagBits.Substring(5, 1) = "1", 1, 0))
+                    Record.DoorIntruded = CInt(IIf(FlagBits.Substring(4, 1) = "1", 1, 0))
+                    Record.DuressAlarmOn = CInt(IIf(FlagBits.Substring(3, 1) = "1", 1, 0))
+                    Record.FireAlarmOn = CInt(IIf(FlagBits.Substring(2, 1) = "1", 1, 0))
 
                     ' A record whose group index matches none of these types is dropped. If two
                     ' records carry the same group, the later one overwrites the earlier.
