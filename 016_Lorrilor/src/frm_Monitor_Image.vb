@@ -256,7 +256,7 @@ Public Class frm_Monitor_Image
             Exit Sub
         End If
 
-        If En.CommandType <> 82 Then
+        If En.CommandType <> TaldaLia.Define.CommandType.IPCameraCapturedinJPEG Then
             Exit Sub
         End If
 
@@ -274,7 +274,7 @@ Public Class frm_Monitor_Image
             Exit Sub
         End If
 
-        If Ea.CommandType <> 81 Then
+        If Ea.CommandType <> TaldaLia.Define.CommandType.RealtimeTransaction Then
             Exit Sub
         End If
 
