@@ -511,7 +511,7 @@ Public Class frm_Monitor_Map
                 Dim ctr As LightControl = Item
                 ' Losing the server marks every marker. Losing a terminal marks only that
                 ' terminal's markers.
-                ctr.SetImage(1, 0)
+                ctr.SetImage(TaldaLia.Entity.DoorStatusEntity.BF50AliveType.Normal, TaldaLia.Entity.DoorStatusEntity.AliveStatus.OffLine)
 
             Next
         Catch ex As Exception
@@ -526,7 +526,7 @@ Public Class frm_Monitor_Map
 
                 Dim ctr As LightControl = Item
                 If ctr.TerminalID = En.TerminalID Then
-                    ctr.SetImage(1, 0)
+                    ctr.SetImage(TaldaLia.Entity.DoorStatusEntity.BF50AliveType.Normal, TaldaLia.Entity.DoorStatusEntity.AliveStatus.OffLine)
                 End If
             Next
         Catch ex As Exception
