@@ -489,9 +489,9 @@ Public Class frm_Monitor_Map
 
 
 
-                    For Each limit As Defpub.Entity.DoorStatus In s.Value
-                        If ctr.DoorIndex = limit.DoorNo Then
-                            ctr.SetImage(limit.BF50AliveStatus, limit.Alive)
+                    For Each status As Defpub.Entity.DoorStatus In s.Value
+                        If ctr.DoorIndex = status.DoorNo Then
+                            ctr.SetImage(status.BF50AliveStatus, status.Alive)
                             Exit For
                         End If
                     Next
