@@ -38,10 +38,10 @@ Public Class frm_Monitor_Text_Setting
             ' there on OK.
             EventColorCtr.EventColor = DBStore.LoadRealtimeImageEventColor()
             txt_MaxRecordAmount.Text = Pub.Func.GetNodeValue("MonitorText/MaxRecordAmount")
-            Dim ons As String = Pub.Func.GetNodeValue("MonitorText/LogShownAtTop")
+            Dim logShownAtTop As String = Pub.Func.GetNodeValue("MonitorText/LogShownAtTop")
             ' Only the exact text "1" checks the box; an empty, missing or other value leaves it
             ' unchecked. This matches the "1"/"0" written on save.
-            If ons = "1" Then
+            If logShownAtTop = "1" Then
                 chk_ShowAtTop.Checked = True
             Else
                 chk_ShowAtTop.Checked = False
@@ -61,8 +61,8 @@ Public Class frm_Monitor_Text_Setting
                 Return
             End If
             Pub.Func.WriteConfig("MonitorText/MaxRecordAmount", txt_MaxRecordAmount.Text.Trim())
-            Dim ons As String = CType(IIf(chk_ShowAtTop.Checked = True, "1", "0"), String)
-            Pub.Func.WriteConfig("MonitorText/LogShownAtTop", ons)
+            Dim logShownAtTop As String = CType(IIf(chk_ShowAtTop.Checked = True, "1", "0"), String)
+            Pub.Func.WriteConfig("MonitorText/LogShownAtTop", logShownAtTop)
             Pub.Func.WriteConfigChildrenValue(EventSelector_Activated.ValueCollection, "MonitorText/ActivatedEvent")
             Pub.Func.WriteConfigChildrenValue(EventSelector_Alarm.ValueCollection, "MonitorText/AlarmEvent")
 
