@@ -1,7 +1,6 @@
 Imports Pub
 Imports System.Data
 Imports Lorrilor.LorrilorDefine
-Imports V14 = TaldaLia
 
 Public Class frm_Person_FastReg
     Enum Devices
@@ -172,7 +171,7 @@ Public Class frm_Person_FastReg
         cmbDoor.DataSource = dt
     End Sub
 
-    Private Sub OnRealtime(ByVal Ea As V14.Service.ExecuteArgz)
+    Private Sub OnRealtime(ByVal Ea As TaldaLia.Service.ExecuteArgz)
         Try
             ' BeginInvoke needs a window handle, so events before the form is shown or after it is
             ' gone are dropped.
@@ -187,7 +186,7 @@ Public Class frm_Person_FastReg
                 SyncLock LockObj
                     Dim CardNo As String = String.Empty
 
-                    For Each e As V14.Entity.DoorLogEntity In Ea.EntityList
+                    For Each e As TaldaLia.Entity.DoorLogEntity In Ea.EntityList
                         ' A door index of 0 means any door; it matches the "Any" row that the
                         ' terminal handler puts first in the door list.
                         If CurrentDoorIndex > 0 Then
@@ -265,12 +264,12 @@ Public Class frm_Person_FastReg
                         If DBStore.IsExistPersonEmployeeID(p) Then
                             .EmployeeID = .CardNo
                         End If
-                        .UserType = V14.Define.UserType.NormalUser
+                        .UserType = TaldaLia.Define.UserType.NormalUser
                         .Group01 = 1
                         .Group02 = 0
                         .Group03 = 0
                         .Group04 = 0
-                        .BypassTimeZoneLevel = V14.Define.BypassTimeZoneLevel.Level1
+                        .BypassTimeZoneLevel = TaldaLia.Define.BypassTimeZoneLevel.Level1
                         .WorkStatus = "1"
                         .UserEnabled = True
                     End With
