@@ -11,7 +11,7 @@ Public Class frm_ModifyPassword
         ' This must follow InitializeComponent, or the designer texts would overwrite the
         ' translated ones.
         Me.SetLang()
-        Formator.FormatForm(CType(Me, Form))
+        Formator.FormatForm(Me)
     End Sub
 #Region " Form_Init "
     Private Sub frm_ModifyPassword_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

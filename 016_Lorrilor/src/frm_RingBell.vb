@@ -19,7 +19,7 @@ Public Class frm_RingBell
         Dim msg2 As String = Pub.Lang.GetString("Form_Terminal_FirmwareVersion")
         ' One unsupported model or old firmware stops the whole selection, so no dialog opens.
         For Each row As DataGridViewRow In TerminalListControl1.SelectedRows
-            Select Case DirectCast(TerminalListControl1.ModelType(row), LorrilorDefine.ModelType)
+            Select Case TerminalListControl1.ModelType(row)
                 Case LorrilorDefine.ModelType.Iclock_60D, LorrilorDefine.ModelType.Iclock_60
                     MyBox.Show(row.Cells("ModelNameColumn").Value.ToString + msg1, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
