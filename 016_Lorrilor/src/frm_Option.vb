@@ -343,9 +343,8 @@ Public Class frm_Option
 
   Private Sub btn_LogoMenuBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_LogoMenuBrowse.Click
     Dim f As New Pub.BrowseImageBox
-    Dim _DialogResult As System.Windows.Forms.DialogResult = f.ShowDialog
     ' The path changes only when the image box returns OK.
-    If _DialogResult = DialogResult.OK Then
+    If f.ShowDialog = DialogResult.OK Then
       txt_LogoMenu.Text = f.FileName
     End If
   End Sub

@@ -152,14 +152,12 @@ Public Class frm_Person_Import
                         Dim tmpPerson As DBData.PersonEntity = DBStore.GetPerson_OnePersonEntity(strEmployeeID)
                         ' The stored person is overwritten only with the imported columns, so
                         ' fields that are not in the file keep their stored values.
-                        Dim x As DBData.PersonEntity = Me.GetOnePerson(TmpRow)
-                        Me.UpdateDBEntity(tmpPerson, x)
+                        Me.UpdateDBEntity(tmpPerson, Me.GetOnePerson(TmpRow))
                         ' The card conflict check runs only when a CardNo column was imported and
                         ' the merged card is not empty.
                         If Not String.IsNullOrEmpty(tmpPerson.CardNo) Then
                             If _colList.ContainsKey("CardNo") Then
-                                Dim result As Boolean = DBStore.IsExistPersonEmployeeIDAndCardNoNotInUse(tmpPerson)
-                                If Not result Then
+                                If Not DBStore.IsExistPersonEmployeeIDAndCardNoNotInUse(tmpPerson) Then
                                     TmpRow.Cells(0).Value &= Lang.GetString("Message_CardNo_InUsing")
                                     iFailCount += 1
                                     Continue For
@@ -193,8 +191,7 @@ Public Class frm_Person_Import
                         ' New people get only the card check, with no UserID rules.
                         Dim xx As DBData.PersonEntity = GetOnePerson(TmpRow)
                         If Not String.IsNullOrEmpty(xx.CardNo) Then
-                            Dim result As Boolean = DBStore.IsExistPersonCardNoInUse(xx)
-                            If result Then
+                            If DBStore.IsExistPersonCardNoInUse(xx) Then
                                 TmpRow.Cells(0).Value &= Lang.GetString("Message_CardNo_InUsing")
                                 iFailCount += 1
                                 Continue For

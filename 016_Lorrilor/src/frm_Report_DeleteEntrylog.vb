@@ -17,8 +17,7 @@ Public Class frm_Report_DeleteEntrylog
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Dim rst As DialogResult = MyBox.Show(Pub.Lang.GetString("Message_DeleteSelectedItem_Confirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        If rst <> Windows.Forms.DialogResult.Yes Then
+        If MyBox.Show(Pub.Lang.GetString("Message_DeleteSelectedItem_Confirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
             Exit Sub
         End If
         Try
