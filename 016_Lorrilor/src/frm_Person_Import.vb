@@ -189,15 +189,15 @@ Public Class frm_Person_Import
                         TmpRow.Cells(0).Value &= Lang.GetString("Form_Person_Tip_Success")
                     Else
                         ' New people get only the card check, with no UserID rules.
-                        Dim xx As DBData.PersonEntity = GetOnePerson(TmpRow)
-                        If Not String.IsNullOrEmpty(xx.CardNo) Then
-                            If DBStore.IsExistPersonCardNoInUse(xx) Then
+                        Dim newPerson As DBData.PersonEntity = GetOnePerson(TmpRow)
+                        If Not String.IsNullOrEmpty(newPerson.CardNo) Then
+                            If DBStore.IsExistPersonCardNoInUse(newPerson) Then
                                 TmpRow.Cells(0).Value &= Lang.GetString("Message_CardNo_InUsing")
                                 iFailCount += 1
                                 Continue For
                             End If
                         End If
-                        DBStore.AddPerson(xx)
+                        DBStore.AddPerson(newPerson)
                         TmpRow.Cells(0).Value &= Lang.GetString("Form_Person_Tip_Success")
                     End If
                     ' Reached only when no Continue For fired, so each row counts exactly once, as
