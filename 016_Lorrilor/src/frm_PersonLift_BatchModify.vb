@@ -33,7 +33,7 @@ Public Class frm_PersonLift_BatchModify
         ListBox1.DataSource = myTable
     End Sub
 
-    Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
+    Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             Dim l As New List(Of String)
             ' Every row of the table passed in is saved, not only the list item the operator has
@@ -68,7 +68,7 @@ Public Class frm_PersonLift_BatchModify
         End Try
     End Sub
 
-    Private Sub btnWrite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
+    Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
     End Sub
 
     Public Sub SetLang()
