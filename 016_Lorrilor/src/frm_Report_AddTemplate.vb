@@ -52,11 +52,11 @@ Public Class frm_Report_AddTemplate
         Next
     End Sub
 
-    Private Sub frm_Import_Lorrilor1_2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frm_Report_AddTemplate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         RemoveHandler WriteToDatabaseOfImportFromLorrilorControl.OnWriteCompleteEvent, AddressOf HandleWriteComplete
     End Sub
 
-    Private Sub frm_Import_Lorrilor1_2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_Report_AddTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AddTitleControl()
     End Sub
 

@@ -13,7 +13,7 @@ Public Class frm_TerminalEmailAlarm
         SetLang()
     End Sub
 
-    Private Sub frm_EventControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_TerminalEmailAlarm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
