@@ -90,22 +90,20 @@ Public Class frm_Report_DefenseCardLog
                 ' This takes the text between the first "[" and "]". For example, "[12]:Front"
                 ' gives "12".
                 Dim doorID As String = str.Substring(1, str.IndexOf("]") - 1)
-                Dim doorNo As Integer = -1
-                Dim TermID As Integer = 0
-                ' doorNo receives the TerminalID column and TermID receives DoorIndex. The SQL
-                ' uses them in that pairing.
+                Dim TermID As Integer = -1
+                Dim doorNo As Integer = 0
                 For Each dr As DataRow In Me.DoorTable.Rows
                     If dr("DoorID") = doorID Then
-                        doorNo = CInt(dr("TerminalID"))
-                        TermID = CInt(dr("DoorIndex"))
+                        TermID = CInt(dr("TerminalID"))
+                        doorNo = CInt(dr("DoorIndex"))
                         Exit For
                     End If
                 Next
 
                 ' If -1 is still set here, no row matched the chosen door, and no door filter is
                 ' added.
-                If Not doorNo = -1 Then
-                    sqlStr += " AND DoorLog.TerminalID=" + CStr(doorNo) + " And DoorLog.DoorNo=" + CStr(TermID)
+                If Not TermID = -1 Then
+                    sqlStr += " AND DoorLog.TerminalID=" + CStr(TermID) + " And DoorLog.DoorNo=" + CStr(doorNo)
                 End If
             End If
         End If
