@@ -16,7 +16,7 @@ Public Class frm_Terminal_Configure
     Private intPara As Integer = 0
     Private CheckTimer As Threading.Timer
     Private LastSendTime As DateTime = Now
-    Private _ModuleName As LorrilorDefine.ModelType
+    Private _ModelType As LorrilorDefine.ModelType
     Private Enum TerminalParameter
         SaveConfiguration = 0
         SEMACID = 1
@@ -37,14 +37,14 @@ Public Class frm_Terminal_Configure
         IPCameraIP = 16
         WorkingMode = 17
     End Enum
-    Public Sub New(ByVal ChannelID As String, ByVal TerminalID As Integer, ByVal ModuleName As LorrilorDefine.ModelType)
+    Public Sub New(ByVal ChannelID As String, ByVal TerminalID As Integer, ByVal ModelType As LorrilorDefine.ModelType)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         If Not String.IsNullOrEmpty(ChannelID) Then
             _ChannelID = ChannelID
         End If
         _TerminalID = TerminalID
-        _ModuleName = ModuleName
+        _ModelType = ModelType
         SetLang()
         ini()
         Formator.FormatForm(Me)
@@ -75,7 +75,7 @@ Public Class frm_Terminal_Configure
             ' cmdList.Count is the number of replies expected for both reading and writing.
             ' copyList keeps the keys in insertion order for sending.
             cmdList.Add(TerminalParameter.ListenPortNumber, False)
-            Select Case _ModuleName
+            Select Case _ModelType
                 Case LorrilorDefine.ModelType.DORTAVO
                     cmdList.Add(TerminalParameter.ControlMode, False)
                 Case LorrilorDefine.ModelType.Webpass
@@ -86,7 +86,7 @@ Public Class frm_Terminal_Configure
             For Each kvp As KeyValuePair(Of TerminalParameter, Boolean) In cmdList
                 copyList.Add(kvp.Key)
             Next
-            Select Case _ModuleName
+            Select Case _ModelType
                 Case LorrilorDefine.ModelType.DORTAVO
                     cbo_ControlMode.Enabled = True
                 Case Else
