@@ -99,7 +99,7 @@ Partial Public Class frm_Person_Add
     ''' Any non-empty dismissal date forces the work status to the second entry. Clearing the date
     ''' later does not change the status back.
     ''' </summary>
-    Private Sub txt_DismissionDate_Load(ByVal value As String) Handles txt_DismissionDate.TextValueChanged
+    Private Sub txt_DismissionDate_TextValueChanged(ByVal value As String) Handles txt_DismissionDate.TextValueChanged
         If String.IsNullOrEmpty(value) Then Exit Sub
         Me.cbo_WorkStatus.SelectedIndex = 1
     End Sub
