@@ -489,9 +489,9 @@ Public Class frm_Monitor_Map
 
 
 
-                    For Each limit As Defpub.Entity.DoorStatus In s.Value
-                        If ctr.DoorIndex = limit.DoorNo Then
-                            ctr.SetImage(limit.BF50AliveStatus, limit.Alive)
+                    For Each status As Defpub.Entity.DoorStatus In s.Value
+                        If ctr.DoorIndex = status.DoorNo Then
+                            ctr.SetImage(status.BF50AliveStatus, status.Alive)
                             Exit For
                         End If
                     Next
@@ -511,7 +511,7 @@ Public Class frm_Monitor_Map
                 Dim ctr As LightControl = Item
                 ' Losing the server marks every marker. Losing a terminal marks only that
                 ' terminal's markers.
-                ctr.SetImage(1, 0)
+                ctr.SetImage(TaldaLia.Entity.DoorStatusEntity.BF50AliveType.Normal, TaldaLia.Entity.DoorStatusEntity.AliveStatus.OffLine)
 
             Next
         Catch ex As Exception
@@ -526,7 +526,7 @@ Public Class frm_Monitor_Map
 
                 Dim ctr As LightControl = Item
                 If ctr.TerminalID = En.TerminalID Then
-                    ctr.SetImage(1, 0)
+                    ctr.SetImage(TaldaLia.Entity.DoorStatusEntity.BF50AliveType.Normal, TaldaLia.Entity.DoorStatusEntity.AliveStatus.OffLine)
                 End If
             Next
         Catch ex As Exception

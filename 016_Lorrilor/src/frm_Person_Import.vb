@@ -152,14 +152,12 @@ Public Class frm_Person_Import
                         Dim tmpPerson As DBData.PersonEntity = DBStore.GetPerson_OnePersonEntity(strEmployeeID)
                         ' The stored person is overwritten only with the imported columns, so
                         ' fields that are not in the file keep their stored values.
-                        Dim x As DBData.PersonEntity = Me.GetOnePerson(TmpRow)
-                        Me.UpdateDBEntity(tmpPerson, x)
+                        Me.UpdateDBEntity(tmpPerson, Me.GetOnePerson(TmpRow))
                         ' The card conflict check runs only when a CardNo column was imported and
                         ' the merged card is not empty.
                         If Not String.IsNullOrEmpty(tmpPerson.CardNo) Then
                             If _colList.ContainsKey("CardNo") Then
-                                Dim result As Boolean = DBStore.IsExistPersonEmployeeIDAndCardNoNotInUse(tmpPerson)
-                                If Not result Then
+                                If Not DBStore.IsExistPersonEmployeeIDAndCardNoNotInUse(tmpPerson) Then
                                     TmpRow.Cells(0).Value &= Lang.GetString("Message_CardNo_InUsing")
                                     iFailCount += 1
                                     Continue For
@@ -191,16 +189,15 @@ Public Class frm_Person_Import
                         TmpRow.Cells(0).Value &= Lang.GetString("Form_Person_Tip_Success")
                     Else
                         ' New people get only the card check, with no UserID rules.
-                        Dim xx As DBData.PersonEntity = GetOnePerson(TmpRow)
-                        If Not String.IsNullOrEmpty(xx.CardNo) Then
-                            Dim result As Boolean = DBStore.IsExistPersonCardNoInUse(xx)
-                            If result Then
+                        Dim newPerson As DBData.PersonEntity = GetOnePerson(TmpRow)
+                        If Not String.IsNullOrEmpty(newPerson.CardNo) Then
+                            If DBStore.IsExistPersonCardNoInUse(newPerson) Then
                                 TmpRow.Cells(0).Value &= Lang.GetString("Message_CardNo_InUsing")
                                 iFailCount += 1
                                 Continue For
                             End If
                         End If
-                        DBStore.AddPerson(xx)
+                        DBStore.AddPerson(newPerson)
                         TmpRow.Cells(0).Value &= Lang.GetString("Form_Person_Tip_Success")
                     End If
                     ' Reached only when no Continue For fired, so each row counts exactly once, as
