@@ -1,5 +1,5 @@
 ' Stand-in for Consume.Card of the maker's Consume module: the card screens the client constructs
-' (frmMain.3.vb's Consume handlers, which no menu reaches), as plain forms.
+' (frmMain.Menus.vb's Consume handlers, which no menu reaches), as plain forms.
 
 Namespace Card
 

@@ -1,5 +1,5 @@
 ' Stand-in for the maker's Consume module: the screens the client constructs in the Consume
-' namespace (frmMain.3.vb's Consume handlers, which no menu reaches), as plain forms.
+' namespace (frmMain.Menus.vb's Consume handlers, which no menu reaches), as plain forms.
 
 Public Class MachineList
     Inherits Form

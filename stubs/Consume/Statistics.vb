@@ -1,5 +1,5 @@
 ' Stand-in for Consume.Statistics of the maker's Consume module: the report screens the client
-' constructs (frmMain.3.vb's Consume handlers, which no menu reaches), as plain forms.
+' constructs (frmMain.Menus.vb's Consume handlers, which no menu reaches), as plain forms.
 
 Namespace Statistics
 
