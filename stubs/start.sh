@@ -11,12 +11,12 @@ RUN=${LORRILOR_RUN:-${TMPDIR:-/tmp}/lorrilor-run}
 mkdir -p "$RUN"
 export MONO_IOMAP=all
 
-for p in stubs/SqlServer stubs/Server stubs/Terminal 016_Lorrilor/src; do
+for p in stubs/SqlServer stubs/Server stubs/Terminal Lorrilor/src; do
   dotnet build "$p" -nologo -v q >"$RUN/build.log" 2>&1 || { cat "$RUN/build.log"; exit 1; }
 done
-BIN=016_Lorrilor/src/bin/Debug/net48
+BIN=Lorrilor/src/bin/Debug/net48
 # The client writes its settings back beside itself: each start begins from the default file.
-cp 013_Pub/src/LorrilorSetting.xml "$BIN/"
+cp Pub/src/LorrilorSetting.xml "$BIN/"
 
 pids=()
 cleanup() { for p in "${pids[@]}"; do kill "$p" 2>/dev/null || true; done; }

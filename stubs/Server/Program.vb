@@ -1,4 +1,4 @@
-' Stands in for the maker's server program, which can't be had here. The client (014_sckClient) logs
+' Stands in for the maker's server program, which can't be had here. The client (sckClient) logs
 ' on to it over Defpub and reaches every terminal through it; the terminals connect to it over
 ' TaldaLia's protocol. It hands the client the database of its own settings (the SQL Server stand-in),
 ' and it is no licence server: its module list licenses door access alone.
