@@ -76,9 +76,6 @@ namespace NetDVR.Dahua
 
         private uint m_nSerial;
 
-        [ThreadStatic]
-        private static uint m_RevSerial;
-
         private byte[] CapB;
 
         private Dictionary<string, int> IPDic = new Dictionary<string, int>();
@@ -232,21 +229,20 @@ namespace NetDVR.Dahua
 				Byte[] JpgB = new Byte[RevLen];
 				Marshal.Copy(pBuf, JpgB, 0, (Int32)RevLen);//copy img
 
-				m_RevSerial = CmdSerial;
-				capturedHandlers(lLoginID, JpgB);
+				capturedHandlers(lLoginID, CmdSerial, JpgB);
 			}
 			catch
 			{
 			}
         }
         
-        public void OnCaptured(int LoginID, byte[] Buffer)
+        public void OnCaptured(int LoginID, uint CmdSerial, byte[] Buffer)
         {
             try
             {
                 // Every executor receives every snapshot, so only the one whose login ID and
                 // request serial match accepts the bytes.
-                if (LoginID == this.m_nLoginID && m_RevSerial == this.m_nSerial)
+                if (LoginID == this.m_nLoginID && CmdSerial == this.m_nSerial)
                 {
                     // CapB is set before IsCapOK so the polling loop never sees the flag without
                     // the data.
@@ -269,7 +265,7 @@ namespace NetDVR.Dahua
             return this.m_nLoginID > 0;
         }
 
-        public delegate void HandleCaptured(int LoginID, byte[] Buffer);
+        public delegate void HandleCaptured(int LoginID, uint CmdSerial, byte[] Buffer);
 
         public delegate void HandleDisconnect(string IP);
     }
