@@ -173,7 +173,11 @@ Public Class Current
                                 End If
                         End Select
 
-                        If AccountCollection.ContainsValue(MyInfo.Account) OrElse ServerAccount = MyInfo.Account OrElse DBFunction.IsAccountLogIn(MyInfo.Account) Then
+                        Dim AccountInUse As Boolean
+                        SyncLock AccountCollection
+                            AccountInUse = AccountCollection.ContainsValue(MyInfo.Account)
+                        End SyncLock
+                        If AccountInUse OrElse ServerAccount = MyInfo.Account OrElse DBFunction.IsAccountLogIn(MyInfo.Account) Then
                             sck.Send(GetBuffer.GetReturnByte_Error(Dfn.CommandType.Login, Dfn.ErrorType.Online_AlreadyHaveLogin))
                             Thread.Sleep(1000)
                             sck.Close()
@@ -189,6 +193,18 @@ Public Class Current
                             Exit Sub
                         End If
 
+                        SyncLock AccountCollection
+                            If AccountCollection.ContainsValue(MyInfo.Account) Then AccountInUse = True Else AccountCollection.Add(MyInfo.ChannelID, MyInfo.Account)
+                        End SyncLock
+                        If AccountInUse Then
+                            sck.Send(GetBuffer.GetReturnByte_Error(Dfn.CommandType.Login, Dfn.ErrorType.Online_AlreadyHaveLogin))
+                            Thread.Sleep(1000)
+                            sck.Close()
+                            sck = Nothing
+                            Exit Sub
+                        End If
+                        id = MyInfo.ChannelID
+
                         '送回Server 給 client 的設定值，目前只有等待與client連線確認訊息的interval..
 
                         Dim setting As New Entity.ServerSetting()
@@ -200,8 +216,6 @@ Public Class Current
                         sck.Send(GetBuffer.GetOne(setting, Dfn.CommandType.Login, Dfn.ActionType.Write))
 
                         MyInfo.IP = sck.RemoteEndPoint.ToString()
-
-                        AccountCollection.Add(MyInfo.ChannelID, MyInfo.Account)
 
                         'Use client clone one, to avoid always change.
                         Dim w As New Worker(MyInfo.Clone())
@@ -223,6 +237,7 @@ Public Class Current
                         Thread.Sleep(1000)
                         sck.Close()
                         sck = Nothing
+                        If Not String.IsNullOrEmpty(id) Then ShutDown(id)
                         Exit Sub
                     End Try
 
@@ -258,7 +273,9 @@ Public Class Current
         End SyncLock
 
         Try
-            If AccountCollection.ContainsKey(ChannelID) Then AccountCollection.Remove(ChannelID)
+            SyncLock AccountCollection
+                If AccountCollection.ContainsKey(ChannelID) Then AccountCollection.Remove(ChannelID)
+            End SyncLock
 
             ClientData.OnDisconnected(ChannelID)
 
@@ -293,7 +310,9 @@ Public Class Current
                 Message.RaiseDisConnected(item.Key)
             Next
             channelCollection.Clear()
-            AccountCollection.Clear()
+            SyncLock AccountCollection
+                AccountCollection.Clear()
+            End SyncLock
         End SyncLock
 
     End Sub
@@ -321,7 +340,9 @@ Public Class Current
 
 #Region "IsAccountLogin() 檢查Account是否已登入在CloudServer"
     Public Shared Function IsAccountLogin(ByVal Account As String) As Boolean
-        Return AccountCollection.ContainsValue(Account) OrElse ServerAccount = Account
+        SyncLock AccountCollection
+            Return AccountCollection.ContainsValue(Account) OrElse ServerAccount = Account
+        End SyncLock
     End Function
 #End Region
 
