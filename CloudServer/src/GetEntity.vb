@@ -184,7 +184,7 @@ Friend Class GetEntity
     Private Shared Function Get_0x43(ByVal Dc As XmlDocument) As iEntity
         Dim R As New Entity.OpenOneDoorWithVerify
         With R
-            R.DoorID = CInt(GetNodeValue(Dc, "doorid"))
+            R.DoorID = Get_0x42(Dc)
             R.Password = GetNodeValue(Dc, "password")
 
         End With
@@ -236,9 +236,11 @@ Friend Class GetEntity
             Dim strdateto As String
             strdateto = GetNodeValue(Dc, "dateto")
             If Not String.IsNullOrEmpty(strdateto) Then
-                Dim DateStart As DateTime = CDate(terminalid)
-                Dim DateStop As Date = CDate(strdateto)
-                If DateStart = DateStop Then
+                Dim DateStart As DateTime
+                Dim DateStop As Date
+                If Not Date.TryParse(terminalid, DateStart) OrElse Not Date.TryParse(strdateto, DateStop) Then
+                    filter = filter & " AND 1=0"
+                ElseIf DateStart = DateStop Then
                     filter = filter & " AND DoorLog.[DateTime] >= '" & ToSQLDateString(DateStart) & "' AND DoorLog.[DateTime] <'" & ToSQLDateString(DateStart.AddDays(1)) & "'"
                 Else
                     filter = filter & " AND DoorLog.[DateTime] >= '" & ToSQLDateString(DateStart) & "' AND DoorLog.[DateTime] <'" & ToSQLDateString(DateStop.AddDays(1)) & "'"
@@ -297,9 +299,11 @@ Friend Class GetEntity
             Dim strdateto As String
             strdateto = GetNodeValue(Dc, "dateto")
             If Not String.IsNullOrEmpty(strdateto) Then
-                Dim DateStart As DateTime = CDate(terminalid)
-                Dim DateStop As Date = CDate(strdateto)
-                If DateStart = DateStop Then
+                Dim DateStart As DateTime
+                Dim DateStop As Date
+                If Not Date.TryParse(terminalid, DateStart) OrElse Not Date.TryParse(strdateto, DateStop) Then
+                    filter = filter & " AND 1=0"
+                ElseIf DateStart = DateStop Then
                     filter = filter & " AND DoorLog.[DateTime] >= '" & ToSQLDateString(DateStart) & "' AND DoorLog.[DateTime] <'" & ToSQLDateString(DateStart.AddDays(1)) & "'"
                 Else
                     filter = filter & " AND DoorLog.[DateTime] >= '" & ToSQLDateString(DateStart) & "' AND DoorLog.[DateTime] <'" & ToSQLDateString(DateStop.AddDays(1)) & "'"
