@@ -97,7 +97,7 @@ Class Worker
                                     End If
                                     RecAmount = NewB.Length
                                     ReDim RecBytes(RecAmount - 1)
-                                    Array.Copy(StateOb.Buffer, 0, RecBytes, 0, RecAmount)
+                                    Array.Copy(NewB, 0, RecBytes, 0, RecAmount)
                                 End If
                             End If
                         Else
@@ -298,6 +298,13 @@ Jump:
             End Try
 
         Catch ex As Exception
+            Try
+                If B IsNot Nothing Then
+                    Send(GetBuffer.GetReturnByte_Error(Func.GetCommandType(B), 4))
+                End If
+                Func.WriteLog("AppWorker.GenerateEntity", ex.Message)
+            Catch
+            End Try
         End Try
     End Sub
 
@@ -346,6 +353,10 @@ Jump:
 
         Try
             WorkSocket.Shutdown(SocketShutdown.Both)
+        Catch ex As Exception
+        End Try
+
+        Try
             WorkSocket.Close()
             WorkSocket = Nothing
         Catch ex As Exception
