@@ -16,16 +16,18 @@ Public Class RSA
 
 
     Public Shared Function Encrypt(ByVal Value As String) As String
-        Dim P As System.Security.Cryptography.RSACryptoServiceProvider = New System.Security.Cryptography.RSACryptoServiceProvider()
-        P.FromXmlString(Key)
-        Dim bEn() As Byte = P.Encrypt(myEncoding.GetBytes(Value), False)
-        Return Convert.ToBase64String(bEn)
+        Using P As System.Security.Cryptography.RSACryptoServiceProvider = New System.Security.Cryptography.RSACryptoServiceProvider()
+            P.FromXmlString(Key)
+            Dim bEn() As Byte = P.Encrypt(myEncoding.GetBytes(Value), False)
+            Return Convert.ToBase64String(bEn)
+        End Using
     End Function
 
     Public Shared Function DeCrypt(ByVal Value As String) As String
-        Dim P As System.Security.Cryptography.RSACryptoServiceProvider = New System.Security.Cryptography.RSACryptoServiceProvider()
-        P.FromXmlString(Key)
-        Dim bDe() As Byte = P.Decrypt(Convert.FromBase64String(Value), False)
-        Return myEncoding.GetString(bDe)
+        Using P As System.Security.Cryptography.RSACryptoServiceProvider = New System.Security.Cryptography.RSACryptoServiceProvider()
+            P.FromXmlString(Key)
+            Dim bDe() As Byte = P.Decrypt(Convert.FromBase64String(Value), False)
+            Return myEncoding.GetString(bDe)
+        End Using
     End Function
 End Class
