@@ -15,7 +15,7 @@ Public Class Current
     ''' <summary>
     ''' Object Instance
     ''' </summary>
-    Private Shared Exe As iSMS = Nothing
+    Private Shared Exe As iSMS = New XuanWu
     ''' <summary>
     ''' current device type for interface.
     ''' </summary>
