@@ -16,13 +16,16 @@ Friend Class Func
         hwRequest.ProtocolVersion = HttpVersion.Version10
         hwRequest.KeepAlive = False
         Dim hwResponse As HttpWebResponse = hwRequest.GetResponse()
-        Dim smReader As Stream = hwResponse.GetResponseStream()
-        Dim srReader As StreamReader = New StreamReader(smReader, True)
-        result = srReader.ReadToEnd()
-        srReader.Close()
-        smReader.Close()
-        smReader = Nothing
-        hwResponse.Close()
+        Try
+            Dim smReader As Stream = hwResponse.GetResponseStream()
+            Dim srReader As StreamReader = New StreamReader(smReader, True)
+            result = srReader.ReadToEnd()
+            srReader.Close()
+            smReader.Close()
+            smReader = Nothing
+        Finally
+            hwResponse.Close()
+        End Try
         hwResponse = Nothing
         hwRequest = Nothing
         Return result
