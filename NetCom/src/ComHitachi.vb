@@ -8,6 +8,8 @@ Public Class ComHitachi
     Private isDone As Boolean = False
     Private validDataLength As Integer = 3
     Private receivedData As Byte() = Nothing
+    Private ReadOnly ledLock As New Object()
+    Private ledToken As Object = Nothing
 
     Public Sub New(portName As String, baudRate As Integer, dataBit As Integer, stopBit As StopBits, portParity As Parity)
         mSerialPort = New SerialPort()
@@ -40,14 +42,17 @@ Public Class ComHitachi
         Try
             receivedData = Nothing
 
+            SyncLock ledLock
+                ' This cancels a pending lamp-off timer from an earlier capture, since its callback
+                ' disposes the port.
+                ledToken = Nothing
+                If (Not IsNothing(ledTimer)) Then
+                    ledTimer.Dispose()
+                    ledTimer = Nothing
+                End If
+            End SyncLock
             If (Not mSerialPort.IsOpen()) Then
                 mSerialPort.Open()
-            End If
-            ' This cancels a pending lamp-off timer from an earlier capture, since its callback
-            ' disposes the port.
-            If (Not IsNothing(ledTimer)) Then
-                ledTimer.Dispose()
-                ledTimer = Nothing
             End If
 
             ' Only this first 515-byte command goes out unencrypted; every later command passes
@@ -103,12 +108,15 @@ Public Class ComHitachi
                     Led_OpenRed()
                 End If
 
-                If (IsNothing(ledTimer)) Then
-                    ' Timeout.Infinite as the period makes this a one-shot timer.
-                    ledTimer = New System.Threading.Timer(New TimerCallback(AddressOf Me.handleFinalAction), Nothing, sec * 1000, Timeout.Infinite)
-                Else
-                    ledTimer.Change(sec * 1000, Timeout.Infinite)
-                End If
+                SyncLock ledLock
+                    If (IsNothing(ledTimer)) Then
+                        ledToken = New Object()
+                        ' Timeout.Infinite as the period makes this a one-shot timer.
+                        ledTimer = New System.Threading.Timer(New TimerCallback(AddressOf Me.handleFinalAction), ledToken, sec * 1000, Timeout.Infinite)
+                    Else
+                        ledTimer.Change(sec * 1000, Timeout.Infinite)
+                    End If
+                End SyncLock
             Catch ex As Exception
 
             End Try
@@ -121,6 +129,7 @@ Public Class ComHitachi
         Try
             mSerialPort.Write(B, 0, B.Length)
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub port_DataReceived(sender As Object, e As SerialDataReceivedEventArgs)
@@ -207,6 +216,15 @@ Public Class ComHitachi
     ''' disposes the port.
     ''' </summary>
     Private Sub handleFinalAction(obj As Object)
+        SyncLock ledLock
+            If (obj IsNot ledToken) Then
+                Return
+            End If
+            ledToken = Nothing
+            runFinalAction()
+        End SyncLock
+    End Sub
+    Private Sub runFinalAction()
         On Error Resume Next
         Led_CloseAll()
         Thread.Sleep(200)
