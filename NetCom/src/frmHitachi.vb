@@ -89,8 +89,9 @@ Class frmHitachi
             If longs > 0 Then
                 '延缓0.1秒再次接收,接收时间值跟数据传输速率有关，数据传输速率越快，延时值越小
                 Thread.Sleep(100)
-                ' Only the count sampled before the sleep is read; bytes that arrive during the
-                ' 100 ms wait stay in the port buffer for the next DataReceived event.
+                ' The count is sampled again after the sleep, so bytes that arrive during the
+                ' 100 ms wait are read with this frame.
+                longs = SerialPort1.BytesToRead
                 Dim buffers(longs - 1) As Byte
                 SerialPort1.Read(buffers, 0, longs)
                 ' isEncrypt is set by the last test button pressed, so it decides whether this
