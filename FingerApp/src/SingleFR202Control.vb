@@ -151,6 +151,10 @@ Class SingleFR202Control
             Marshal.Copy(addrOf, imageBuf, 0, 65536)
 
             N = FR202.GetFPData(addrOf)
+            If N <> 0 Then
+                MakeFail(N)
+                Exit Sub
+            End If
 
             Dim tempfp() As Byte
             ' ReDim 1403 gives 1404 bytes, the template length read from the buffer.
@@ -208,6 +212,13 @@ Class SingleFR202Control
 
     Private Sub MakeFail(ByVal N As Integer)
         Raise_EndCaptureFP(False, Number)
+    End Sub
+
+    Private Sub SingleFR202Control_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        If gh.IsAllocated Then
+            gh.Free()
+        End If
+        addrOf = IntPtr.Zero
     End Sub
 
     Private Sub btn_ClearFinger_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ClearFinger.Click
