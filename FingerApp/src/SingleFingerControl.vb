@@ -153,6 +153,7 @@ Class SingleFingerControl
                     g.CopyFromScreen(origin.X, origin.Y, 0, 0, New Size(pic_Finger.Width, pic_Finger.Height))
                     Dim Hdc2 As IntPtr = g.GetHdc()
                     g.ReleaseHdc()
+                    g.Dispose()
 
                     pic_Finger.Image = bmp
                     FPImage = bmp
