@@ -198,7 +198,7 @@ Public Class EventCenter
             End Try
         End SyncLock
         Try
-            RaiseEvent OnDIORealtimeLog(Ea)
+            RaiseEvent OnDIOOffLineLog(Ea)
         Catch ex As Exception
             DBWorker.WriteLog("EventCenter.HandleDIORealtimeLog", ex.Message)
         End Try
