@@ -59,7 +59,7 @@ Friend Class PrintImageList
             printDoc.DefaultPageSettings.Margins.Bottom = 30
             printDoc.DefaultPageSettings.Landscape = False
             'create a print preview dialog
-            Dim PrintPreview As New System.Windows.Forms.PrintPreviewDialog()
+            Using PrintPreview As New System.Windows.Forms.PrintPreviewDialog()
             PrintPreview.ShowIcon = False
             PrintPreview.Document = printDoc
             ' The handlers are removed on every exit because printDoc is Shared. Left attached,
@@ -77,10 +77,13 @@ Friend Class PrintImageList
             printDoc.Print()
             RemoveHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
             RemoveHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message,
                             "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            RemoveHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
+            RemoveHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
         End Try
     End Sub
 
@@ -128,6 +131,8 @@ Friend Class PrintImageList
     Private Shared Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim top As Integer = e.MarginBounds.Top
         Dim left As Integer = e.MarginBounds.Left
+        Dim PrevWidth As Integer = 0
+        Dim RowHeight As Integer = 0
         Try
             If Not IsIni Then
                 ' The offset is based on the first image's width only, so the grid is centred
@@ -170,21 +175,23 @@ Friend Class PrintImageList
                     top = e.MarginBounds.Top
                 Else
                     '调整水平剩余
-                    left += PicSize.Width + 20
+                    left += PrevWidth + 20
                 End If
 
                 Dim NewRight As Integer = left
                 NewRight += PicSize.Width
                 ' Wraps against the page edge (PageBounds), not the right margin. Rows are spaced
-                ' by image height plus 30.
+                ' by the tallest image in the row plus 30.
                 If NewRight > e.PageBounds.Width Then
                     left = IniLeft
-                    top += PicSize.Height + 30
+                    top += RowHeight + 30
+                    RowHeight = 0
                 End If
 
                 ' An image that would reach the bottom margin ends the page without advancing
-                ' RowPos, so it is the first image drawn on the next page.
-                If top + PicSize.Height >= (e.MarginBounds.Height + e.MarginBounds.Top) Then
+                ' RowPos, so it is the first image drawn on the next page. The first image on a
+                ' page is always drawn.
+                If Not NewPage AndAlso top + PicSize.Height >= (e.MarginBounds.Height + e.MarginBounds.Top) Then
                     DrawFooter(e, RowsPerPage)
                     NewPage = True
                     PageNo += 1
@@ -207,6 +214,7 @@ Friend Class PrintImageList
                                             (e.PageBounds.Width - e.Graphics.MeasureString(ReportTitle, ReportTitleFont, e.MarginBounds.Width).Width) / 2,
                                  top)
                         top = CInt(top + (e.Graphics.MeasureString(ReportTitle, ReportTitleFont, e.MarginBounds.Width).Height + 5))
+                        ReportTitleFont.Dispose()
 
                         ' Draw Report Date
                         Dim ReportDate As String = "打印日期:" & DateTime.Now.ToString("d")
@@ -216,6 +224,7 @@ Friend Class PrintImageList
                                  e.MarginBounds.Left + (e.MarginBounds.Width - e.Graphics.MeasureString(ReportDate, ReportDateFont, e.MarginBounds.Width).Width),
                                         top)
                         top = CInt(top + e.Graphics.MeasureString(ReportDate, ReportDateFont, e.MarginBounds.Width).Height)
+                        ReportDateFont.Dispose()
                         top += 10
                     End If
 
@@ -226,6 +235,8 @@ Friend Class PrintImageList
                 Dim r As New Rectangle(left, top, PicSize.Width, PicSize.Height)
 
                 e.Graphics.DrawImage(CurrImage, r)
+                PrevWidth = PicSize.Width
+                RowHeight = Math.Max(RowHeight, PicSize.Height)
                 RowPos += 1
             End While
 
