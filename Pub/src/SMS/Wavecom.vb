@@ -83,14 +83,13 @@ Class Wavecom
     End Function
 
     ''' <summary>
-    ''' Exceptions from the library are swallowed. The result is never assigned, so this always
-    ''' returns False.
+    ''' Returns True when the library reports success, and False when it fails or throws.
     ''' </summary>
     Public Shared Function Close() As Boolean
         Try
-            Sms_Disconnection()
+            Close = (Sms_Disconnection() = 1)
         Catch ex As Exception
-
+            Close = False
         End Try
     End Function
 
