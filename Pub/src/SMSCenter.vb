@@ -201,7 +201,7 @@ Public Class SMSCenter
         If Not IsNothing(Element) Then
             ' Each child needs IP, Port, Account and Password nodes. A missing node or a
             ' non-numeric Port throws and leaves the list partly filled.
-            For Each row As XmlElement In Element.ChildNodes
+            For Each row As XmlElement In Element.SelectNodes("*")
                 Dim item As New IPItem
                 item.IP = row.SelectSingleNode("IP").InnerText
                 item.Port = CInt(row.SelectSingleNode("Port").InnerText)
