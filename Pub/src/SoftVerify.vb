@@ -112,12 +112,12 @@ Public Class SoftVerify
     End Sub
     Public Shared Sub LoadTimeSet()
         Try
-            Dim conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Dim cmd As System.Data.Common.DbCommand = conn.CreateCommand
+            Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
+            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
             conn.Open()
             _timesetDic.Clear()
             cmd.CommandText = "select * from TimeSet where TimeSetID>=2" 'timset 0 and 1是预定义的
-            Dim dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
             While dr.Read
                 Dim TimeSetID As Integer = dr("TimeSetID")
                 Dim BeginTime As Date = dr("StartTime")
@@ -134,18 +134,21 @@ Public Class SoftVerify
             dr.Close()
             cmd.Dispose()
             conn.Dispose()
+            End Using
+            End Using
+            End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadTimeSet", ex.Message)
         End Try
     End Sub
     Public Shared Sub LoadTimeZone()
         Try
-            Dim conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Dim cmd As System.Data.Common.DbCommand = conn.CreateCommand
+            Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
+            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
             conn.Open()
             _timezoneDic.Clear()
             cmd.CommandText = "select * from TimeZone where TimeZoneID>=2"
-            Dim dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
             While dr.Read
                 If dr("ZoneData") Is DBNull.Value Then Continue While
                 Dim TimezoneID As Integer = dr("TimeZoneID")
@@ -187,18 +190,21 @@ Public Class SoftVerify
             dr.Close()
             cmd.Dispose()
             conn.Dispose()
+            End Using
+            End Using
+            End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadTimeZone", ex.Message)
         End Try
     End Sub
     Public Shared Sub LoadGroup()
         Try
-            Dim conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Dim cmd As System.Data.Common.DbCommand = conn.CreateCommand
+            Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
+            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
             conn.Open()
             _groupDic.Clear()
             cmd.CommandText = "select * from [GroupAccession] where Accessible=1"
-            Dim dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
             While dr.Read
                 Dim DoorID As Integer, TimezoneID As Integer, GroupID As Integer
                 GroupID = dr("GroupID")
@@ -224,6 +230,9 @@ Public Class SoftVerify
             dr.Close()
             cmd.Dispose()
             conn.Dispose()
+            End Using
+            End Using
+            End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadGroup", ex.Message)
         End Try
@@ -247,8 +256,8 @@ Public Class SoftVerify
             " from person where EmployeeID='" & Replace(Log.EmployeeID, "'", "''") & "' and IsDeleted=0 and WorkStatus='1'"
             Dim hasAccess As Boolean = False
             Dim bCanAccess As Boolean = True
-            Dim dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
             Dim hasEmp As Boolean = False
+            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
             While dr.Read
                 hasEmp = True
                 ' A disabled user leaves all four groups at 0.
@@ -275,6 +284,7 @@ Public Class SoftVerify
                 End If
             End While
             dr.Close()
+            End Using
             If Not (hasEmp) Then
                 bCanAccess = False
                 Log.EventAlarmCodeInt32 = 7
