@@ -46,8 +46,11 @@ Public Class TextboxDatetimeControl
             End If
             Return
         Else
-            ' A valid entry goes to the picker, which rewrites the text as yyyy-MM-dd.
-            dtp_Datetime.Value = CDate(txt_Value.Text)
+            ' A valid entry within the picker's range goes to the picker, which rewrites the text as yyyy-MM-dd.
+            Dim enteredDate As Date = CDate(txt_Value.Text)
+            If enteredDate >= dtp_Datetime.MinDate AndAlso enteredDate <= dtp_Datetime.MaxDate Then
+                dtp_Datetime.Value = enteredDate
+            End If
         End If
     End Sub
 
