@@ -104,6 +104,7 @@ Public Class Current
         Dim B() As Byte
         Dim DL As Entity.GetDoorStatusList
         Dim DB As Entity.GetDBConnectionString
+        Dim MySocket As Socket = Nothing
         Try
             ' An empty address means the server is on this machine: the first IPv4 address of the
             ' local host, else loopback.
@@ -121,7 +122,8 @@ Public Class Current
                 End If
             End If
             '创建Socket
-            ListenSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+            MySocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
+            ListenSocket = MySocket
             ListenSocket.Connect(_IPAddress, _ListenPort)
 
             '向服务器发起Hello请求
@@ -237,8 +239,10 @@ Public Class Current
             End If
             '关闭原Socket
             Try
-                If Not IsNothing(ListenSocket) Then
-                    ListenSocket.Close()
+                If Not IsNothing(MySocket) Then
+                    MySocket.Close()
+                End If
+                If ListenSocket Is MySocket Then
                     ListenSocket = Nothing
                 End If
             Catch exx As Exception
