@@ -370,7 +370,6 @@ Partial Class GetEntity
                         Else
                             Entity.AntiPassBack = Define.EnabledDisabledType.Enabled
                         End If
-                        Entity.AntiPassBack = CType(B(17), Define.EnabledDisabledType)
                         ' A 2-byte tolerance time follows the flag byte at offset 18.
                         Entity.AntiPassBackToleranceTime = Func.GetInt32FromBytes(B, 18, 2)
 
