@@ -30,15 +30,16 @@ Public Class KeepAliveCheckRequest
 
         bytData(8) = Command
 
-        bytData(9) = Now.Second
-        bytData(10) = Now.Minute
-        bytData(11) = Now.Hour
+        Dim dtNow As DateTime = Now
+        bytData(9) = dtNow.Second
+        bytData(10) = dtNow.Minute
+        bytData(11) = dtNow.Hour
         ' Day of week counts from Sunday = 0, as in .NET DayOfWeek.
-        bytData(12) = Now.DayOfWeek()
-        bytData(13) = Now.Month
-        bytData(14) = Now.Day
+        bytData(12) = dtNow.DayOfWeek()
+        bytData(13) = dtNow.Month
+        bytData(14) = dtNow.Day
         ' Two-digit year offset from 2000. Earlier years would go negative and throw.
-        bytData(15) = Now.Year - 2000
+        bytData(15) = dtNow.Year - 2000
         bytData(16) = 0
         bytData(17) = 0 ' fixedata
         bytData(18) = 0 ' fixedata
