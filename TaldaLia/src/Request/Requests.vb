@@ -699,6 +699,7 @@ Namespace Request
             SetTerminlID(ByteData, Me.TerminalID)
 
             ByteData(GetCmdTypeIndex) = CInt(CommandType)
+            SetUIntegerIntoBytes(ByteData, 9, CUInt(Me.UserID))
 
             ' The flag is inverted: 1 asks the terminal to reject duplicate fingers.
             If (DuplicateFingerAllowed = True) Then ByteData(13) = 0 Else ByteData(13) = 1
