@@ -177,8 +177,13 @@ Namespace Service
         Private Shared Sub DoRaiseByteAsync(ByVal obj As Object)
             ' Work items may run concurrently on the thread pool, so handlers can see packets out
             ' of arrival order, and they run off the UI thread.
-            Dim Carry As CarryObject = CType(obj, CarryObject)
-            RaiseEvent OnBytesDataArrival(Carry.BytesData, Carry.TerminalID, Carry.Command)
+            Try
+                Dim Carry As CarryObject = CType(obj, CarryObject)
+                RaiseEvent OnBytesDataArrival(Carry.BytesData, Carry.TerminalID, Carry.Command)
+            Catch ex As Exception
+                'lỗi Trong code xử lý báo lên, nhưng hãm phanh lại
+                WriteLog("Events.DoRaiseByteAsync", ex.Message)
+            End Try
         End Sub
 
 
@@ -391,6 +396,7 @@ Namespace Service
             ' Actors wait on the same pair, the first matching reply completes both.
             If Ea.CommandType <> _Ea.CommandType Then Exit Sub
             If Not Ea.TerminalID = _Ea.TerminalID Then Exit Sub
+            If Threading.Interlocked.CompareExchange(_Finished, 1, 0) <> 0 Then Exit Sub
 
             ' The incoming object is shared by every subscriber, so this overwrites its ChannelID
             ' for all of them with this requester's channel.
@@ -406,6 +412,7 @@ Namespace Service
             ' OnEntityDataArrival event as single entities.
             If Ea.CommandType <> _Ea.CommandType Then Exit Sub
             If Not Ea.TerminalID = _Ea.TerminalID Then Exit Sub
+            If Threading.Interlocked.CompareExchange(_Finished, 1, 0) <> 0 Then Exit Sub
 
             Ea.ChannelID = _Ea.ChannelID
             Dispose()
@@ -413,11 +420,12 @@ Namespace Service
         End Sub
 
         Private Sub CheckTimeOut(ByVal obj As Object)
-            ' The timeout goes through HandleEntityArrival with _Ea itself, so the command and
-            ' terminal checks always pass.
+            ' The timeout completes with _Ea itself, only if no reply has completed it first.
+            If Threading.Interlocked.CompareExchange(_Finished, 1, 0) <> 0 Then Exit Sub
             _Ea.IsCompleted = False
             _Ea.ErrorMessage = "Time Out!"
-            HandleEntityArrival(_Ea)
+            Dispose()
+            RaiseEvent OnEntityDataArrival(_Ea)
         End Sub
 
         ''' <summary>
@@ -425,6 +433,7 @@ Namespace Service
         ''' </summary>
         ''' <remarks></remarks>
         Public Sub Dispose()
+            Threading.Interlocked.Exchange(_Finished, 1)
             RemoveHandler Events.OnEntityDataArrivalEvent, AddressOf HandleEntityArrival
             RemoveHandler Events.OnEntityListArrivalEvent, AddressOf HandleEntityListArrival
             RemoveHandler Events.OnSendErrorEvent, AddressOf HandleEntityArrival
@@ -439,6 +448,7 @@ Namespace Service
         End Sub
 
         Private myTimer As Threading.Timer = Nothing
+        Private _Finished As Integer = 0
 
         ''' <summary>
         ''' Thiết lập thời gian Time Out theo đơn vị Mili giây
