@@ -49,10 +49,12 @@ Public Class DIOServiceModel
             dioState.MacAddress = Ter.MacAddress
             ' A reconnecting device replaces its earlier state entry, which is keyed by MAC
             ' address.
-            If (DoorCollection.ContainsKey(dioState.MacAddress)) Then
-                DoorCollection.Remove(dioState.MacAddress)
-            End If
-            DoorCollection.Add(dioState.MacAddress, dioState)
+            SyncLock DoorCollection
+                If (DoorCollection.ContainsKey(dioState.MacAddress)) Then
+                    DoorCollection.Remove(dioState.MacAddress)
+                End If
+                DoorCollection.Add(dioState.MacAddress, dioState)
+            End SyncLock
             Try
                 ' Raised after the new state is stored. Handler exceptions are ignored, so setup
                 ' continues.
