@@ -251,6 +251,7 @@ Namespace Service.DIO
                 Dim byteData() As Byte = RequestObject.ByteData
                 WorkSocket.BeginSend(byteData, 0, byteData.Length, 0, New AsyncCallback(AddressOf SendCallback), WorkSocket)
             Catch ex As Exception
+                Func.WriteLog("DIOWorker.Send", ex.Message)
             End Try
         End Sub
         Private Sub SendCallback(ByVal ar As IAsyncResult)
@@ -404,10 +405,12 @@ Namespace Service.DIO
         End Sub
         Private Sub CheckState(ByVal NewEn As DIOStateEntity)
             Try
-                If DIOServiceModel.DoorCollectionDic.ContainsKey(MacAddress) = False Then
-                    DIOServiceModel.DoorCollection.Add(MacAddress, NewEn)
-                    Exit Sub
-                End If
+                SyncLock DIOServiceModel.DoorCollection
+                    If DIOServiceModel.DoorCollectionDic.ContainsKey(MacAddress) = False Then
+                        DIOServiceModel.DoorCollection.Add(MacAddress, NewEn)
+                        Exit Sub
+                    End If
+                End SyncLock
                 Dim DoorEn As DIOStateEntity = DIOServiceModel.DoorCollectionDic(MacAddress)
 
                 With NewEn
