@@ -156,7 +156,8 @@ Public Class ServiceModel
         Try
             If Not ListenSocket Is Nothing Then
                 If ListenSocket.IsBound Then
-                    Exit Sub
+                    ListenSocket.Close()
+                    ListenSocket = Nothing
                 End If
             End If
             Dim ServerEP As IPEndPoint = Nothing
