@@ -65,6 +65,7 @@ Public Class AutoRegisterUserControl
     ''' This is the per-request response timeout: 10000 ms, or 10 seconds.
     ''' </summary>
     Private Const intTimeout As Integer = 10000
+    Private ReadOnly SyncRoot As New Object
     ''' <summary>
     ''' EaList, DesList and EmployeeIDList are parallel and indexed by _CurrentCount. EmployeeIDList
     ''' holds the staging row "ID" values, one per (person, terminal) pair, so 2 rows on 3 terminals
@@ -160,7 +161,7 @@ Public Class AutoRegisterUserControl
                 If strIsFromSelectedTerminal = "1" Then
                     IsFromSelectedTerminal = True
                     Dim myList As List(Of String) = Func.GetNodeChildrenValues("AutoRegisterUser/TerminalList")
-                    TerminalList.Clear()
+                    TerminalList = New List(Of Integer)
                     If Not IsNothing(myList) Then
                         Try
                             For index As Integer = 0 To myList.Count - 1
@@ -194,6 +195,7 @@ Public Class AutoRegisterUserControl
     End Sub
 
     Public Sub HandleEntityData(ByVal Ea As Service.ExecuteArgz)
+        SyncLock SyncRoot
         ' Waiting means no run is active, so arrivals from other commands are ignored.
         If CurrentStep = DoWorkType.Waiting Then Exit Sub
         Select Case Ea.CommandType
@@ -242,14 +244,21 @@ Public Class AutoRegisterUserControl
                     SendRequest()
                 End Try
         End Select
+        End SyncLock
     End Sub
 
     Public Sub DoWork(ByVal obj As Object)
         Dim blnisnew As Boolean = True
         ' When an operator command is busy, the run is skipped, but OnExecuteFinished is still
-        ' raised. The periodic timer keeps its schedule because it has not been paused yet.
+        ' raised. An internal continuation has already paused the periodic timer, so it is
+        ' restarted here.
         If Para.IsBuse Then
             WriteLog("Auto Register User", "Not start,because some command was been running by operator.")
+            If IsNothing(obj) Then
+                RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleEntityData
+                If IsEnabled AndAlso Not IsNothing(myTimer) Then myTimer.Change(intInterval, intInterval)
+                IsRunning = False
+            End If
             CurrentStep = DoWorkType.Waiting
             RaiseEvent OnExecuteFinished()
             Exit Sub
@@ -579,8 +588,8 @@ Public Class AutoRegisterUserControl
                         ' step. Otherwise every row stays in the staging table and is retried on
                         ' the next run.
                         If Not IsSomeTerminalOffLine Then
-                            For Each tmpErrID As String In ErrorList
-                                If OKList.Contains(tmpErrID) Then OKList.Remove(tmpErrID)
+                            For Each tmpErrID As Long In ErrorList
+                                OKList.RemoveAll(Function(okID) okID = tmpErrID)
                             Next
                             If OKList.Count > 0 Then
                                 DBStore.DeleteAutoRegisterUser(OKList)
@@ -599,8 +608,8 @@ Public Class AutoRegisterUserControl
                         End If
 
                         If Not IsSomeTerminalOffLine Then
-                            For Each tmpErrID As String In ErrorList
-                                If OKList.Contains(tmpErrID) Then OKList.Remove(tmpErrID)
+                            For Each tmpErrID As Long In ErrorList
+                                OKList.RemoveAll(Function(okID) okID = tmpErrID)
                             Next
                             If OKList.Count > 0 Then
                                 '-----Deletion Record Step 3
@@ -658,11 +667,14 @@ Public Class AutoRegisterUserControl
     ''' counts as an error, and the timer is re-armed for the next request.
     ''' </summary>
     Public Sub DoCheckOut(ByVal obj As Object)
-        CheckOutTimer.Change(intTimeout, intTimeout)
-        WriteLog("Auto Register User", "Timeout. Step:" & CurrentStep.ToString & " " & DesList(_CurrentCount))
-        ErrorList.Add(EmployeeIDList(_CurrentCount))
-        _CurrentCount += 1
-        SendRequest()
+        SyncLock SyncRoot
+            If CurrentStep = DoWorkType.Waiting OrElse _CurrentCount >= EaList.Count Then Exit Sub
+            CheckOutTimer.Change(intTimeout, intTimeout)
+            WriteLog("Auto Register User", "Timeout. Step:" & CurrentStep.ToString & " " & DesList(_CurrentCount))
+            ErrorList.Add(EmployeeIDList(_CurrentCount))
+            _CurrentCount += 1
+            SendRequest()
+        End SyncLock
     End Sub
 
     ''' <summary>
