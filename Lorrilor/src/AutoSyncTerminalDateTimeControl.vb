@@ -44,20 +44,21 @@ Public Class AutoSyncTerminalDateTimeControl
                     IsFromSelectedTerminal = True
 
                     Dim lstTerminal As List(Of String) = pub.Func.GetNodeChildrenValues("AutoSyncTerminalDateTime/TerminalList")
-                    Me.TerminalList.Clear()
+                    Dim newTerminalList As New List(Of Integer)
                     If Not IsNothing(lstTerminal) Then
                         Try
                             For i As Integer = 0 To lstTerminal.Count - 1
                                 ' Duplicate IDs are skipped. A non-numeric entry throws, so the
                                 ' IDs added before it are kept and the rest are dropped.
-                                If Not TerminalList.Contains(CInt(lstTerminal(i))) Then
-                                    Me.TerminalList.Add(CInt(lstTerminal(i)))
+                                If Not newTerminalList.Contains(CInt(lstTerminal(i))) Then
+                                    newTerminalList.Add(CInt(lstTerminal(i)))
                                 End If
                             Next
                         Catch ex As Exception
                             MyFunc.WriteLog("AutoSyncTerminalDateTime.LoadData", ex.Message)
                         End Try
                     End If
+                    Me.TerminalList = newTerminalList
                 Else
                     IsFromSelectedTerminal = False
                 End If
