@@ -71,7 +71,7 @@ Public Class BackupLorrilorDataItemControl
             Dim DBStore As New DBStoreBackupLorrilor
             ' Rows run in the order their properties were set to True.
             For Each row As DataRow In myTable.Rows
-                row("Note") = Pub.Lang.GetString("Form_LorrilorBackup_Execute_Tip_Backuping")
+                SetNote(row, Pub.Lang.GetString("Form_LorrilorBackup_Execute_Tip_Backuping"))
                 Select Case row("ID")
                     Case "IsTerminal"
                         DBStore.BackupTerminal()
@@ -89,7 +89,7 @@ Public Class BackupLorrilorDataItemControl
                     Case Else
 
                 End Select
-                row("Note") = Pub.Lang.GetString("Form_LorrilorBackup_Execute_Tip_Finished")
+                SetNote(row, Pub.Lang.GetString("Form_LorrilorBackup_Execute_Tip_Finished"))
             Next
             MyFunc.WriteLog("Backup Lorrilor Data", "Success.")
             ' BeginInvoke needs a window handle, so completion is skipped if the handle was never
@@ -102,6 +102,14 @@ Public Class BackupLorrilorDataItemControl
         Catch ex As Exception
             MyBox.Show(ex.ToString)
         End Try
+    End Sub
+    Private Delegate Sub SetNoteDelegate(ByVal row As DataRow, ByVal text As String)
+    Private Sub SetNote(ByVal row As DataRow, ByVal text As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SetNoteDelegate(AddressOf SetNote), row, text)
+        Else
+            row("Note") = text
+        End If
     End Sub
     Private Sub DoRaise()
         If Me.InvokeRequired Then
