@@ -55,13 +55,14 @@ Public Class BackupLorrilorDatabaseControl
                     If MyBox.Show(Pub.Lang.GetString("Form_LorrilorBackup_Message_FileExisted_OverwriteConfirm"), Me.Parent.Parent.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                         Exit Sub
                     End If
-                    ' The old copy is deleted before the restart question, so answering No there
-                    ' still leaves it removed.
-                    IO.File.Delete(targetFileName)
+                    ' The old copy is deleted only after the restart question is answered Yes.
                 End If
 
                 If MyBox.Show(Pub.Lang.GetString("Form_LorrilorBackup_Message_ToReboot_Confirm"), Me.Parent.Parent.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Exit Sub
+                End If
+                If IO.File.Exists(targetFileName) Then
+                    IO.File.Delete(targetFileName)
                 End If
                 ' The action is written to the config before the helper is started and this
                 ' program exits.
