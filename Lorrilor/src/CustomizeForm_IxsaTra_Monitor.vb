@@ -147,7 +147,7 @@ Public Class CustomizeForm_IxsaTra_Monitor
                 Next
             End SyncLock
         Catch ex As Exception
-
+            Message.Show(ex.Message)
         End Try
     End Sub
 
