@@ -289,7 +289,7 @@ Public Class DBStoreBackupLorrilor
                 Dim myAccessionNode As XmlElement = mydoc.CreateElement("Accessions")
                 For Each dcGroupAccession As DataColumn In dtGroupAccession.Columns
                     Dim subNode As XmlElement = mydoc.CreateElement(dcGroupAccession.ColumnName)
-                    subNode.InnerText = CStr(drGroupAccession(dcGroupAccession.ColumnName))
+                    subNode.InnerText = drGroupAccession(dcGroupAccession).ToString()
                     myAccessionNode.AppendChild(subNode)
                 Next
                 mySubNode.AppendChild(myAccessionNode)
