@@ -188,13 +188,14 @@ Public Class DBStoreImportLorrilor1_2
         da.Fill(dt)
         Dim e As DBData.MapEntity
         Dim ep As List(Of DBData.MapPointEntity)
-        Dim dr1 As System.Data.SqlClient.SqlDataReader
+        Dim dr1 As System.Data.SqlClient.SqlDataReader = Nothing
         Dim mp As DBData.MapPointEntity
         ' Fill opens and closes a closed connection by itself, but ExecuteReader needs it
         ' open. It therefore stays open across the whole loop and is closed after it.
         If Conn.State <> ConnectionState.Open Then
             Conn.Open()
         End If
+        Try
         Dim Cmd As New System.Data.SqlClient.SqlCommand
         Cmd.Connection = Conn
         For Each dr As System.Data.DataRow In dt.Rows
@@ -236,7 +237,12 @@ Public Class DBStoreImportLorrilor1_2
             dr1.Close()
             DBStore.AddMap(e, ep)
         Next
-        Conn.Close()
+        Finally
+            If dr1 IsNot Nothing Then
+                dr1.Close()
+            End If
+            Conn.Close()
+        End Try
         Conn = Nothing
     End Sub
 
