@@ -62,7 +62,7 @@ Public Class DatabaseApp
         Select Case DBType
             Case LorrilorDefine.DataType.Access
                 tempcs = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DatabaseApp.FileName
-                tempcs += ";Persist Security Info=False;Jet OLEDB:Database Password=" & DatabaseApp.Password
+                tempcs += ";Persist Security Info=False;Jet OLEDB:Database Password=""" & DatabaseApp.Password.Replace("""", """""") & """"
             Case LorrilorDefine.DataType.MSSQLExpress
                 tempcs = "Data Source=.\SQLEXPRESS;AttachDbFilename=" & DatabaseApp.FileName & ";Integrated Security=True;Connect Timeout=30;User Instance=True"
             Case LorrilorDefine.DataType.MSSQLServer
