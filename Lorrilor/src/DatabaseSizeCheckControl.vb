@@ -128,6 +128,7 @@ Public Class DatabaseSizeCheckControl
                 usr.Panel1.Visible = True
                 frm.Controls.Add(usr)
                 frm.ShowDialog()
+                frm.Dispose()
 
                 ' While the file is still over the limit, the warning returns 120000 ms after it
                 ' is closed.
