@@ -23,11 +23,13 @@ Public Class Doors
         For Each de As KeyValuePair(Of Integer, List(Of Defpub.Entity.DoorStatus)) In lst
             ' Replaces the whole list for a terminal; terminals missing from lst keep their old
             ' status.
-            If Not doorCollection.ContainsKey(de.Key) Then
-                doorCollection.Add(de.Key, de.Value)
-            Else
-                doorCollection(de.Key) = de.Value
-            End If
+            SyncLock doorCollection
+                If Not doorCollection.ContainsKey(de.Key) Then
+                    doorCollection.Add(de.Key, de.Value)
+                Else
+                    doorCollection(de.Key) = de.Value
+                End If
+            End SyncLock
         Next
     End Sub
 
