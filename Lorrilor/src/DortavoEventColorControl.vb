@@ -29,6 +29,9 @@ Public Class DortavoEventColorControl
 
             Dim index As Integer
             Dim lbl As Label
+            While Panel1.Controls.Count > 0
+                Panel1.Controls(0).Dispose()
+            End While
             ' Runs backward because each Dock.Top label added later sits above earlier ones, so
             ' index 0 ends up at the top.
             For index = Pub.DortavoDefine.EventAlarmCodeList.Count - 1 To 0 Step -1
@@ -68,14 +71,15 @@ Public Class DortavoEventColorControl
 
     Private Sub Label_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim s As Label = CType(sender, Label)
-        Dim d As New ColorDialog
-        d.Color = tmpOriginalEventColor
-        d.FullOpen = True
+        Using d As New ColorDialog
+            d.Color = tmpOriginalEventColor
+            d.FullOpen = True
 
-        If d.ShowDialog = Windows.Forms.DialogResult.OK Then
-            s.BackColor = d.Color
-            ' Updates the saved color too, or MouseLeave would restore the old one.
-            tmpOriginalEventColor = d.Color
-        End If
+            If d.ShowDialog = Windows.Forms.DialogResult.OK Then
+                s.BackColor = d.Color
+                ' Updates the saved color too, or MouseLeave would restore the old one.
+                tmpOriginalEventColor = d.Color
+            End If
+        End Using
     End Sub
 End Class
