@@ -44,10 +44,10 @@ Public Class frm_Report_NormalLog
                 cbo_Door.Items.Add("[" & dr("DoorID") & "]:" & dr("Name"))
             Next dr
             If cbo_Door.Items.Count > 0 Then cbo_Door.SelectedIndex = 0
+            ' TerminalID and DoorIndex together become the key, so duplicate pairs in the loaded doors
+            ' make this assignment throw.
+            DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
         End If
-        ' TerminalID and DoorIndex together become the key, so duplicate pairs in the loaded doors
-        ' make this assignment throw.
-        DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
     End Sub
 
     Private Sub chk_Date_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Date.CheckedChanged
