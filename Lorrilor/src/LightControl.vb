@@ -44,6 +44,7 @@ Public Class LightControl
     Public DoorIndex As Integer = 0
 
     Private OriginalSize As Size
+    Private Blinking As Boolean = False
     ''' <summary>
     ''' The timer starts stopped (due time and period -1) and only runs after Change. Its callback
     ''' runs on a thread-pool thread, not the UI thread.
@@ -111,7 +112,10 @@ Public Class LightControl
         RaiseEvent OnActionEvent(Me, ActionType.Modify)
     End Sub
     Public Sub Blink()
-        OriginalSize = Me.pic_Image.Size
+        If Not Blinking Then
+            OriginalSize = Me.pic_Image.Size
+        End If
+        Blinking = True
         ' The first tick fires at once and then every 500 ms. The count is reset so a repeated
         ' call restarts the full animation.
         BlinkTimer.Change(0, 500)
@@ -166,11 +170,16 @@ Public Class LightControl
         ' timer stops and the static light returns.
         If BlinkCount >= _LatchedTime Then
             BlinkTimer.Change(-1, -1)
+            Blinking = False
             ' The saved size is restored, so a run that ends on the enlarged tick does not stay
             ' large.
             Me.pic_Image.Size = OriginalSize
             Call SetImage()
         End If
+    End Sub
+
+    Private Sub LightControl_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        BlinkTimer.Dispose()
     End Sub
 
     Public Shared Sub SetLatchedTime()
