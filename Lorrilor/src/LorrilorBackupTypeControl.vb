@@ -15,7 +15,7 @@ Public Class LorrilorBackupTypeControl
 
     ''' <summary>
     ''' Both radios share one container, so setting True unchecks rad_SelectedData; setting False
-    ''' leaves neither option checked.
+    ''' checks rad_SelectedData.
     ''' </summary>
     Public Property IsWholeDatabase() As Boolean
         Get
@@ -23,6 +23,7 @@ Public Class LorrilorBackupTypeControl
         End Get
         Set(ByVal value As Boolean)
             Me.rad_WholeDatabase.Checked = value
+            Me.rad_SelectedData.Checked = Not value
         End Set
     End Property
 
