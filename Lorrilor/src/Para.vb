@@ -322,7 +322,7 @@ Public Class Para
             If Not LogonUser.TerminalList.Contains(Tid) Then Return False
             Return True
         Catch ex As Exception
-            Return True
+            Return False
         End Try
     End Function
     Public Shared Function GetPersonGroupVisible() As Boolean
