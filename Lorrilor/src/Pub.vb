@@ -85,8 +85,9 @@ Public Class LorrilorEventCenter
         UpdateDoorTable()
     End Sub
     Private Shared UserTable As New DataTable
+    Private Shared ReadOnly UserTableLock As New Object
     Friend Shared Sub UpdateUserTable()
-        SyncLock UserTable
+        SyncLock UserTableLock
             Try
                 ' If the load throws, the previous table stays in place and the error is only
                 ' logged.
@@ -101,8 +102,9 @@ Public Class LorrilorEventCenter
     End Sub
 
     Private Shared DoorTable As New DataTable
+    Private Shared ReadOnly DoorTableLock As New Object
     Friend Shared Sub UpdateDoorTable()
-        SyncLock DoorTable
+        SyncLock DoorTableLock
             Try
                 DoorTable = DBStore.LoadDoor("")
                 ' Doors are keyed by terminal and door index together, because one terminal has
