@@ -37,7 +37,9 @@ Public Class RealtimeMonitorControl
             ' person's photo is cleared.
             If Not IsNothing(En.PhotoBytes) Then
                 Dim ms As New MemoryStream(En.PhotoBytes)
-                Me.pic_FromFile.Image = Image.FromStream(ms)
+                Using img As Image = Image.FromStream(ms)
+                    Me.pic_FromFile.Image = New Bitmap(img)
+                End Using
                 ms.Dispose()
             ElseIf Not IsNothing(En.Photo) Then
                 ' This shows a clone, so disposing the entity's image later does not blank the
@@ -49,7 +51,9 @@ Public Class RealtimeMonitorControl
 
             If Not IsNothing(En.CapturedImageBytes) Then
                 Dim ms As New MemoryStream(En.CapturedImageBytes)
-                Me.pic_Realtime.Image = Image.FromStream(ms)
+                Using img As Image = Image.FromStream(ms)
+                    Me.pic_Realtime.Image = New Bitmap(img)
+                End Using
                 ms.Dispose()
             ElseIf Not IsNothing(En.CapturedImage) Then
                 Me.pic_Realtime.Image = CType(En.CapturedImage.Clone, Image)
@@ -178,24 +182,23 @@ Public Class RealtimeMonitorControl
 
         Try
             Dim picfilename As String = String.Empty
-            Dim frm As New SaveFileDialog()
+            Using frm As New SaveFileDialog()
 
-            frm.Filter = "*.jpg|*.jpg"
+                frm.Filter = "*.jpg|*.jpg"
 
-            ' The person's name is the suggested file name.
-            If Not String.IsNullOrEmpty(Me.txt_UserName.Text) Then frm.FileName = Me.txt_UserName.Text
-            If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
-                picfilename = frm.FileName
-            Else
-                Return
-            End If
+                ' The person's name is the suggested file name.
+                If Not String.IsNullOrEmpty(Me.txt_UserName.Text) Then frm.FileName = Me.txt_UserName.Text
+                If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    picfilename = frm.FileName
+                Else
+                    Return
+                End If
+            End Using
 
-            Dim bmp As New Bitmap(Me.pic_Realtime.Image)
-            ' This always writes JPEG data, whatever extension the user typed.
-            bmp.Save(picfilename, Imaging.ImageFormat.Jpeg)
-
-            bmp.Dispose()
-            bmp = Nothing
+            Using bmp As New Bitmap(Me.pic_Realtime.Image)
+                ' This always writes JPEG data, whatever extension the user typed.
+                bmp.Save(picfilename, Imaging.ImageFormat.Jpeg)
+            End Using
 
             MyBox.Show(Lang.GetString("Message_Save_Success") & vbCrLf & vbCrLf & Chr(34) & picfilename & Chr(34), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
