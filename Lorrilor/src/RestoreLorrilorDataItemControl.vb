@@ -77,7 +77,7 @@ Public Class RestoreLorrilorDataItemControl
             Dim db As New DBStoreRestoreLorrilor(_FileName)
 
             For Each dr As DataRow In myTable.Rows
-                dr("Note") = Lang.GetString("Form_LorrilorRestore_Execute_Tip_Restoring")
+                SetNote(dr, Lang.GetString("Form_LorrilorRestore_Execute_Tip_Restoring"))
                 ' These IDs must match the strings written by the Is* setters; a row with any
                 ' other ID is still marked finished without restoring anything.
                 Select Case dr("ID")
@@ -95,7 +95,7 @@ Public Class RestoreLorrilorDataItemControl
                         db.RestoreTimesetTimezoneDoorGroup()
 
                 End Select
-                dr("Note") = Lang.GetString("Form_LorrilorRestore_Execute_Tip_Finished")
+                SetNote(dr, Lang.GetString("Form_LorrilorRestore_Execute_Tip_Finished"))
             Next
 
             MyFunc.WriteLog("Restore Lorrilor Data", "Success.")
@@ -117,6 +117,19 @@ Public Class RestoreLorrilorDataItemControl
         End Try
     End Sub
 
+
+    Private Delegate Sub SetNoteDelegate(ByVal dr As DataRow, ByVal note As String)
+
+    ''' <summary>
+    ''' Updates a bound row on the UI thread; posted calls keep their order.
+    ''' </summary>
+    Private Sub SetNote(ByVal dr As DataRow, ByVal note As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SetNoteDelegate(AddressOf SetNote), dr, note)
+        Else
+            dr("Note") = note
+        End If
+    End Sub
 
     ''' <summary>
     ''' Shared, so every subscriber hears completion from any instance of this control.
