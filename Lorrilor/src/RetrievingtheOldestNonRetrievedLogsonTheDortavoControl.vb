@@ -24,6 +24,8 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
     Dim CheckOutTimer As New System.Threading.Timer(AddressOf DoCheckOut, Nothing, -1, -1)
     Const intTimeout As Integer = 10000
     Dim intLogCount As Integer = 0
+    Dim objLock As New Object
+    Dim intSentTick As Integer = 0
 
     Public Sub New()
 
@@ -65,6 +67,7 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
     Public Sub SendRequest()
         Try
             CheckOutTimer.Change(intTimeout, intTimeout)
+            intSentTick = Environment.TickCount
             ' End of list, or an empty list: detach, schedule the next run intInterval from now,
             ' and stop the watchdog.
             If _CurrentCount >= TerminalList.Count Then
@@ -106,6 +109,7 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
         If IsEnabled = False Then
             Exit Sub
         End If
+        SyncLock objLock
         ' The watchdog is paused while the batch is stored; SendRequest re-arms it.
         CheckOutTimer.Change(Timeout.Infinite, Timeout.Infinite)
 
@@ -149,14 +153,21 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
         ' Every path ends here. After a non-empty batch this asks the same terminal again;
         ' otherwise it asks the next one.
         SendRequest()
+        End SyncLock
     End Sub
 
     Public Sub DoCheckOut(ByVal obj As Object)
-        CheckOutTimer.Change(intTimeout, intTimeout)
-        MyFunc.WriteLog("Auto Download Logs From Terminal(Timeout)", "Timeout! TerminalID:" & TerminalList(_CurrentCount))
-        intLogCount = 0
-        _CurrentCount += 1
-        SendRequest()
+        SyncLock objLock
+            ' A tick queued before the latest request was sent belongs to an earlier wait.
+            If Environment.TickCount - intSentTick < intTimeout Then
+                Exit Sub
+            End If
+            CheckOutTimer.Change(intTimeout, intTimeout)
+            MyFunc.WriteLog("Auto Download Logs From Terminal(Timeout)", "Timeout! TerminalID:" & TerminalList(_CurrentCount))
+            intLogCount = 0
+            _CurrentCount += 1
+            SendRequest()
+        End SyncLock
 
     End Sub
     ''' <summary>
