@@ -290,7 +290,7 @@ Public Class ScanFingerprintFromTerminalControl
             '如果因意外的错误退出，则可以再次点击
             For i As Integer = 0 To btnGET.Length - 1
                 btnGET(i).Enabled = True
-                btnRemove(i).Enabled = True
+                btnRemove(i).Enabled = Not Microsoft.VisualBasic.IsNothing(Me.FPList(i))
             Next
             Me.btn_GetAllFinger.Enabled = True
             Me.cmb_Terminal.Enabled = True
@@ -309,7 +309,9 @@ Public Class ScanFingerprintFromTerminalControl
         ' each request.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleFP
 
-        DisposeTimer()
+        Dim pendingTimer As Threading.Timer = Interlocked.Exchange(myTimer, Nothing)
+        If pendingTimer Is Nothing Then Exit Sub
+        pendingTimer.Dispose()
 
         ' The reply can arrive on any thread, so it is marshalled to the UI thread; if the handle
         ' does not exist yet, the result is dropped.
@@ -463,7 +465,7 @@ Public Class ScanFingerprintFromTerminalControl
     Public Sub ClearAll()
         For Inde As Integer = 0 To FPList.Count - 1
             FPList(Inde) = Nothing
-            ImageList(Inde) = Nothing
+            If Inde < ImageList.Count Then ImageList(Inde) = Nothing
         Next
         For Index As Integer = 0 To btnRemove.Length - 1
             btnRemove(Index).Enabled = False
@@ -487,9 +489,9 @@ Public Class ScanFingerprintFromTerminalControl
         DisposeTimer()
     End Sub
     Private Sub DisposeTimer()
-        If Microsoft.VisualBasic.IsNothing(myTimer) Then Exit Sub
-        myTimer.Dispose()
-        myTimer = Nothing
+        Dim oldTimer As Threading.Timer = Interlocked.Exchange(myTimer, Nothing)
+        If Microsoft.VisualBasic.IsNothing(oldTimer) Then Exit Sub
+        oldTimer.Dispose()
     End Sub
     ''' <summary>
     ''' Time to wait for a terminal reply, in milliseconds.
