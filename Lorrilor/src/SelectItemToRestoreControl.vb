@@ -60,7 +60,7 @@ Public Class SelectItemToRestoreControl
             FindHeader(selectedFile)
 
         Catch ex As Exception
-            MyBox.Show(ex.Message, Me.Parent.Parent.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MyBox.Show(ex.Message, If(Me.Parent IsNot Nothing AndAlso Me.Parent.Parent IsNot Nothing, Me.Parent.Parent.Text, String.Empty), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -94,6 +94,8 @@ Public Class SelectItemToRestoreControl
     End Sub
 
     Sub FindHeader(ByVal FileName As String)
+        Dim XNodes As Xml.XmlNodeList = Pub.Func.GetXMLElement(FileName, "Header").ChildNodes
+
         ' Every flag is reset so kinds missing from the new file's header stay False.
         pnl_ItemDetail.Controls.Clear()
         IsHoliday = False
@@ -103,9 +105,7 @@ Public Class SelectItemToRestoreControl
         IsWorkTitle = False
         IsTimeSetZoneDoorGroup = False
 
-        Dim XEle As Xml.XmlElement = Pub.Func.GetXMLElement(FileName, "Header")
-
-        For Each xn As Xml.XmlNode In XEle.ChildNodes
+        For Each xn As Xml.XmlNode In XNodes
             Select Case xn.Name
                 Case "Terminal"
                     AddCheckBox(xn.Name, Pub.Lang.GetString("Form_Terminal_Title"))
