@@ -59,7 +59,7 @@ Public Class SelectLocalFilenameControl
         ' This is placed from the logon group's bounds even when that group is hidden, so its
         ' space stays.
         btn_ConnectTest.Top = grp_LogonInfo.Height + grp_LogonInfo.Top + 10
-        btn_ConnectTest.Left = grp_FilePath.Width - btn_ConnectTest.Width + 10
+        btn_ConnectTest.Left = grp_FilePath.Width - btn_ConnectTest.Width - 10
     End Sub
     Property FileName As String
         Get
