@@ -102,7 +102,7 @@ Public Class VerifyDataToPersonControl
                                         Note = Lang.GetString("Form_ImportPerson_Tip_NumeircNeeded")
                                     End If
                                 Case "UserEnabled", "CheckExpire"
-                                Case "ExpireFrom", "BirthDate", "EntryDate", "DismissionDate", "GraduationDate"
+                                Case "ExpireFrom", "ExpireTo", "BirthDate", "EntryDate", "DismissionDate", "GraduationDate"
                                     If Not IsDate(row(d.Value)) Then
                                         bol = False
                                         Note = Lang.GetString("Form_ImportPerson_Tip_DateTimeNeeded")
