@@ -68,7 +68,7 @@ Public Class WriteToDatabaseOfImportFromLorrilorControl
             ' another row, so setting one twice imports it twice. Setting False leaves existing
             ' rows.
             For Each row As DataRow In myTable.Rows
-                row("Note") = Lang.GetString("Form_ImportLorrilor1_2_Tip_Importing")
+                SetNote(row, Lang.GetString("Form_ImportLorrilor1_2_Tip_Importing"))
                 ' IDs must match these labels exactly. A row with any other ID imports nothing but
                 ' is still marked finished.
                 Select Case row("ID")
@@ -89,7 +89,7 @@ Public Class WriteToDatabaseOfImportFromLorrilorControl
                     Case "IsMap"
                         MyImporter.ImportMap()
                 End Select
-                row("Note") = Lang.GetString("Form_ImportLorrilor1_2_Tip_Finished")
+                SetNote(row, Lang.GetString("Form_ImportLorrilor1_2_Tip_Finished"))
             Next
             ' BeginInvoke in DoRaise needs a window handle, so without one no completion is
             ' raised.
@@ -103,6 +103,15 @@ Public Class WriteToDatabaseOfImportFromLorrilorControl
             ' not raised.
             MyBox.Show(ex.ToString)
         End Try
+    End Sub
+    Private Delegate Sub SetNoteHandler(ByVal row As DataRow, ByVal text As String)
+    Private Sub SetNote(ByVal row As DataRow, ByVal text As String)
+        ' The table is bound to the grid, so its rows are changed on the UI thread.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New SetNoteHandler(AddressOf SetNote), row, text)
+            Return
+        End If
+        row("Note") = text
     End Sub
     Private Sub DoRaise()
 
