@@ -116,6 +116,7 @@ Partial Public Class frmMain
         ' input until it closes.
         frm.TopMost = True
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Public Sub ini()
@@ -173,8 +174,12 @@ Partial Public Class frmMain
                     ' If logo.png is missing, the picture is hidden and the panel sizes itself to
                     ' the menu.
                     If System.IO.File.Exists(logo) Then
-                        ' Image.FromFile keeps the file locked while the image is in use.
-                        Me.pic_LogoMenu.Image = System.Drawing.Image.FromFile(logo)
+                        ' A copy of the file's image is shown, so the file is not kept locked.
+                        Dim oldImage As System.Drawing.Image = Me.pic_LogoMenu.Image
+                        Using img As System.Drawing.Image = System.Drawing.Image.FromFile(logo)
+                            Me.pic_LogoMenu.Image = New System.Drawing.Bitmap(img)
+                        End Using
+                        If oldImage IsNot Nothing Then oldImage.Dispose()
                     Else
                         Me.pic_LogoMenu.Visible = False
                         pnl_Menu.AutoSize = True
