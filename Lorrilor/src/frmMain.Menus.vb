@@ -165,6 +165,7 @@ Partial Public Class frmMain
                     If Not Accession.Read Then
                         Me.lbl_MainInfo.Text = Lang.GetString("Message_NoRight_ToAccess")
                         MyBox.Show(Me.lbl_MainInfo.Text, frm.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        frm.Dispose()
                         Exit Sub
                     End If
                     If TypeOf (frm) Is IForm Then
@@ -177,6 +178,7 @@ Partial Public Class frmMain
             ' Any failure during the check, such as a non-numeric Tag, counts as no right. Only
             ' the status text changes; no message box or dialog appears.
             Me.lbl_MainInfo.Text = Lang.GetString("Message_NoRight_ToAccess")
+            frm.Dispose()
             Exit Sub
         End Try
 
@@ -186,6 +188,8 @@ Partial Public Class frmMain
             frm.ShowDialog()
         Catch ex As Exception
             MyBox.Show(ex.Message)
+        Finally
+            frm.Dispose()
         End Try
     End Sub
 
@@ -490,6 +494,7 @@ Partial Public Class frmMain
         Dim about As New frm_About()
         ' Opened directly, so the About box needs no right.
         about.ShowDialog()
+        about.Dispose()
     End Sub
 
     Private Sub mnu_Help_HostPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_Help_HostPage.Click
@@ -669,6 +674,7 @@ Partial Public Class frmMain
         dlgMain.Size = Me.Size
         dlgMain.ShowInTaskbar = False
         dlgMain.ShowDialog()
+        dlgMain.Dispose()
     End Sub
 
 #End Region
