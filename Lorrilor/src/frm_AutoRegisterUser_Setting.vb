@@ -118,7 +118,7 @@ Public Class frm_AutoRegisterUser_Setting
                     For Each dr As DataRow In Departments.Rows
                         ' Rows with a child part are added only in the second pass below, under
                         ' their parent.
-                        If Not String.IsNullOrEmpty(CStr(dr("DepChild"))) Then
+                        If Not String.IsNullOrEmpty(dr("DepChild").ToString()) Then
                             Continue For
                         End If
 
@@ -137,7 +137,7 @@ Public Class frm_AutoRegisterUser_Setting
                     For i As Integer = Departments.Rows.Count - 1 To 0 Step -1
                         Dim dr As DataRow
                         dr = Departments.Rows(i)
-                        If Not String.IsNullOrEmpty(CStr(dr("DepChild"))) Then
+                        If Not String.IsNullOrEmpty(dr("DepChild").ToString()) Then
                             For j As Integer = 0 To DepGroupTable.Rows.Count - 1
                                 If dr("Department") = DepGroupTable.Rows(j)("Name").ToString() Then
 
@@ -303,6 +303,9 @@ Public Class frm_AutoRegisterUser_Setting
 
             For Each dgvr As DataGridViewRow In dgv_Department.Rows
                 str = dgvr.Cells("Dep_Column_Group").Value
+                If String.IsNullOrEmpty(str) Then
+                    Continue For
+                End If
                 str = str.Substring(1, str.IndexOf("]") - 1)
 
                 ' Add throws on a repeated ID. The exception is caught below and the form stays
@@ -314,6 +317,9 @@ Public Class frm_AutoRegisterUser_Setting
             Dim titleStr As String
             For Each dgvr As DataGridViewRow In dgv_Title.Rows
                 titleStr = dgvr.Cells("Title_Column_Group").Value
+                If String.IsNullOrEmpty(titleStr) Then
+                    Continue For
+                End If
                 titleStr = titleStr.Substring(1, titleStr.IndexOf("]") - 1)
 
                 ht_Title.Add(dgvr.Cells("TitleID").Value, CInt(titleStr))
