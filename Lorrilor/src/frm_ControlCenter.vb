@@ -133,9 +133,9 @@ Public Class frm_ControlCenter
                 Select Case Ea.CommandType
                     Case TaldaLia.Define.CommandType.RealtimeTransaction
                         Dim datenow As Date = Now()
-                        Dim information As New ListViewItem(datenow.ToString("T"))
-                        information.SubItems.Add(Ea.CommandType.ToString)
                         For Each LOG As DoorLogEntity In Ea.EntityList
+                            Dim information As New ListViewItem(datenow.ToString("T"))
+                            information.SubItems.Add(Ea.CommandType.ToString)
                             information.SubItems.Add(LOG.ToMyString)
                             Me.BeginInvoke(New AddRunInfoHandler(AddressOf InvokeRunInfo), New Object() {information})
                         Next
@@ -334,7 +334,7 @@ Public Class frm_ControlCenter
     End Sub
 
     Private Sub btn_AlarmStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_AlarmStop.Click
-        ChangeAlarmDefenseState(ChangeAlarmDefenseStateRequest.AlarmType.All, ChangeAlarmDefenseStateRequest.EnabledOrNot.Enabled)
+        ChangeAlarmDefenseState(ChangeAlarmDefenseStateRequest.AlarmType.All, ChangeAlarmDefenseStateRequest.EnabledOrNot.Disabled)
 
     End Sub
     ''' <summary>
