@@ -141,16 +141,16 @@ Public Class frm_Door_EntrySetting
         Application.DoEvents()
         Dim req As New TaldaLia.Request.GetDoorSettingRequest(_TerminalID, _DoorNo)
         Dim Ea As New TaldaLia.Service.ExecuteArgz(ChannelID, req)
+        If Not IsNothing(CheckTimer) Then
+            CheckTimeOut(Nothing)
+        End If
         ' Removing before adding keeps a repeated Read from subscribing twice. RemoveHandler on a
         ' handler that is not attached does nothing.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        If Not IsNothing(CheckTimer) Then
-            CheckTimeOut(Nothing)
-        End If
         ' This is a one-shot timer: it fires once after 8000 ms because the period is Infinite.
         ' The callback runs on a thread-pool thread, not the UI thread.
-        CheckTimer = New System.Threading.Timer(AddressOf Me.CheckTimeOut, Nothing, 8000, System.Threading.Timeout.Infinite)
+        CheckTimer = New System.Threading.Timer(AddressOf Me.CheckTimeOut, Me, 8000, System.Threading.Timeout.Infinite)
         Host.SendingQueue.Send(Ea)
     End Sub
     Private Sub btn_Read_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -174,9 +174,9 @@ Public Class frm_Door_EntrySetting
             End If
             ' Disposing the timer once the reply arrives keeps the time-out message from appearing
             ' afterwards.
-            If Not IsNothing(CheckTimer) Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+            Dim pending As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+            If Not IsNothing(pending) Then
+                pending.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -261,15 +261,20 @@ Public Class frm_Door_EntrySetting
 
     End Sub
     ''' <summary>
-    ''' Called by the timer on a worker thread, and directly from Read and FormClosing. In every
-    ''' case it also unhooks the reply handler and shows the time-out message.
+    ''' Called by the timer on a worker thread, and directly from Read and FormClosing. It unhooks
+    ''' the reply handler, and shows the time-out message only when called by the timer.
     ''' </summary>
     Sub CheckTimeOut(ByVal obj As Object)
+        Dim pending As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If pending Is Nothing Then
+            Exit Sub
+        End If
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
-        MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, _
-                   MessageBoxIcon.Information)
+        pending.Dispose()
+        If obj IsNot Nothing Then
+            MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, _
+                       MessageBoxIcon.Information)
+        End If
 
     End Sub
 
