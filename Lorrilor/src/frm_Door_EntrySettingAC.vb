@@ -28,7 +28,7 @@ Public Class frm_Door_EntrySettingAC
     End Sub
     ''' <summary>
     ''' A reply that is still pending is torn down here, so the data handler cannot fire against a
-    ''' closed form. CheckTimeOut also shows the time-out message. Errors on close are ignored.
+    ''' closed form. Errors on close are ignored.
     ''' </summary>
     Private Sub frm_Door_EntrySetting_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -143,16 +143,15 @@ Public Class frm_Door_EntrySettingAC
         Else
             Dim requestEntity As New TaldaLia.Request.GetDoorSettingForBFRequest(_TerminalID, _DoorNo)
             Dim Ea As New TaldaLia.Service.ExecuteArgz(channelid, requestEntity)
+            ' An earlier timer is closed through CheckTimeOut.
+            If IsNothing(CheckTimer) = False Then CheckTimeOut(Nothing)
             ' The handler is removed before it is added, so calling Read again does not subscribe
             ' twice.
             RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-            ' An earlier timer is closed through CheckTimeOut, which also shows the time-out
-            ' message.
-            If IsNothing(CheckTimer) = False Then CheckTimeOut(Nothing)
             ' One-shot timer: CheckTimeOut fires after 8000 ms, and a period of -1 means it never
             ' repeats.
-            CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Nothing, 8000, -1)
+            CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 8000, -1)
             Host.SendingQueue.Send(Ea)
         End If
     End Sub
@@ -174,9 +173,9 @@ Public Class frm_Door_EntrySettingAC
             End If
             ' The timer is disposed once the reply arrives, so the time-out message does not
             ' follow a successful read.
-            If IsNothing(CheckTimer) = False Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+            If IsNothing(t) = False Then
+                t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -291,13 +290,15 @@ Public Class frm_Door_EntrySettingAC
     End Sub
     Dim CheckTimer As System.Threading.Timer
     ''' <summary>
-    ''' Runs on a thread-pool thread when the timer fires. Callers check CheckTimer first, because
-    ''' Dispose on Nothing throws.
+    ''' Runs on a thread-pool thread when the timer fires. If the reply has already taken the
+    ''' timer, it does nothing.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
+        t.Dispose()
+        If obj Is Nothing Then Exit Sub
         MyBox.Show(Lang.GetString("Message_Request_TimeOut"), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
@@ -342,8 +343,9 @@ Public Class frm_Door_EntrySettingAC
             EaLst.Add(Ea)
             ' The request runs inside the dialog from Executor. This form closes when that dialog
             ' returns, whatever the result.
-            Dim f As Form = Executor.CreateForm(EaLst, Nothing, "")
-            f.ShowDialog()
+            Using f As Form = Executor.CreateForm(EaLst, Nothing, "")
+                f.ShowDialog()
+            End Using
             Me.Close()
         Catch ex As Exception
             MyBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
