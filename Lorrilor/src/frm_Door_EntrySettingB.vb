@@ -119,15 +119,15 @@ NEXT_ITEM:
         ' CByte throws OverflowException for a door number outside 0–255, and Read has no Try.
         Dim Request As New TaldaLia.Request.GetDoorSettingForBFRequest(_TerminalID, CByte(_DoorNo))
         Dim Ea As New ExecuteArgz(Channel, Request)
+        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
+
         ' Removing before adding keeps a repeated Read from subscribing twice and handling one
         ' reply twice.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-
-        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
         ' This is a one-shot 8000 ms time-out, since the period is Timeout.Infinite. Its callback
         ' runs on a thread-pool thread.
-        CheckTimer = New Timer(AddressOf CheckTimeOut, Nothing, 8000, Timeout.Infinite)
+        CheckTimer = New Timer(AddressOf CheckTimeOut, Me, 8000, Timeout.Infinite)
 
         Host.SendingQueue.Send(Ea)
 
@@ -149,9 +149,9 @@ NEXT_ITEM:
             End If
             ' Disposing the timer here keeps the time-out message from firing after a reply has
             ' arrived.
-            If Not IsNothing(CheckTimer) Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+            Dim tmpTimer As Timer = Interlocked.Exchange(CheckTimer, Nothing)
+            If Not IsNothing(tmpTimer) Then
+                tmpTimer.Dispose()
             End If
         Catch exp As Exception
             MyBox.Show(exp.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -202,24 +202,24 @@ NEXT_ITEM:
                 Next
                 ' Every value from here on is an index or a number checked by its control. A value
                 ' outside a combo's item count, or outside a NumericUpDown's Minimum–Maximum,
-                ' throws. The Catch then skips every field after it, for example a LockReleaseTime
-                ' of 0 against Minimum 1.
-                cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex = ent.LockReleaseTimeZoneIndex_AfterFirstCardNeeded
-                nup_AntiPassBackINLevel.Value = ent.AntiPassBackINLevel
-                nup_AntiPassBackOutLevel.Value = ent.AntiPassBackOutLevel
-                nup_LockReleaseTime.Value = ent.LockReleaseTime
-                nup_DoorOpenDelayTime.Value = ent.DoorOpenDelayTime
-                cbo_AccessLogRecord.SelectedIndex = ent.AccessLogRecord
-                cbo_DoorSensorMode.SelectedIndex = ent.DoorSensorMode
+                ' is not applied and that control keeps its setting; the later fields are still
+                ' set, for example after a LockReleaseTime of 0 against Minimum 1.
+                SetComboIndex(cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded, ent.LockReleaseTimeZoneIndex_AfterFirstCardNeeded)
+                SetNumericValue(nup_AntiPassBackINLevel, ent.AntiPassBackINLevel)
+                SetNumericValue(nup_AntiPassBackOutLevel, ent.AntiPassBackOutLevel)
+                SetNumericValue(nup_LockReleaseTime, ent.LockReleaseTime)
+                SetNumericValue(nup_DoorOpenDelayTime, ent.DoorOpenDelayTime)
+                SetComboIndex(cbo_AccessLogRecord, ent.AccessLogRecord)
+                SetComboIndex(cbo_DoorSensorMode, ent.DoorSensorMode)
 
-                nup_DoorRelayDelayTime.Value = ent.StillOpenDelayTime
+                SetNumericValue(nup_DoorRelayDelayTime, ent.StillOpenDelayTime)
                 ' Setting this raises SelectedIndexChanged, which sets Panel1's visibility. For
                 ' BioSense this overrides the constructor's setting even though the combo is
                 ' hidden.
-                cbo_DoorRelayEnergied.SelectedIndex = ent.DoorRelayEnergized
+                SetComboIndex(cbo_DoorRelayEnergied, ent.DoorRelayEnergized)
 
-                nup_LockReleaseTime_Out.Value = ent.LockReleaseTime_Out
-                nup_DoorOpenDelayTime_Out.Value = ent.DoorOpenDelayTime_Out
+                SetNumericValue(nup_LockReleaseTime_Out, ent.LockReleaseTime_Out)
+                SetNumericValue(nup_DoorOpenDelayTime_Out, ent.DoorOpenDelayTime_Out)
 
             Else
                 MyBox.Show(Ea.ErrorMessage, "", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -229,15 +229,24 @@ NEXT_ITEM:
         End Try
     End Sub
 
+    Private Shared Sub SetComboIndex(ByVal cbo As ComboBox, ByVal index As Integer)
+        If index >= -1 AndAlso index < cbo.Items.Count Then cbo.SelectedIndex = index
+    End Sub
+
+    Private Shared Sub SetNumericValue(ByVal nup As NumericUpDown, ByVal value As Decimal)
+        If value >= nup.Minimum AndAlso value <= nup.Maximum Then nup.Value = value
+    End Sub
+
     ''' <summary>
     ''' This is the timer callback, and it is also called directly from Read and FormClosing when a
-    ''' request is pending. Closing with a request outstanding therefore also shows the time-out
-    ''' message.
+    ''' request is pending. Only the timer shows the time-out message.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As [Object])
+        Dim tmpTimer As Timer = Interlocked.Exchange(CheckTimer, Nothing)
+        If IsNothing(tmpTimer) Then Exit Sub
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        tmpTimer.Dispose()
+        If obj Is Nothing Then Exit Sub
         MyBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
