@@ -152,17 +152,16 @@ Public Class frm_Door_EntrySettingBF
 
         Dim req As New Request.GetDoorSettingForBFRequest(_TerminalID, _DoorNo)
         Dim ea As New Service.ExecuteArgz(cid, req)
+        ' Cancels a request still pending from an earlier Read().
+        If IsNothing(CheckTimer) = False Then CheckTimeOut(Nothing)
+
         ' Removing before adding keeps a repeated Read() from subscribing twice, which would
         ' handle one reply twice.
         RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-
-        ' Cancels a request still pending from an earlier Read(). This also shows the timeout
-        ' message.
-        If IsNothing(CheckTimer) = False Then CheckTimeOut(Nothing)
         ' A one-shot timer fires after 8000 ms. A period of -1 means it does not repeat. If no
         ' reply has come by then, CheckTimeOut stops listening.
-        CheckTimer = New Threading.Timer(AddressOf CheckTimeOut, Nothing, 8 * 1000, -1)
+        CheckTimer = New Threading.Timer(AddressOf CheckTimeOut, Me, 8 * 1000, -1)
 
         SendingQueue.Send(ea)
     End Sub
@@ -268,8 +267,18 @@ Public Class frm_Door_EntrySettingBF
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
+        t.Dispose()
+        If obj Is Nothing OrElse Not Me.IsHandleCreated Then Exit Sub
+        If Me.InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf ShowTimeOutMessage))
+        Else
+            ShowTimeOutMessage()
+        End If
+    End Sub
+
+    Private Sub ShowTimeOutMessage()
         MyBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
