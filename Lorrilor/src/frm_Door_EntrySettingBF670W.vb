@@ -124,16 +124,16 @@ Public Class frm_Door_EntrySettingBF670W
         ' CByte raises OverflowException for a DoorNo outside 0 to 255.
         Dim req As New GetDoorSettingForBFRequest(Me._TerminalID, CByte(Me._DoorNo))
         Dim Ea As New Service.ExecuteArgz(ChannelID, req)
-        ' Removing before adding keeps exactly one subscription when Read runs more than once.
-        RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf Me.HandleGetDataEntity
-        AddHandler Service.Events.OnEntityDataArrivalEvent, AddressOf Me.HandleGetDataEntity
         ' Cancels a request still pending from an earlier Read before starting a new one.
         If Not IsNothing(CheckTimer) Then
             CheckTimeOut(Nothing)
         End If
+        ' Removing before adding keeps exactly one subscription when Read runs more than once.
+        RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf Me.HandleGetDataEntity
+        AddHandler Service.Events.OnEntityDataArrivalEvent, AddressOf Me.HandleGetDataEntity
         ' One-shot timer: 8000 ms due time, with an Infinite period so it never repeats. It is
         ' created before the request is sent, so a fast reply always finds a timer to dispose.
-        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Nothing, 8000, System.Threading.Timeout.Infinite)
+        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 8000, System.Threading.Timeout.Infinite)
         Host.SendingQueue.Send(Ea)
     End Sub
     Public Sub HandleGetDataEntity(ByVal Ea As Service.ExecuteArgz)
@@ -152,9 +152,9 @@ Public Class frm_Door_EntrySettingBF670W
             End If
             ' Disposing the timer stops the timeout message from appearing after a reply has
             ' arrived.
-            If Not IsNothing(CheckTimer) Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Of System.Threading.Timer)(CheckTimer, Nothing)
+            If Not IsNothing(t) Then
+                t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -267,14 +267,23 @@ Public Class frm_Door_EntrySettingBF670W
     End Sub
     ''' <summary>
     ''' Called by the one-shot timer on a thread-pool thread after 8 seconds with no reply. Read and
-    ''' FormClosing also call it directly to cancel a pending request, and in those cases it shows
-    ''' the timeout message too. It expects CheckTimer to be set, because it disposes it without
-    ''' checking.
+    ''' FormClosing also call it directly with Nothing to cancel a pending request, and then no
+    ''' timeout message is shown. The timer is taken and cleared in one step, so it is disposed once.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Of System.Threading.Timer)(CheckTimer, Nothing)
+        If t Is Nothing Then
+            Return
+        End If
+        t.Dispose()
+        If obj Is Nothing OrElse Not Me.IsHandleCreated Then
+            Return
+        End If
+        Me.BeginInvoke(New MethodInvoker(AddressOf ShowTimeOut))
+    End Sub
+
+    Private Sub ShowTimeOut()
         MyBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
