@@ -29,7 +29,9 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
     Private Sub frm_Door_EntrySetting_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If Not CheckTimer Is Nothing Then
-                CheckTimeOut(Nothing)
+                RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+                Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Of System.Threading.Timer)(CheckTimer, Nothing)
+                If t IsNot Nothing Then t.Dispose()
             End If
         Catch ex As Exception
 
@@ -114,18 +116,17 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
         Else
             Dim req As New TaldaLia.Request.GetDoorSettingForBFRequest(_TerminalID, CByte(_DoorNo))
             Dim z As New TaldaLia.Service.ExecuteArgz(ChannelID, req)
+            ' A pending timer is cancelled through CheckTimeOut.
+            If IsNothing(CheckTimer) = False Then
+                CheckTimeOut(Nothing)
+            End If
             ' Remove before Add keeps at most one subscription to the shared event when Read runs
             ' more than once.
             RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-            ' A pending timer is cancelled through CheckTimeOut, which also shows the timeout
-            ' message.
-            If IsNothing(CheckTimer) = False Then
-                CheckTimeOut(Nothing)
-            End If
             ' One-shot timer: it fires once after 8000 ms, and the Infinite period stops it from
             ' repeating. It is created before the send so a fast reply finds a timer to dispose.
-            CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Nothing, 8000, System.Threading.Timeout.Infinite)
+            CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 8000, System.Threading.Timeout.Infinite)
             Host.SendingQueue.Send(z)
         End If
     End Sub
@@ -148,8 +149,8 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
             ' Dispose the timer once a reply has arrived, so the timeout message is not shown
             ' after a good read.
             If IsNothing(CheckTimer) = False Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+                Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Of System.Threading.Timer)(CheckTimer, Nothing)
+                If t IsNot Nothing Then t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -235,13 +236,23 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
 
     ''' <summary>
     ''' Runs on a thread-pool thread when the 8-second timer fires, and on the UI thread when called
-    ''' from FormClosing or Read. Either way it unhooks the reply handler, disposes the timer and
-    ''' shows the timeout message, so callers must check that CheckTimer is not Nothing first.
+    ''' from Read. Either way it unhooks the reply handler, disposes the timer and shows the
+    ''' timeout message on the UI thread; if the timer was already released it does nothing more.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Of System.Threading.Timer)(CheckTimer, Nothing)
+        If t Is Nothing Then Return
+        t.Dispose()
+        If obj Is Nothing Then Return
+        If Me.InvokeRequired Then
+            If Me.IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(AddressOf ShowTimeOut))
+        Else
+            ShowTimeOut()
+        End If
+    End Sub
+
+    Private Sub ShowTimeOut()
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
