@@ -38,12 +38,13 @@ Public Class frm_Door_EntrySettingS3
     End Sub
 
     Private CheckTimer As Threading.Timer
+    Private ReadOnly TimerLock As New Object
     Private Sub frm_Door_EntrySetting_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' A non-null timer means a read is still pending; ending it stops the reply handler
             ' from updating this form. Errors are swallowed so closing always goes ahead.
-            If CheckTimer IsNot Nothing Then
-                CheckTimeOut(Nothing)
+            If StopTimer() Then
+                RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
             End If
         Catch ex As Exception
 
@@ -202,10 +203,12 @@ Public Class frm_Door_EntrySettingS3
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         ' Ends any earlier pending wait before starting a new one.
-        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
+        StopTimer()
         ' Fires once after 8000 ms; a period of -1 disables repeats. The callback runs on a
         ' thread-pool thread.
-        CheckTimer = New Threading.Timer(New Threading.TimerCallback(AddressOf CheckTimeOut), Nothing, 8000, -1)
+        SyncLock TimerLock
+            CheckTimer = New Threading.Timer(New Threading.TimerCallback(AddressOf CheckTimeOut), Nothing, 8000, -1)
+        End SyncLock
 
         Host.SendingQueue.Send(Ea)
     End Sub
@@ -226,10 +229,7 @@ Public Class frm_Door_EntrySettingS3
                 Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Stops the timeout so it does not fire after a reply has arrived.
-            If Not IsNothing(CheckTimer) Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
-            End If
+            StopTimer()
 
 
         Catch ex As Exception
@@ -318,16 +318,27 @@ Public Class frm_Door_EntrySettingS3
         End Try
     End Sub
     ''' <summary>
-    ''' Reached from the timer or called directly to end a pending wait. Unsubscribes so a late
+    ''' Reached from the timer when the wait runs out. Unsubscribes so a late
     ''' reply is not displayed.
     ''' </summary>
     Sub CheckTimeOut(ByVal obj As Object)
 
+        If Not StopTimer() Then Exit Sub
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
+
+    Private Function StopTimer() As Boolean
+        Dim stopped As Boolean = False
+        SyncLock TimerLock
+            If CheckTimer IsNot Nothing Then
+                CheckTimer.Dispose()
+                CheckTimer = Nothing
+                stopped = True
+            End If
+        End SyncLock
+        Return stopped
+    End Function
 
 
     Private Sub btn_Write_Click(sender As System.Object, e As System.EventArgs) Handles btn_Write.Click
