@@ -96,14 +96,14 @@ Public Class frm_Door_EntrySettingWebpass
         ' The door number must fit in a byte (0 to 255) or CByte throws.
         Dim ce As New Request.GetDoorSettingRequest(_TerminalID, CByte(_DoorNo))
         Dim exz As New Service.ExecuteArgz(chnlID, ce)
+        ' Ends any earlier pending request first.
+        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
         ' Removing before adding keeps exactly one subscription when Read runs again.
         RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        ' Ends any earlier pending request first, which also shows the timeout message for it.
-        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
         ' One-shot timer: fires once after 8000 ms (8 seconds) and never repeats, since the period
         ' is Infinite.
-        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Nothing, 1000 * 8, System.Threading.Timeout.Infinite)
+        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 1000 * 8, System.Threading.Timeout.Infinite)
         ' The handler and timer are in place before sending, so a fast reply is not missed.
         Host.SendingQueue.Send(exz)
     End Sub
@@ -124,9 +124,9 @@ Public Class frm_Door_EntrySettingWebpass
             If Me.IsHandleCreated Then
                 Me.BeginInvoke(New System.EventHandler(AddressOf Me.DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
-            If Not IsNothing(CheckTimer) Then
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+            If Not IsNothing(t) Then
+                t.Dispose()
             End If
         Catch ex As Exception
             myBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -185,10 +185,19 @@ Public Class frm_Door_EntrySettingWebpass
     ''' is abandoned.
     ''' </summary>
     Sub CheckTimeOut(ByVal obj As Object)
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
         RemoveHandler Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
-        myBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        t.Dispose()
+        If obj Is Nothing Then Exit Sub
+        If Me.InvokeRequired Then
+            Try
+                Me.BeginInvoke(New MethodInvoker(Sub() myBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)))
+            Catch ex As InvalidOperationException
+            End Try
+        Else
+            myBox.Show(Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
     End Sub
 
