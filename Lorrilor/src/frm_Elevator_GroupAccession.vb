@@ -100,7 +100,7 @@ Public Class frm_Elevator_GroupAccession
             iStartFoolNumer = Para.StartFloorNumber
             ' Skips relabelling when box 1 already shows the start floor, such as the default
             ' start of 1.
-            If iStartFoolNumer.ToString = lstBox(1).Text Then Exit Sub
+            If iStartFoolNumer.ToString <> lstBox(1).Text Then
 
             For i As Integer = 1 To lstBox.Length - 1
                 ' Floor 0 is skipped, so a start of -2 labels boxes -2, -1, 1, 2 and so on.
@@ -108,6 +108,7 @@ Public Class frm_Elevator_GroupAccession
                 lstBox(i).Text = iStartFoolNumer.ToString
                 iStartFoolNumer += 1
             Next
+            End If
             iStartFoolNumer = Para.StartFloorNumber
 
             num_Small.Minimum = iStartFoolNumer
@@ -151,6 +152,7 @@ Public Class frm_Elevator_GroupAccession
 
         If iSmall = 0 Then iSmall = 1
         If iBig = 0 Then iBig = 1
+        If iStartFloor = 0 Then iStartFloor = 1
 
 
         If iSmall > 0 AndAlso iStartFloor > 0 Then 'Start > 0
