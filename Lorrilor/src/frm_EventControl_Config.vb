@@ -40,8 +40,8 @@ Public Class frm_EventControl_Config
         Me.Show()
 
         ' The loop walks backwards so that RemoveAt does not shift entries not yet visited. It
-        ' stops at the first terminal from the end that has a channel, and entries before that one
-        ' are not checked here. btn_Write skips any terminal whose channel is empty.
+        ' removes every terminal that has no channel. btn_Write skips any terminal whose channel
+        ' is empty.
         For I As Int32 = TidList.Count - 1 To 0 Step -1
 
             _ChannelID = Terminal.GetChannelID(TidList(I))
@@ -49,8 +49,6 @@ Public Class frm_EventControl_Config
             If String.IsNullOrEmpty(_ChannelID) Then
                 TidList.RemoveAt(I)
 
-            Else
-                Exit For
             End If
         Next
         If TidList.Count = 0 Then
@@ -309,7 +307,7 @@ Public Class frm_EventControl_Config
                     l.Index = CType(row.Item("EventID"), Request.SetAlarmLevelRequest.AlarmIndexType)
 
 
-                    If String.IsNullOrEmpty(CStr(row.Item("LastTime"))) Then
+                    If row.Item("LastTime") Is DBNull.Value OrElse String.IsNullOrEmpty(CStr(row.Item("LastTime"))) Then
                         l.LatchedTime = 0
                     Else
                         ' CUShort throws outside 0..65535, and CInt throws on non-numeric text.
@@ -412,6 +410,8 @@ Public Class frm_EventControl_Config
                     MyBox.Show(lbl_Tip.Text, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
+        Catch ex As OverflowException
+            MyBox.Show(lbl_Tip.Text, Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch
 
         End Try
