@@ -42,16 +42,13 @@ Public Class frm_EventControl_ConfigV2
     Private Sub frm_EventControl_Config_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ini()
         Me.Show()
-        ' Walks TidList from the end, removing terminals that have no channel, and stops at the
-        ' last one that has a channel. Terminals before it are kept even without a channel. Going
+        ' Walks TidList from the end, removing every terminal that has no channel. Going
         ' backwards keeps RemoveAt from shifting indexes not yet visited. TidList is the caller's
         ' list, so the removals also show up there.
         For i As Integer = TidList.Count - 1 To 0 Step -1
             _ChannelID = Terminal.GetChannelID(TidList(i))
             If String.IsNullOrEmpty(_ChannelID) Then
                 TidList.RemoveAt(i)
-            Else
-                Exit For
             End If
         Next
         If TidList.Count = 0 Then
@@ -265,8 +262,8 @@ Public Class frm_EventControl_ConfigV2
                 Exit Sub
             End If
 
-            Using gridBrush = New SolidBrush(Me.DataGridView1.GridColor), gridLinePen As New Pen(gridBrush)
-                e.Graphics.FillRectangle(New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor), e.CellBounds)
+            Using gridBrush = New SolidBrush(Me.DataGridView1.GridColor), gridLinePen As New Pen(gridBrush), backBrush As New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor)
+                e.Graphics.FillRectangle(backBrush, e.CellBounds)
 
                 e.Graphics.DrawLine(gridLinePen, e.CellBounds.Left, _
              e.CellBounds.Bottom - 1, e.CellBounds.Right - 1, e.CellBounds.Bottom - 1)
@@ -286,8 +283,8 @@ Public Class frm_EventControl_ConfigV2
             Select Case e.ColumnIndex
                 Case 0, 1
                 Case Else
-                    Using gridBrush = New SolidBrush(Me.DataGridView1.GridColor), gridLinePen As New Pen(gridBrush)
-                        e.Graphics.FillRectangle(New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor), e.CellBounds)
+                    Using gridBrush = New SolidBrush(Me.DataGridView1.GridColor), gridLinePen As New Pen(gridBrush), backBrush As New SolidBrush(Me.DataGridView1.RowsDefaultCellStyle.BackColor)
+                        e.Graphics.FillRectangle(backBrush, e.CellBounds)
 
                         e.Graphics.DrawLine(gridLinePen, e.CellBounds.Left, _
                      e.CellBounds.Bottom - 1, e.CellBounds.Right - 1, e.CellBounds.Bottom - 1)
@@ -402,9 +399,10 @@ Public Class frm_EventControl_ConfigV2
                 End If
             Next
 
-            Dim fm As Form = Executor.CreateForm(list, Nothing, "")
-            ' This form closes only after the dialog is dismissed.
-            fm.ShowDialog()
+            Using fm As Form = Executor.CreateForm(list, Nothing, "")
+                ' This form closes only after the dialog is dismissed.
+                fm.ShowDialog()
+            End Using
             Me.Close()
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
