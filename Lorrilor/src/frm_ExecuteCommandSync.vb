@@ -51,10 +51,10 @@ Public Class frm_ExecuteCommandSync
         Para.IsBuse = False
         Try
             ' Closing before the batch completes still detaches the handlers and saves the
-            ' collected data. Errors are swallowed so the form can still close.
+            ' collected data. Errors are logged so the form can still close.
             If Not IsEventExecuted Then myDispose()
         Catch ex As Exception
-
+            MyFunc.WriteLog("Execute Command", "Command:" & cmdType.ToString & ". Close Error:" & ex.ToString)
         End Try
     End Sub
 
