@@ -239,7 +239,9 @@ Public Class frm_ExecuteDownload
     Public Sub handleGetUserData(ByVal Ea As ExecuteArgz)
         Try
             Dim UserData As TaldaLia.Entity.GetUserDataEntity = Ea.CallbackEntity
-            _EntityList.Add(UserData)
+            If Ea.IsCompleted AndAlso Not IsNothing(UserData) Then
+                _EntityList.Add(UserData)
+            End If
             ' After the third of ten replies the bar shows 3/10.
             Me.BeginInvoke(New MeTextHandler(AddressOf SetMeText), New Object() {_CurrentUserCount, ItemType.Value})
         Catch ex As System.Exception
