@@ -48,15 +48,14 @@ Public Class frm_IPCameraConfig
         Me.Show()
         _tmpCount = 0
         btn_Write.Enabled = False
-        ' Walks backwards and stops at the first terminal that has a channel. Only disconnected
-        ' terminals at the end of the list are dropped; earlier ones stay and are skipped again
-        ' when writing.
+        ' Walks backwards and drops every terminal that has no channel, so the first one left is
+        ' connected. Any that disconnect later are skipped again when writing.
         For i As Integer = TIDList.Count - 1 To 0 Step -1
             _ChannelID = Terminal.GetChannelID(TIDList(i))
             If String.IsNullOrEmpty(_ChannelID) Then
                 TIDList.RemoveAt(i)
             Else
-                Exit For
+                Continue For
             End If
         Next
         If TIDList.Count = 0 Then
@@ -232,6 +231,7 @@ Public Class frm_IPCameraConfig
             Next
             Form = Executor.CreateForm(EaList, Nothing, "")
             Form.ShowDialog()
+            Form.Dispose()
             ' Closes only after the executor dialog has been closed.
             Me.Close()
 
