@@ -58,6 +58,10 @@ Public Class frm_Import_Person
         Next
     End Sub
 
+    Private Sub frm_Person_Import_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        RemoveHandler WriteToPersonControl.OnWriteCompletedEvent, AddressOf HandleWriteCompleted
+    End Sub
+
     Private Sub frm_Person_Import_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ctr As SelectDataTypeControl = New SelectDataTypeControl
         AddControl(ctr)
