@@ -65,7 +65,7 @@ Public Class frm_LogExport
         Try
             Select Case _ExportType
                 Case ExportType.Text
-                    Me.ToExcelStream(Mydata, myFile, FormName)
+                    If Not Me.ToExcelStream(Mydata, myFile, FormName) Then Return False
                     Return True
                 Case ExportType.Excel
                     If ToExcelDynamical(Mydata, myFile, FormName) Then
@@ -90,6 +90,7 @@ Public Class frm_LogExport
                                 Return True
                         End Select
                     End If
+                    Return False
             End Select
 
             Return True
@@ -152,6 +153,8 @@ Public Class frm_LogExport
                         Select Case tmp
                             Case "txt"
                                 Me.ToExcelStream(Mydata, myFile, FormName)
+                            Case "xls", "lsx"
+                                ToExcelDynamical(Mydata, myFile, FormName)
                             Case Else
 
                         End Select
@@ -194,7 +197,7 @@ Public Class frm_LogExport
             SW = New StreamWriter(Fs, System.Text.Encoding.GetEncoding(0))
             Dim temp As String = ""
 
-            Me.Show()
+            If Not Me.IsBackground Then Me.Show()
             Me.pro_myPro.Maximum = Mydata.RowCount
             Me.pro_myPro.Minimum = 0
 
@@ -388,6 +391,8 @@ Public Class frm_LogExport
                 Return False
             End If
         Finally
+            If SW IsNot Nothing Then SW.Close()
+            If Fs IsNot Nothing Then Fs.Close()
         End Try
     End Function
 
@@ -553,6 +558,7 @@ Public Class frm_LogExport
         conn.Open()
         Dim comm As New Data.OleDb.OleDbCommand
         comm.Connection = conn
+        Try
 
         '开始导入
         If Not Me.IsBackground Then
@@ -605,8 +611,10 @@ Public Class frm_LogExport
             End If
 
         Next
+        Finally
         comm.Dispose()
         conn.Close()
+        End Try
         conn = Nothing
         Return True
     End Function
