@@ -83,13 +83,14 @@ Public Class frm_LorrilorEmailAlarm
     End Sub
 
     Private Sub btn_AdvanceSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_AdvanceSetting.Click
-        Dim Dlg1 As New frm_LorrilorEmailAlarm_Advanced
-        Dlg1.SMTPPort = SmtpPort
-        Dlg1.EnableSsl = EnableSsl
-        If Dlg1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            SmtpPort = Dlg1.SMTPPort
-            EnableSsl = Dlg1.EnableSsl
-        End If
+        Using Dlg1 As New frm_LorrilorEmailAlarm_Advanced
+            Dlg1.SMTPPort = SmtpPort
+            Dlg1.EnableSsl = EnableSsl
+            If Dlg1.ShowDialog = Windows.Forms.DialogResult.OK Then
+                SmtpPort = Dlg1.SMTPPort
+                EnableSsl = Dlg1.EnableSsl
+            End If
+        End Using
     End Sub
 
 
