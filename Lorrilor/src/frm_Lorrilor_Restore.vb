@@ -51,7 +51,13 @@ Public Class frm_Lorrilor_Restore
     Public Sub AddControl(ByVal ctr As Control)
         ' Clearing keeps the current step's control at Controls(0), which the button handlers cast
         ' by step.
+        Dim oldControls(pnl_Middle.Controls.Count - 1) As Control
+        pnl_Middle.Controls.CopyTo(oldControls, 0)
         pnl_Middle.Controls.Clear()
+        For Each old As Control In oldControls
+            If TypeOf old Is RestoreLorrilorDataItemControl Then DirectCast(old, RestoreLorrilorDataItemControl).DoDispose()
+            old.Dispose()
+        Next
         ctr.Dock = DockStyle.Fill
         pnl_Middle.Controls.Add(ctr)
     End Sub
