@@ -100,6 +100,9 @@ Public Class frm_Monitor_Image
         RemoveHandler LorrilorEventCenter.OnRealtimeTransaction, AddressOf AddRealtime
         If Para.GetCapturedImageMonitorType = Para.CapturedImageMonitorType.CapturedImage Then
             AddHandler LorrilorEventCenter.OnIPCameraCapturedInIPEG, AddressOf Me.Add
+            If IsNothing(PopTimer) = False Then
+                AddHandler LorrilorEventCenter.OnIPCameraCapturedInIPEG, AddressOf Me.DisposePopTimer
+            End If
         Else
             AddHandler LorrilorEventCenter.OnRealtimeTransaction, AddressOf AddRealtime
         End If
@@ -170,6 +173,7 @@ Public Class frm_Monitor_Image
             If IsNumeric(MaxControlAmount) Then
                 Return CInt(MaxControlAmount)
             End If
+            Return 10
         Catch ex As Exception
             MyFunc.WriteLog("MonitorImage.GetMaxControlAmount", ex.Message)
             Return 10
@@ -397,6 +401,7 @@ Public Class frm_Monitor_Image
                         ' first MaxControlAmount.
                         For i = Me.CtrAmount - 1 To MaxControlAmount Step -1 '减少控件数量
                             Me.pnl_Main.Controls.Remove(Me.Ctr(i))
+                            Me.Ctr(i).Dispose()
                         Next
                         ReDim Preserve Me.Ctr(0 To MaxControlAmount - 1) '扩容数组 保留对象
                         Me.CtrAmount = MaxControlAmount
