@@ -182,12 +182,13 @@ Public Class frm_Monitor_Image_Setting
     End Sub
 
     Private Sub btn_Browse_Pic_Save_Path_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Browse_Pic_Save_Path.Click
-        Dim ofd As New FolderBrowserDialog
-        ofd.Description = Lang.GetString("Form_MonitorImage_Label_CapturedImage_RootPath")
+        Using ofd As New FolderBrowserDialog
+            ofd.Description = Lang.GetString("Form_MonitorImage_Label_CapturedImage_RootPath")
 
-        If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            txt_Pic_Root_Path.Text = ofd.SelectedPath
-        End If
+            If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                txt_Pic_Root_Path.Text = ofd.SelectedPath
+            End If
+        End Using
 
     End Sub
 
