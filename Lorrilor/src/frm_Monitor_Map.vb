@@ -52,9 +52,9 @@ Public Class frm_Monitor_Map
                 MapDoorTable.Columns.Add(Cl)
             Next
 
-            ' The key is TerminalID plus DoorIndex, so a door placed on two maps makes Rows.Add in
-            ' LoadData throw. The columns default to String, and Find converts the integer door
-            ' number to match.
+            ' The key is TerminalID plus DoorIndex, so a door placed on two maps is kept in
+            ' LoadData only for the first map read. The columns default to String, and Find
+            ' converts the integer door number to match.
             MapDoorTable.PrimaryKey = New DataColumn() {MapDoorTable.Columns("TerminalID"), MapDoorTable.Columns("DoorIndex")}
 
 
@@ -167,7 +167,7 @@ Public Class frm_Monitor_Map
             Using MapDoorExtTable As DataTable = DBStore.LoadMapPoint("")
                 For Each Entity As DataRow In MapDoorExtTable.Rows
                     For Each Door As DataRow In DoorTable.Rows
-                        If Entity("DoorID") = Door("DoorID") Then
+                        If Entity("DoorID") = Door("DoorID") AndAlso IsNothing(MapDoorTable.Rows.Find(New Object() {Door("TerminalID"), Door("DoorIndex")})) Then
                             Dim NewRow As DataRow = MapDoorTable.NewRow
                             NewRow("MapID") = Entity("MapID")
                             NewRow("TerminalID") = Door("TerminalID")
@@ -185,7 +185,9 @@ Public Class frm_Monitor_Map
         End Try
         ' Selecting the first node fires AfterSelect, which shows that map.
         Me.Tree_MapName.ExpandAll()
-        If Me.Tree_MapName.Nodes.Count > 0 Then
+        If Me.SplitContainer1.Panel1Collapsed Then
+            Me.iniMap(CurrentMapID)
+        ElseIf Me.Tree_MapName.Nodes.Count > 0 Then
             Me.Tree_MapName.SelectedNode = Me.Tree_MapName.Nodes(0)
 
         End If
@@ -203,6 +205,10 @@ Public Class frm_Monitor_Map
         If Not Me.IsHandleCreated Then Exit Sub
 
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New Action(Of TaldaLia.Service.ExecuteArgz)(AddressOf HandleInOutEvent), New Object() {Ea})
+                Exit Sub
+            End If
             For Each en As TaldaLia.Entity.DoorLogEntity In Ea.EntityList
 
                 ' Only configured event codes are handled. All other entities are ignored.
@@ -321,10 +327,12 @@ Public Class frm_Monitor_Map
         Me.BeginInvoke(New AddCapturedImageHandler(AddressOf AddCapturedImageControl), New Object() {ctr})
     End Sub
     Public Sub Play(ByVal ctr As LightControl)
+        If ctr.IsDisposed Then Exit Sub
         ctr.Blink()
 
     End Sub
     Public Sub Play(ByVal ctr As LightControl, ByVal Des As String)
+        If ctr.IsDisposed Then Exit Sub
 
         Dim box As New TipBox
         Me.Pic_MainMap.Controls.Add(box)
@@ -336,6 +344,7 @@ Public Class frm_Monitor_Map
     End Sub
 
     Public Sub Play(ByVal MapID As String, ByVal ctr As LightControl, ByVal Des As String)
+        If ctr.IsDisposed Then Exit Sub
 
         Dim box As New TipBox
         Me.Pic_MainMap.Controls.Add(box)
@@ -360,7 +369,9 @@ Public Class frm_Monitor_Map
         ' One control is removed per add, the earliest one added. With a maximum of 5, the sixth
         ' add removes the first. With 0, each snapshot is removed as soon as it is added.
         If Me.pnl_CapturedImage.Controls.Count > Me.MaxCapturedImageAmount Then
+            Dim oldImageControl As Control = Me.pnl_CapturedImage.Controls(0)
             Me.pnl_CapturedImage.Controls.RemoveAt(0)
+            oldImageControl.Dispose()
         End If
     End Sub
 
@@ -377,7 +388,14 @@ Public Class frm_Monitor_Map
         CurrentMapID = MapID
 
         '先把pictureBox里面的连示灯清空
+        Dim oldLights As New List(Of Control)
+        For Each Item As Control In Me.Pic_MainMap.Controls
+            If TypeOf Item Is LightControl Then oldLights.Add(Item)
+        Next
         Me.Pic_MainMap.Controls.Clear()
+        For Each Item As Control In oldLights
+            Item.Dispose()
+        Next
         Try
 
             For Each m As DataRow In Me.mapTable.Rows
@@ -385,7 +403,9 @@ Public Class frm_Monitor_Map
                     ' Image.FromStream needs its stream to stay open for the life of the image, so
                     ' this MemoryStream must not be wrapped in Using or closed while the map is
                     ' shown.
+                    Dim oldImage As Image = Me.Pic_MainMap.Image
                     Me.Pic_MainMap.Image = Image.FromStream(New IO.MemoryStream(m("Photo"), False))
+                    If Not IsNothing(oldImage) Then oldImage.Dispose()
                     Application.DoEvents()
                     If Not IsNothing(Me.Pic_MainMap.Image) Then
                         ' Example: a PictureBox 800 wide showing a 1600-wide image gives 0.5, so a
@@ -591,7 +611,7 @@ Public Class frm_Monitor_Map
         frm.txt_Name.Text = Ni.Text
         frm.txt_Note.Text = Ni.ToolTipText
         frm.MapID = Ni.Name
-        frm.pic_Image.Image = Me.Pic_MainMap.Image
+        If Not IsNothing(Me.Pic_MainMap.Image) Then frm.pic_Image.Image = CType(Me.Pic_MainMap.Image.Clone, Image)
         frm.ShowDialog()
     End Sub
 
@@ -643,6 +663,7 @@ Public Class frm_Monitor_Map
         ' Tag.
         If Para.LogonUser.UserType <> DBData.UserEntity.LogonUserType.Administrator Then
             maps.SetRight(Para.GetLorrilorAccession(Me.Tag.ToString))
+            maps.iniMap(maps.CurrentMapID)
         End If
         maps.Show()
 
@@ -665,11 +686,11 @@ Public Class frm_Monitor_Map
     End Sub
 
     Private Sub CloseMap()
-        ' Each map ID is held at most once, because OpenMap only adds it when it is absent.
+        ' A map ID is held once for each separate window showing it, and each close removes one.
         If OpenedMapIDList.Contains(CurrentMapID) Then OpenedMapIDList.Remove(CurrentMapID)
     End Sub
     Private Sub OpenMap()
-        If Not OpenedMapIDList.Contains(CurrentMapID) Then OpenedMapIDList.Add(CurrentMapID)
+        OpenedMapIDList.Add(CurrentMapID)
     End Sub
     Public Enum TipAction
         Add
