@@ -159,6 +159,7 @@ Public Class frm_Monitor_Map_Add
                         frm_Monitor_Map_Add_ChooseDoor.AvailableDoorList.Remove(ctr.DoorID)
                     End If
                 End If
+                doorSelectForm.Dispose()
         End Select
     End Sub
     
@@ -195,6 +196,7 @@ Public Class frm_Monitor_Map_Add
                 End If
 
             Catch ex As Exception
+            Finally
                 doorSelectForm.Dispose()
             End Try
 
@@ -237,7 +239,7 @@ Public Class frm_Monitor_Map_Add
             If IsAdd Then
                 '保存地图，设置地图路径
                 Dim file As FileStream = New FileStream(strPhotoPath, FileMode.Open, FileAccess.Read)
-                Dim bytPhoto(file.Length) As Byte
+                Dim bytPhoto(file.Length - 1) As Byte
                 file.Read(bytPhoto, 0, file.Length)
                 file.Close()
                 file = Nothing
