@@ -144,14 +144,15 @@ Public Class frm_Monitor_Map_Setting
 
     Private Sub btn_SelectEvent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SelectEvent_Image.Click
         Try
-            Dim f As New frm_DortavoEventSelector
-            f.Size = Me.Size
-            f.Text = btn_SelectEvent_Image.Text
-            f.Value = Pub.Func.GetNodeChildrenValues("MonitorMap/CapturedImageEvent")
-            If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' Written immediately, independent of this form's OK or Cancel.
-                Pub.Func.WriteConfigChildrenValue(f.ValueCollection, "MonitorMap/CapturedImageEvent")
-            End If
+            Using f As New frm_DortavoEventSelector
+                f.Size = Me.Size
+                f.Text = btn_SelectEvent_Image.Text
+                f.Value = Pub.Func.GetNodeChildrenValues("MonitorMap/CapturedImageEvent")
+                If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    ' Written immediately, independent of this form's OK or Cancel.
+                    Pub.Func.WriteConfigChildrenValue(f.ValueCollection, "MonitorMap/CapturedImageEvent")
+                End If
+            End Using
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -163,13 +164,14 @@ Public Class frm_Monitor_Map_Setting
 
     Private Sub btn_SelectEvent_InOutInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SelectEvent_InOutInfo.Click
         Try
-            Dim f As New frm_DortavoEventSelector
-            f.Size = Me.Size
-            f.Text = btn_SelectEvent_Image.Text
-            f.Value = Pub.Func.GetNodeChildrenValues("MonitorMap/ImportantInOutEvent")
-            If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Pub.Func.WriteConfigChildrenValue(f.ValueCollection, "MonitorMap/ImportantInOutEvent")
-            End If
+            Using f As New frm_DortavoEventSelector
+                f.Size = Me.Size
+                f.Text = btn_SelectEvent_Image.Text
+                f.Value = Pub.Func.GetNodeChildrenValues("MonitorMap/ImportantInOutEvent")
+                If f.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Pub.Func.WriteConfigChildrenValue(f.ValueCollection, "MonitorMap/ImportantInOutEvent")
+                End If
+            End Using
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
