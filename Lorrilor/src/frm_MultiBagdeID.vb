@@ -33,8 +33,9 @@ Public Class frm_MultiBagdeID
                     End If
             End Select
         Next
-        Dim frm As New frm_MultiBagdeID_Config(TermList)
-        frm.ShowDialog()
+        Using frm As New frm_MultiBagdeID_Config(TermList)
+            frm.ShowDialog()
+        End Using
     End Sub
 #End Region
 
