@@ -244,7 +244,7 @@ Public Class frm_PersonGroupAdd
     End Sub
 
     Private Sub btnImportPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportPerson.Click
-        Dim frm As New frmChoosePerson
+        Using frm As New frmChoosePerson
 
         If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             For Each row As DataGridViewRow In frm.SelectedDatagridview.Rows
@@ -256,6 +256,9 @@ Public Class frm_PersonGroupAdd
                 ' Persons are matched by EmployeeID, so importing the same person again is
                 ' skipped.
                 For Each r As DataRow In UserTbl.Rows
+                    If r.RowState = DataRowState.Deleted Then
+                        Continue For
+                    End If
                     If r("EmployeeID") = empid Then
                         exist = True
                         Exit For
@@ -280,6 +283,7 @@ Public Class frm_PersonGroupAdd
 
 
         End If
+        End Using
 
     End Sub
 
