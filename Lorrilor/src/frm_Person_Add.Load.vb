@@ -312,6 +312,7 @@ Partial Public Class frm_Person_Add
             g = Me.CreateGraphics()
             Dim s As SizeF
             s = g.MeasureString(maxname, cbo_Department.Font)
+            g.Dispose()
             ' The drop-down is widened only when the longest name is wider than the box, e.g. text
             ' 240.4 px against a 180 px box gives a drop-down width of 240.
             If s.Width > cbo_Department.Width Then
