@@ -100,29 +100,29 @@ Partial Public Class frm_Person_Add
                 Dim entity As DBData.PersonEntity = Me.GetPersonEntityThrowError()
                 entity.PersonGroupID = PersonGroupID
 
-                ' Fingerprint and vein data go to DBStore before the user ID, employee ID and card
-                ' checks below. A later Return does not undo these calls.
+                ' Fingerprint and vein data are copied here and go to DBStore only after the user
+                ' ID, employee ID and card checks below have passed.
+                Dim FingerChanged As Boolean = False
                 Select Case FingerStyle
                     Case LorrilorDefine.GetFingerprintStyle.Terminal
                         If FingerTerminal.IsChanged Then
                             entity.FPList = FingerTerminal.FPList
                             entity.FPImagelist = FingerTerminal.ImageList
 
-                            DBStore.UpdatePersonFingerImage(entity)
+                            FingerChanged = True
                         End If
                     Case Else
                         If FingerCtr.IsChanged Then
                             entity.FPList = FingerCtr.FPList
                             entity.FPImagelist = FingerCtr.ImageList
 
-                            DBStore.UpdatePersonFingerImage(entity)
+                            FingerChanged = True
                         End If
                 End Select
                 ' Face data is copied on every save, since it has no change flag.
                 entity.FaceData = FaceData
                 If VeinTerminal.IsChanged Then
                     entity.VeinList = VeinTerminal.FPList
-                    DBStore.UpdatePersonVein(entity)
                 End If
 
                 If IsAdd Then
@@ -156,6 +156,9 @@ Partial Public Class frm_Person_Add
                             End If
                         End If
                     End If
+
+                    If FingerChanged Then DBStore.UpdatePersonFingerImage(entity)
+                    If VeinTerminal.IsChanged Then DBStore.UpdatePersonVein(entity)
 
                     DBStore.AddPerson(entity)
 
@@ -220,6 +223,9 @@ Partial Public Class frm_Person_Add
                             Return
                         End If
                     End If
+
+                    If FingerChanged Then DBStore.UpdatePersonFingerImage(entity)
+                    If VeinTerminal.IsChanged Then DBStore.UpdatePersonVein(entity)
 
                     ' Going back to working restores the last user ID. A new ID is generated if
                     ' the last one is 0 or already taken by someone else.
@@ -295,7 +301,7 @@ Partial Public Class frm_Person_Add
                         ' The prompt is shown only when the config value is exactly "1".
                         If ConfigValue = "1" Then
                             If MyBox.Show(Pub.Lang.GetString("Message_PersonModifySuccess_DeleteFromTerminalConfirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                                Dim frm As New frm_ChooseTerminal()
+                                Using frm As New frm_ChooseTerminal()
                                 If frm.ShowDialog() = DialogResult.OK Then
                                     Dim terminals As Dictionary(Of Int32, String)
                                     terminals = frm.SelectedTerminalList
@@ -316,7 +322,9 @@ Partial Public Class frm_Person_Add
                                     Dim newform As Form
                                     newform = Executor.CreateForm(args, Nothing, "")
                                     newform.ShowDialog()
+                                    newform.Dispose()
                                 End If
+                                End Using
                             End If
                         Else
                         End If
