@@ -403,8 +403,11 @@ Partial Public Class frm_Person_Add
             ' A copy of the image is saved and disposed right after, leaving the displayed image
             ' untouched.
             Dim bp As New Bitmap(pic_Image.Image)
-            bp.Save(d, Imaging.ImageFormat.Jpeg)
-            bp.Dispose()
+            Try
+                bp.Save(d, Imaging.ImageFormat.Jpeg)
+            Finally
+                bp.Dispose()
+            End Try
             bp = Nothing
 
             MyBox.Show(Pub.Lang.GetString("Message_ImageSaveSuccess_PathTip") & """" & d & """", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
