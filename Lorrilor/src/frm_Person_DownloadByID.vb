@@ -62,6 +62,10 @@ Public Class frm_Person_DownloadByID
         Close()
     End Sub
 
+    Private Sub frm_Person_DownloadByID_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleEa
+    End Sub
+
     Private Sub radSingleID_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radSingleID.CheckedChanged, radMultiID.CheckedChanged
         If radSingleID.Checked Then
             lblUserID.Enabled = True
