@@ -193,7 +193,7 @@ Public Class frm_Person_FastReg
                             If e.DoorNo <> CurrentDoorIndex Then Continue For
                         End If
                         CardNo = e.CardNo
-                        If String.IsNullOrEmpty(CardNo) Then Return
+                        If String.IsNullOrEmpty(CardNo) Then Continue For
 
                         Dim EventCode As Integer = e.EventAlarmCodeInt32
                         If EventCode = 7 Then
