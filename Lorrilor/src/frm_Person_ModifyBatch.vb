@@ -134,7 +134,7 @@ Public Class frm_Person_ModifyBatch
         dr = dt.NewRow : dr.Item(0) = "Title" : dr.Item(1) = Lang.GetString("Form_Person_WorkTitle") : dt.Rows.Add(dr)
         dr = dt.NewRow : dr.Item(0) = "SkillLevel" : dr.Item(1) = Lang.GetString("Form_Person_SkillLevel") : dt.Rows.Add(dr)
         dr = dt.NewRow : dr.Item(0) = "CredentialName" : dr.Item(1) = Lang.GetString("Form_Person_CredentialName") : dt.Rows.Add(dr)
-        dr = dt.NewRow : dr.Item(0) = "GraduationSchool" : dr.Item(1) = Lang.GetString("Form_Person_Education")
+        dr = dt.NewRow : dr.Item(0) = "GraduationSchool" : dr.Item(1) = Lang.GetString("Form_Person_Education") : dt.Rows.Add(dr)
         dr = dt.NewRow : dr.Item(0) = "PoliticalStatus" : dr.Item(1) = Lang.GetString("Form_Person_PoliticalStatus") : dt.Rows.Add(dr)
         dr = dt.NewRow : dr.Item(0) = "Religion" : dr.Item(1) = Lang.GetString("Form_Person_Religion") : dt.Rows.Add(dr)
         dr = dt.NewRow : dr.Item(0) = "Nation" : dr.Item(1) = Lang.GetString("Form_Person_Nation") : dt.Rows.Add(dr)
