@@ -67,6 +67,7 @@ Public Class frm_ReportCardHistory
         If chk_Date.Checked Then
             Select Case DBGenerator.DBType
                 Case DBFactory.DatabaseType.MSAccess
+                    _FindStr = " AND EventDate >=#" + Formator.DateTimeToString(dtp_DateFrom.Value, iFormatter.DateTimeFormatType.DateTime) + "# AND EventDate<#" + Formator.DateTimeToString(dtp_DateTo.Value.AddDays(1), iFormatter.DateTimeFormatType.DateTime) + "#"
                 Case Else           'B\S和C\S的数据库
                     _FindStr = " AND EventDate >='" + Formator.DateTimeToSQLString(dtp_DateFrom.Value, iFormatter.DateTimeFormatType.DateTime) + "' AND EventDate<'" + Formator.DateTimeToSQLString(dtp_DateTo.Value.AddDays(1), iFormatter.DateTimeFormatType.DateTime) + "'"
             End Select
