@@ -65,7 +65,13 @@ Public Class frm_Report_AddTemplate
     ''' reads by index.
     ''' </summary>
     Public Sub AddControl(ByVal ctr As Control)
+        Dim oldControls(pnl_Middle.Controls.Count - 1) As Control
+        pnl_Middle.Controls.CopyTo(oldControls, 0)
         pnl_Middle.Controls.Clear()
+        For Each oldCtr As Control In oldControls
+            If oldCtr IsNot ctr Then oldCtr.Dispose()
+        Next
+        ctr.Dock = DockStyle.Fill
         pnl_Middle.Controls.Add(ctr)
 
     End Sub
