@@ -51,9 +51,9 @@ Public Class frm_Report_DefenseCardLog
             If Me.cbo_Door.Items.Count > 0 Then
                 Me.cbo_Door.SelectedIndex = 0
             End If
+            ' This throws if two rows share the same TerminalID and DoorIndex pair.
+            DoorTable.PrimaryKey = {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
         End If
-        ' This throws if two rows share the same TerminalID and DoorIndex pair.
-        DoorTable.PrimaryKey = {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
 
     End Sub
 
