@@ -37,6 +37,7 @@ Public Class frm_Report_DeleteEntrylog
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
+            btnOK.Enabled = True
             Pub.Message.Show(ex.Message)
         End Try
     End Sub
