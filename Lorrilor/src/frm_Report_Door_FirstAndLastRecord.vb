@@ -56,7 +56,9 @@ Public Class frm_Report_Door_FirstAndLastRecord
 
             ' Rows.Find in AddNewRow depends on this key. Duplicate TerminalID/DoorIndex pairs
             ' make this assignment throw, which skips the grid column setup below.
-            DoorTable.PrimaryKey = New Data.DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
+            If Not IsNothing(DoorTable) Then
+                DoorTable.PrimaryKey = New Data.DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
+            End If
 
             ' Only the nine columns added below are shown.
             MultiPageDatagridviewControl1.AutoGenerateColumns = False
@@ -246,7 +248,10 @@ EndNewRow:
         newDataRow("Date") = CDate(row.Item("DateTime"))
         ' Relies on the (TerminalID, DoorIndex) primary key set in ini. Doors missing from
         ' DoorTable get a terminal/door label instead.
-        Dim doorRow As DataRow = DoorTable.Rows.Find(New Object() {row.Item("TerminalID"), row.Item("DoorNo")})
+        Dim doorRow As DataRow = Nothing
+        If Not IsNothing(DoorTable) Then
+            doorRow = DoorTable.Rows.Find(New Object() {row.Item("TerminalID"), row.Item("DoorNo")})
+        End If
         If Not doorRow Is Nothing Then
             newDataRow("Door") = doorRow("Name") & ":" & doorRow("DoorID")
         Else
