@@ -50,7 +50,7 @@ Public Class frm_Report_ErrorLog
         End If
         ' The key is TerminalID plus DoorIndex, so that pair must be unique in the table or
         ' setting the key throws.
-        DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
+        If Not IsNothing(DoorTable) Then DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
     End Sub
     Private Sub chk_Date_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Date.CheckedChanged
         dtp_DateTo.Enabled = chk_Date.Checked
