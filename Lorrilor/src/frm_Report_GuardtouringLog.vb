@@ -49,8 +49,8 @@ Public Class frm_Report_GuardtouringLog
             If cbo_Door.Items.Count > 0 Then
                 cbo_Door.SelectedIndex = 0
             End If
+            DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
         End If
-        DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
     End Sub
 
     Private Sub chk_Date_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Date.CheckedChanged
