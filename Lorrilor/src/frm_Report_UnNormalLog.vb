@@ -47,7 +47,7 @@ Partial Public Class frm_Report_UnNormalLog
         End If
         ' TerminalID plus DoorIndex must be unique across the door rows, or setting the key
         ' throws.
-        DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
+        If Not IsNothing(DoorTable) Then DoorTable.PrimaryKey = New DataColumn() {DoorTable.Columns("TerminalID"), DoorTable.Columns("DoorIndex")}
     End Sub
 
     Private Sub chk_Date_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_Date.CheckedChanged
