@@ -44,9 +44,9 @@ Public Class frm_Report_VisitorLog
             If (Me.cbo_Door.Items.Count > 0) Then
                 Me.cbo_Door.SelectedIndex = 0
             End If
+            ' Setting this key throws if two doors share a TerminalID and DoorIndex pair.
+            Me.DoorTable.PrimaryKey = New DataColumn() {Me.DoorTable.Columns("TerminalID"), Me.DoorTable.Columns("DoorIndex")}
         End If
-        ' Setting this key throws if two doors share a TerminalID and DoorIndex pair.
-        Me.DoorTable.PrimaryKey = New DataColumn() {Me.DoorTable.Columns("TerminalID"), Me.DoorTable.Columns("DoorIndex")}
     End Sub
 
 
