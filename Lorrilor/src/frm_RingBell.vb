@@ -24,7 +24,7 @@ Public Class frm_RingBell
                     MyBox.Show(row.Cells("ModelNameColumn").Value.ToString + msg1, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 Case Else
-                    If Not CompareVersion(row.Cells("FirmvareVersionColumn").Value.ToString(), "3.00") Then
+                    If Not CompareVersion(Convert.ToString(row.Cells("FirmvareVersionColumn").Value), "3.00") Then
                         MyBox.Show(msg2 + msg1, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Return
                     End If
@@ -41,16 +41,19 @@ Public Class frm_RingBell
 
     ''' <summary>
     ''' Returns True when NewVersion is at least ReferVersion. Majors are compared first, then the
-    ''' two digits after the dot: "3.05" against "3.00" gives True, "2.90" gives False. Both strings
-    ''' need a dot followed by at least two digits.
+    ''' two digits after the dot: "3.05" against "3.00" gives True, "2.90" gives False. ReferVersion
+    ''' needs a dot followed by at least two digits; a NewVersion without them gives False.
     ''' </summary>
     Private Function CompareVersion(ByVal NewVersion As String, ByVal ReferVersion As String) As Boolean
         Dim index As Integer = ReferVersion.IndexOf(".")
         Dim ReferVer1 As Integer = CInt(ReferVersion.Substring(0, index))
         Dim ReferVer2 As Integer = CInt(ReferVersion.Substring(index + 1, 2))
         index = NewVersion.IndexOf(".")
-        Dim NewVer1 As Integer = CInt(NewVersion.Substring(0, index))
-        Dim NewVer2 As Integer = CInt(NewVersion.Substring(index + 1, 2))
+        Dim NewVer1 As Integer
+        Dim NewVer2 As Integer
+        If index < 0 OrElse NewVersion.Length < index + 3 OrElse Not Integer.TryParse(NewVersion.Substring(0, index), NewVer1) OrElse Not Integer.TryParse(NewVersion.Substring(index + 1, 2), NewVer2) Then
+            Return False
+        End If
         If NewVer1 > ReferVer1 Then
             Return True
         ElseIf NewVer1 < ReferVer1 Then
