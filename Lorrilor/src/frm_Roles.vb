@@ -76,7 +76,7 @@ Public Class frm_Roles
             Dim fra As New frm_Roles_Add
             fra.IsAdd = False
             fra.txt_RoleID.Text = CStr(present.Cells.Item("RoleID").Value)
-            fra.txt_Note.Text = CStr(present.Cells.Item("Note").Value)
+            fra.txt_Note.Text = Convert.ToString(present.Cells.Item("Note").Value)
             fra.txt_Name.Text = CStr(present.Cells.Item("RoleName").Value)
             ' Edits reload only when the dialog returns OK, whereas adds reload through
             ' OnRefreshEvent.
