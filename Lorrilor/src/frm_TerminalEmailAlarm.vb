@@ -29,8 +29,9 @@ Public Class frm_TerminalEmailAlarm
             End If
         Next
 
-        Dim Conf As New frm_TerminalEmailAlarm_Config(Rows)
-        Conf.ShowDialog()
+        Using Conf As New frm_TerminalEmailAlarm_Config(Rows)
+            Conf.ShowDialog()
+        End Using
     End Sub
 
     Public Sub SetLang() Implements Pub.IForm.SetLang
