@@ -14,6 +14,7 @@ Public Class frm_Terminal_Configure
 
     Private myEntity As GetSystemParameterEntity
     Private intPara As Integer = 0
+    Private intParaLock As New Object
     Private CheckTimer As Threading.Timer
     Private LastSendTime As DateTime = Now
     Private _ModelType As LorrilorDefine.ModelType
@@ -127,14 +128,16 @@ Public Class frm_Terminal_Configure
                 Me.BeginInvoke(New EventHandler(AddressOf addlist), New Object() {Ea})
             Case TaldaLia.Define.CommandType.ConfigureSystemParameter
                 If Not IsNothing(Ea) Then
-                    If Ea.IsCompleted Then
-                        ' Only completed replies count toward the total. Once every parameter in
-                        ' cmdList has acknowledged, the save step runs.
-                        intPara += 1
-                    End If
-                    If intPara >= cmdList.Count Then
-                        Me.BeginInvoke(New EventHandler(AddressOf addTime), New Object() {Ea})
-                    End If
+                    SyncLock intParaLock
+                        If Ea.IsCompleted Then
+                            ' Only completed replies count toward the total. Once every parameter in
+                            ' cmdList has acknowledged, the save step runs.
+                            intPara += 1
+                        End If
+                        If intPara >= cmdList.Count Then
+                            Me.BeginInvoke(New EventHandler(AddressOf addTime), New Object() {Ea})
+                        End If
+                    End SyncLock
                 End If
             Case Else
         End Select
@@ -151,7 +154,9 @@ Public Class frm_Terminal_Configure
             Host.SendingQueue.Send(ea)
             CheckTimer.Change(Timeout.Infinite, Timeout.Infinite)
 
-            intPara = 0
+            SyncLock intParaLock
+                intPara = 0
+            End SyncLock
             MyBox.Show(Pub.Lang.GetString("Message_Terminal_WriteSuccess_WaitSomeTime"), Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' The channel is shut down only after the save request is queued and the operator has
             ' acknowledged the message.
@@ -292,15 +297,17 @@ Public Class frm_Terminal_Configure
     Public Sub CheckTimeOut(ByVal obj As Object)
         ' Fewer replies than parameters after 5 s counts as a timeout. The counter is reset so the
         ' next round starts from zero.
-        If intPara < cmdList.Count Then '表示没有收到回复指令
-            ' This runs on a thread-pool thread. BeginInvoke needs a window handle, which may not
-            ' exist yet or may already be gone.
-            If Me.IsHandleCreated Then
-                Me.BeginInvoke(New EventHandler(AddressOf showStatusText), New Object() {Pub.Lang.GetString("Message_Request_TimeOut")})
+        SyncLock intParaLock
+            If intPara < cmdList.Count Then '表示没有收到回复指令
+                ' This runs on a thread-pool thread. BeginInvoke needs a window handle, which may not
+                ' exist yet or may already be gone.
+                If Me.IsHandleCreated Then
+                    Me.BeginInvoke(New EventHandler(AddressOf showStatusText), New Object() {Pub.Lang.GetString("Message_Request_TimeOut")})
+                End If
+                intPara = 0
+            Else
             End If
-            intPara = 0
-        Else
-        End If
+        End SyncLock
     End Sub
     Public Sub showStatusText(ByVal sender As Object, ByVal e As System.EventArgs)
         MyBox.Show(sender.ToString)
@@ -313,7 +320,9 @@ Public Class frm_Terminal_Configure
             If Not Pub.Verify.IsPureNumberInRangeInTextBoxAndNotEmpty(txt_WebManagementPort, 1, 65535) Then Exit Sub
 
             If MyBox.Show(Pub.Lang.GetString("Message_Terminal_Write_Confirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
-            intPara = 0
+            SyncLock intParaLock
+                intPara = 0
+            End SyncLock
             LastSendTime = Now
             If CheckTimer Is Nothing Then
                 CheckTimer = New Threading.Timer(New Threading.TimerCallback(AddressOf CheckTimeOut), Nothing, 5000, Timeout.Infinite)
