@@ -153,17 +153,20 @@ Public Class frm_TimeSet
 
             Dim frm2 As Form = Executor.CreateForm(lstEA, Nothing, "")
             frm2.ShowDialog()
+            frm2.Dispose()
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub btn_DeleteFromTerminal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DeleteFromTerminal.Click
         If Not Verify.IsRowsSelected(DataGridView1) Then Return
 
         Dim frm As New frm_ChooseTerminal
-        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+        If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then frm.Dispose() : Return
 
         Dim lstStr As New List(Of String)
         Dim dic As Dictionary(Of Integer, String) = frm.SelectedTerminalList
+        frm.Dispose()
         Dim lstEA As New List(Of Service.ExecuteArgz)
 
         ' One request is built per terminal and selected row, and a name is added beside each, so
@@ -181,6 +184,7 @@ Public Class frm_TimeSet
 
         Dim frm2 As Form = Executor.CreateForm(lstEA, lstStr, "")
         frm2.ShowDialog()
+        frm2.Dispose()
 
         ' This runs after the dialog closes, whatever the terminals returned. A failure while
         ' logging is ignored, and the Finally still restores the cursor.
@@ -211,8 +215,9 @@ Public Class frm_TimeSet
     Private Sub btn_ClearAllFromTerminal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ClearAllFromTerminal.Click
         Try
             Dim frm As New frm_ChooseTerminal
-            If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then Return
+            If frm.ShowDialog <> Windows.Forms.DialogResult.OK Then frm.Dispose() : Return
             Dim dic As Dictionary(Of Integer, String) = frm.SelectedTerminalList
+            frm.Dispose()
             Dim lstEA As New List(Of Service.ExecuteArgz)
             For Each kvp As KeyValuePair(Of Integer, String) In dic
                 Dim req As New Request.CommonRequest(kvp.Key, Define.CommandType.DeleteAllTimeSet)
@@ -221,6 +226,7 @@ Public Class frm_TimeSet
             Next
             Dim frm2 As Form = Executor.CreateForm(lstEA, Nothing, "")
             frm2.ShowDialog()
+            frm2.Dispose()
 
             Dim strDeletedTerminalList As String = "Success.TerminalID list:"
             For Each kvp As KeyValuePair(Of Integer, String) In dic
