@@ -33,9 +33,9 @@ Public Class frm_TimeSet_Add
 
         If IsAdd Then
             ' Both pickers share the 1900-01-01 date, so the check in the OK handler compares time
-            ' of day only. Seconds are kept even though the pickers show HH:mm.
-            dtp_StartTime.Value = New System.DateTime(1900, 1, 1, Now.Hour, Now.Minute, Now.Second)
-            dtp_EndTime.Value = New System.DateTime(1900, 1, 1, Now.Hour, Now.Minute, Now.Second)
+            ' of day only. Seconds are set to zero because the pickers show HH:mm.
+            dtp_StartTime.Value = New System.DateTime(1900, 1, 1, Now.Hour, Now.Minute, 0)
+            dtp_EndTime.Value = New System.DateTime(1900, 1, 1, Now.Hour, Now.Minute, 0)
             txt_TimeSetID.ReadOnly = False
             Me.Text = Lang.GetString("Form_Button_Add")
         Else
