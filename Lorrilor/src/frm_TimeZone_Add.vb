@@ -93,7 +93,7 @@ Public Class frm_TimeZone_Add
             cbo = CType(grp_Detail.Controls("cbo_T" & CStr(i + 1)), ComboBox)
             ' The combo index maps to a TimeSetID through TIDList, and that ID is narrowed to a
             ' Byte here.
-            ZoneData(16 * LastSelectedIndex + i) = TIDList(cbo.SelectedIndex)
+            If cbo.SelectedIndex >= 0 Then ZoneData(16 * LastSelectedIndex + i) = TIDList(cbo.SelectedIndex)
         Next
     End Sub
     Function GetComboxIndexByTimeZoneID(ByVal ZID As Integer) As Integer
