@@ -45,6 +45,7 @@ Public Class frm_Users
         frm.IsAdd = True
         AddHandler frm.OnRefreshEvent, AddressOf LoadData
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btn_edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_edit.Click
@@ -73,6 +74,7 @@ Public Class frm_Users
             If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 LoadData()
             End If
+            frm.Dispose()
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
