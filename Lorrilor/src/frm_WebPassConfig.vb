@@ -4,6 +4,7 @@ Imports TaldaLia.Define
 Public Class frm_WebPassConfig
     Dim _TerminalID As Integer
     Dim _ChannelID As String = String.Empty
+    Dim _ReadArgz As TaldaLia.Service.ExecuteArgz
 
     Dim TidList As List(Of Integer)
 
@@ -28,15 +29,12 @@ Public Class frm_WebPassConfig
 
     Private Sub frm_WebPassConfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Show()
-        ' Walks backwards so RemoveAt does not shift indices still to be visited. It stops at the
-        ' last connected terminal, so only disconnected entries after it are dropped; earlier
-        ' entries are not checked here.
+        ' Walks backwards so RemoveAt does not shift indices still to be visited. Every
+        ' disconnected entry is dropped.
         For i As Integer = TidList.Count - 1 To 0 Step -1
             _ChannelID = Terminal.GetChannelID(TidList(i))
             If String.IsNullOrEmpty(_ChannelID) Then
                 TidList.RemoveAt(i)
-            Else
-                Exit For
             End If
         Next i
 
@@ -57,6 +55,7 @@ Public Class frm_WebPassConfig
         _ChannelID = Terminal.GetChannelID(TidList(0))
         Dim Request As TaldaLia.Request.CommonRequest = New TaldaLia.Request.CommonRequest(TidList(0), CommandType.GetWebpassIP)
         Dim Ea As TaldaLia.Service.ExecuteArgz = New TaldaLia.Service.ExecuteArgz(_ChannelID, Request)
+        _ReadArgz = Ea
         Dim c As New ExecuteOneCommand(Ea)
         c.Send()
     End Sub
@@ -76,7 +75,8 @@ Public Class frm_WebPassConfig
     Public Sub InvokeDisplay(ByVal sender As Object, ByVal e As EventArgs)
         Try
             Dim Ea As TaldaLia.Service.ExecuteArgz = sender
-            If Ea.IsCompleted = False Then
+            If Ea.CommandType = CommandType.GetWebpassIP AndAlso Ea.TerminalID <> _ReadArgz.TerminalID Then Exit Sub
+            If Ea.IsCompleted = False AndAlso Ea.CommandType = CommandType.GetWebpassIP Then
                 Dim msg As String = Ea.ErrorMessage
                 MyBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
