@@ -105,27 +105,31 @@ Public Class TerminalCenter
     End Sub
 
     Public Shared Function GetTerminalIDBySerialNo(ByVal SerialNo As String) As Integer
-        For n As Integer = TerList.Count - 1 To 0 Step -1
-            With TerList(n)
-                If .SerialNo = SerialNo Then
-                    Return .TerminalID
-                End If
-            End With
-        Next
+        SyncLock (TerList)
+            For n As Integer = TerList.Count - 1 To 0 Step -1
+                With TerList(n)
+                    If .SerialNo = SerialNo Then
+                        Return .TerminalID
+                    End If
+                End With
+            Next
+        End SyncLock
         ' 0 means no terminal has this serial number.
         Return 0
     End Function
 
     Public Shared Sub UpdateLogInfoBySerialNo(ByVal SerialNo As String, ByRef Log As Entity.RecordLog)
-        For n As Integer = TerList.Count - 1 To 0 Step -1
-            With TerList(n)
-                If .SerialNo = SerialNo Then
-                    Log.TerminalID = .TerminalID
-                    Log.InOut = .InOut
-                    Return
-                End If
-            End With
-        Next
+        SyncLock (TerList)
+            For n As Integer = TerList.Count - 1 To 0 Step -1
+                With TerList(n)
+                    If .SerialNo = SerialNo Then
+                        Log.TerminalID = .TerminalID
+                        Log.InOut = .InOut
+                        Return
+                    End If
+                End With
+            Next
+        End SyncLock
     End Sub
 #End Region
 
@@ -136,13 +140,17 @@ Public Class TerminalCenter
             ' next one.
             connTimer.Change(-1, -1)
             Dim isOnline As Boolean
-            For n As Integer = TerList.Count - 1 To 0 Step -1
-                With TerList(n)
+            Dim Terminals As Entity.TerminalInfo()
+            SyncLock (TerList)
+                Terminals = TerList.ToArray()
+            End SyncLock
+            For n As Integer = Terminals.Length - 1 To 0 Step -1
+                With Terminals(n)
                     ' A terminal with no IP is never probed, only marked offline.
                     If String.IsNullOrEmpty(.IPaddress) Then
                         If .IsOnline Then
                             .IsOnline = False
-                            RaiseOnLineChanged(TerList(n))
+                            RaiseOnLineChanged(Terminals(n))
                         End If
                         Continue For
                     End If
@@ -154,7 +162,7 @@ Public Class TerminalCenter
                     End Select
                     If isOnline <> .IsOnline Then
                         .IsOnline = isOnline
-                        RaiseOnLineChanged(TerList(n))
+                        RaiseOnLineChanged(Terminals(n))
                     End If
                 End With
             Next
