@@ -340,7 +340,10 @@ BeginRead:      Array.Clear(state.Buffer, 0, state.Buffer.Length)
     Public Sub Dispose()
         Try
             If Not IsNothing(WorkSocket) Then
-                WorkSocket.Shutdown(Net.Sockets.SocketShutdown.Both)
+                Try
+                    WorkSocket.Shutdown(Net.Sockets.SocketShutdown.Both)
+                Catch ex As Exception
+                End Try
                 WorkSocket.Close()
                 WorkSocket = Nothing
             End If
