@@ -79,11 +79,12 @@ Public Class ConsumeCenter
             ' Second block: four zero bytes, the write time, the same value, two zero bytes and
             ' its own checksum over bytes 16 to 30.
             Func.SetUInt32IntoBytes(sendByte, 16, 0)
-            sendByte(20) = Now.Year - 2000
-            sendByte(21) = Now.Month
-            sendByte(22) = Now.Day
-            sendByte(23) = Now.Hour
-            sendByte(24) = Now.Minute
+            Dim dtNow As DateTime = Now
+            sendByte(20) = dtNow.Year - 2000
+            sendByte(21) = dtNow.Month
+            sendByte(22) = dtNow.Day
+            sendByte(23) = dtNow.Hour
+            sendByte(24) = dtNow.Minute
             Select Case _Tp
                 Case AccountType.Money : Func.SetUInt32IntoBytes(sendByte, 25, En.Value * 100)
                 Case AccountType.Times : Func.SetUInt32IntoBytes(sendByte, 25, En.Value)
