@@ -193,7 +193,10 @@ Public Class ServiceModel
         Catch ex As Exception
             Try
                 If Not IsNothing(clientSocket) Then
-                    clientSocket.Shutdown(SocketShutdown.Both)
+                    Try
+                        clientSocket.Shutdown(SocketShutdown.Both)
+                    Catch ex2 As Exception
+                    End Try
                     clientSocket.Close()
                     clientSocket = Nothing
                 End If
@@ -364,7 +367,10 @@ Public Class ServiceModel
                     ShutDown(ChannelID)
                 End If
                 If Not sck Is Nothing Then
-                    sck.Shutdown(SocketShutdown.Both)
+                    Try
+                        sck.Shutdown(SocketShutdown.Both)
+                    Catch ex2 As Exception
+                    End Try
                     sck.Close()
                     sck = Nothing
                 End If
