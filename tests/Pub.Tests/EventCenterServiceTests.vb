@@ -65,4 +65,33 @@ Public Class EventCenterServiceTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SoftwareRelayLog_ThatFailsItsCheck_LeavesTheNextLogOfTheBatchFilled()
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "PubTests_" & Guid.NewGuid.ToString("N"))
+        Dim Sql As New SqlServer.Server
+        Dim Port As Integer = Sql.Start(0, Folder)
+        Try
+            Pub.DBFactory.SetConnectionString("Data Source=127.0.0.1," & Port & ";Initial Catalog=SoftVerify;User ID=sa;Password=sa")
+            Pub.DBFactory.SetDBType(Pub.DBFactory.DatabaseType.Mssql)
+            Exec("CREATE TABLE Person (ID bigint IDENTITY(1,1), UserID bigint, EmployeeID nvarchar(20), CardNo nvarchar(20), Name nvarchar(50), Department nvarchar(50), PersonalPhone nvarchar(20), IsDeleted bit, WorkStatus nvarchar(10), UserEnabled bit, CheckExpire bit, ExpireFrom datetime, ExpireTo datetime, Group01 int, Group02 int, Group03 int, Group04 int)")
+            Exec("CREATE TABLE Door (DoorID int, Name nvarchar(50), TerminalID int, DoorIndex int)")
+            ' Expiry checked, but no start date stored: the software check fails on this person.
+            Exec("INSERT INTO Person (UserID,EmployeeID,CardNo,Name,Department,PersonalPhone,IsDeleted,WorkStatus,UserEnabled,CheckExpire,ExpireTo,Group01,Group02,Group03,Group04) VALUES (@p0,@p1,@p2,@p3,@p4,@p5,0,'1',1,1,@p6,1,0,0,0)", 5, "E5", "123", "Ann", "Ops", "555", New Date(2099, 1, 1))
+            Exec("INSERT INTO Door (DoorID,Name,TerminalID,DoorIndex) VALUES (@p0,@p1,@p2,@p3)", 3, "Front", 1, 2)
+            Pub.ini.DoIni()
+
+            Dim Checked As New DoorLogEntity With {.TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .UserID = 5, .RelayType = TaldaLia.Define.RelayMode.Software}
+            Dim NextLog As New DoorLogEntity With {.TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .UserID = 5}
+            Dim Ea As New TaldaLia.Service.ExecuteArgz(String.Empty, Nothing) With {.CommandType = TaldaLia.Define.CommandType.RealtimeTransaction}
+            Ea.EntityList = New List(Of TaldaLia.IEntity) From {Checked, NextLog}
+            Pub.EventCenter.RaiseRealtimeDoorlog(Ea)
+
+            Assert.Equal("Ann", NextLog.UserName)
+            Assert.Equal("Front", NextLog.DoorName)
+        Finally
+            Sql.Stop()
+            Try : Directory.Delete(Folder, True) : Catch : End Try
+        End Try
+    End Sub
+
 End Class

@@ -95,4 +95,18 @@ Public Class VerifyServiceTests
         Assert.False(Pub.Verify.IsDatetime("yesterday"))
     End Sub
 
+    <Fact>
+    Public Sub DateBox_WritesADateAsTheCalendarDoes_AndKeepsOneBeforeTheCalendarsFirstDay()
+        Using f As New Form, DateBox As New Pub.TextboxDatetimeControl
+            f.Controls.Add(DateBox)
+            DateBox.Text = "2020-1-5"
+            f.ValidateChildren()
+            Assert.Equal("2020-01-05", DateBox.Text)
+            ' 1700 is a date, but earlier than any the calendar can show.
+            DateBox.Text = "1700-01-01"
+            f.ValidateChildren()
+            Assert.Equal("1700-01-01", DateBox.Text)
+        End Using
+    End Sub
+
 End Class
