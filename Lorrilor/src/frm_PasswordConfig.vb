@@ -70,16 +70,13 @@ Public Class frm_PasswordConfig
 
         ' 移除没有连接的Terminal 
         Dim flag As Boolean
-        ' Walks from the end and stops at the first terminal that has a channel, so only trailing
-        ' unconnected IDs are removed. The OK handlers check the channel again for each terminal
-        ' and skip those without one.
+        ' Walks from the end and removes every unconnected ID. The OK handlers check the channel
+        ' again for each terminal and skip those without one.
         For i As Integer = TidList.Count - 1 To 0 Step -1
             _ChannelID = Terminal.GetChannelID(TidList(i))
             flag = String.IsNullOrEmpty(_ChannelID)
             If flag = True Then
                 TidList.RemoveAt(i)
-            Else
-                Exit For
             End If
         Next
 
