@@ -20,15 +20,11 @@ Public Class frm_TerminalEmailAlarm_Config
     Private Sub frm_EmailAlarm_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Show()
 
-        ' Walks from the end and drops only unconnected IDs at the tail of the list. It stops at
-        ' the first connected ID from the end, so unconnected IDs before that one stay in the
-        ' list.
+        ' Walks from the end and drops every unconnected ID from the list.
         For i As Integer = TidList.Count - 1 To 0 Step -1
             _ChannelID = Terminal.GetChannelID(TidList(i))
             If String.IsNullOrEmpty(_ChannelID) Then
                 TidList.RemoveAt(i)
-            Else
-                Exit For
             End If
         Next
 
