@@ -27,15 +27,12 @@ Public Class frm_MultiBagdeID_Config
     End Sub
     Private Sub frm_MultiBagdeID_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Show()
-		' Walks from the end so RemoveAt never shifts an index still to be visited; drops trailing
-		' terminals with no channel and stops at the first connected one, leaving earlier entries
-		' unchecked.
+		' Walks from the end so RemoveAt never shifts an index still to be visited; drops every
+		' terminal with no channel.
 		For i As int32 = TidList.Count - 1 To 0 step -1		
 			_ChannelID = Terminal.GetChannelID(TidList(I))
 			If string.IsNullOrEmpty(_ChannelID) Then
 				TidList.RemoveAt(I)
-			Else
-				Exit For
 			End If
 		NEXT
 		If TidList.Count = 0 Then
