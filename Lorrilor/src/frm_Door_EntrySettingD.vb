@@ -209,9 +209,9 @@ Public Class frm_Door_EntrySettingD
                 BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Stops the pending time-out from firing after a reply has arrived.
-            If IsNothing(Me.CheckTimer) = False Then
-                Me.CheckTimer.Dispose()
-                Me.CheckTimer = Nothing
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Me.CheckTimer, Nothing)
+            If IsNothing(t) = False Then
+                t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -278,13 +278,14 @@ Public Class frm_Door_EntrySettingD
     End Sub
 
     ''' <summary>
-    ''' Also called directly to cancel a pending read. CheckTimer must not be Nothing here, because
-    ''' Dispose is called on it without a check.
+    ''' Also called directly to cancel a pending read. If the reply has already taken the timer,
+    ''' it does nothing more.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
+        t.Dispose()
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
