@@ -163,11 +163,11 @@ Public Class frm_Door_EntrySettingBiosenseT
                 ' handle does not exist, the reply is dropped.
                 Me.BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
-            If Not IsNothing(CheckTimer) Then
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+            If Not IsNothing(t) Then
                 ' Disposing here stops the timeout message from appearing after a reply has
                 ' arrived.
-                CheckTimer.Dispose()
-                CheckTimer = Nothing
+                t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -288,8 +288,9 @@ Public Class frm_Door_EntrySettingBiosenseT
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
+        t.Dispose()
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
