@@ -20,8 +20,7 @@ Public Class frm_Door_EntrySettingD
     Private Sub frm_Door_EntrySetting_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' Closing with a read still pending unsubscribes and disposes the timer, so the
-            ' callback does not run against a closed form. This path also shows the time-out
-            ' message.
+            ' callback does not run against a closed form.
             If CheckTimer IsNot Nothing Then CheckTimeOut(Nothing)
         Catch ex As Exception
 
@@ -179,14 +178,13 @@ Public Class frm_Door_EntrySettingD
         ' would handle one reply twice.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        ' A pending read is cancelled before a new one starts. This goes through CheckTimeOut, so
-        ' the time-out message also shows.
+        ' A pending read is cancelled before a new one starts, through CheckTimeOut.
         If IsNothing(Me.CheckTimer) = False Then
             CheckTimeOut(Nothing)
         End If
         ' One-shot timer: fires once after 8000 ms with no repeat. It runs CheckTimeOut on a
         ' thread-pool thread, not on the UI thread.
-        Me.CheckTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf CheckTimeOut), Nothing, 8000, System.Threading.Timeout.Infinite)
+        Me.CheckTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf CheckTimeOut), Me, 8000, System.Threading.Timeout.Infinite)
 
         ' Sent only after the handler and timer are in place, so a fast reply is not missed.
         Host.SendingQueue.Send(dortavo_evt)
@@ -286,6 +284,7 @@ Public Class frm_Door_EntrySettingD
         Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
         If t Is Nothing Then Exit Sub
         t.Dispose()
+        If obj Is Nothing Then Exit Sub
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
