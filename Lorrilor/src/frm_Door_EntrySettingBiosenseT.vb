@@ -31,8 +31,8 @@ Public Class frm_Door_EntrySettingBiosenseT
     End Sub
 
     ''' <summary>
-    ''' If a read is still pending, the timer is torn down and the handler removed here, which also
-    ''' shows the timeout message. Exceptions are swallowed so closing is never blocked.
+    ''' If a read is still pending, the timer is torn down and the handler removed here.
+    ''' Exceptions are swallowed so closing is never blocked.
     ''' </summary>
     Private Sub frm_Door_EntrySetting_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -143,7 +143,7 @@ Public Class frm_Door_EntrySettingBiosenseT
         If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
         ' Fires once after 8000 ms (period -1 disables repeating). The callback runs on a thread
         ' pool thread, not the UI thread.
-        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Nothing, 8000, -1)
+        CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 8000, -1)
 
         Host.SendingQueue.Send(ea)
     End Sub
@@ -284,13 +284,14 @@ Public Class frm_Door_EntrySettingBiosenseT
 
     ''' <summary>
     ''' Called by the timer on a pool thread, and directly from FormClosing and Read when a request
-    ''' is still pending. Each call shows the timeout message.
+    ''' is still pending. Only the timer's call shows the timeout message.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
         If t Is Nothing Then Exit Sub
         t.Dispose()
+        If obj Is Nothing Then Exit Sub
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
