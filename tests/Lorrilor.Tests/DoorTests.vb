@@ -42,4 +42,26 @@ Public Class DoorTests
         Assert.True(Enabled)
     End Sub
 
+    <Fact>
+    Public Sub WebpassSetting_OfflineTerminalFirst_ReadsTheConnectedOne()
+        S.Main()
+        ' Terminal 99 is not connected; the connected controller comes second in the selection.
+        Dim Screen As frm_WebPassConfig = CType(S.OnUi(Function()
+                                                            Dim F As New frm_WebPassConfig(New List(Of Integer) From {99, UploadFixture.TerminalID})
+                                                            F.Show()
+                                                            Return F
+                                                        End Function), frm_WebPassConfig)
+        Dim Write As Control = CType(S.OnUi(Function() Screen.Controls.Find("btn_Write", True)(0)), Control)
+        Dim Until As Date = Now.AddSeconds(10)
+        Do Until CBool(S.OnUi(Function() Write.Enabled)) OrElse Now > Until
+            Threading.Thread.Sleep(200)
+        Loop
+        Dim Enabled As Boolean = CBool(S.OnUi(Function() Write.Enabled))
+        S.OnUi(Function()
+                   Screen.Close()
+                   Return Nothing
+               End Function)
+        Assert.True(Enabled)
+    End Sub
+
 End Class
