@@ -135,12 +135,12 @@ Public Class frm_Door_EntrySettingBiosenseT
         Dim r As New TaldaLia.Request.GetDoorSettingForBFRequest(_TerminalID, _DoorNo)
         Dim ea As New TaldaLia.Service.ExecuteArgz(channelid, r)
 
+        '检测超时
+        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
+
         ' Removing before adding keeps exactly one subscription when Read runs more than once.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-
-        '检测超时
-        If Not IsNothing(CheckTimer) Then CheckTimeOut(Nothing)
         ' Fires once after 8000 ms (period -1 disables repeating). The callback runs on a thread
         ' pool thread, not the UI thread.
         CheckTimer = New System.Threading.Timer(AddressOf CheckTimeOut, Me, 8000, -1)

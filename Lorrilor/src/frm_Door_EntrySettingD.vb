@@ -174,14 +174,14 @@ Public Class frm_Door_EntrySettingD
         ' CByte throws OverflowException if the door number is outside 0..255.
         Dim req As New TaldaLia.Request.GetDoorSettingForBFRequest(Me._TerminalID, CByte(Me._DoorNo))
         Dim dortavo_evt As New TaldaLia.Service.ExecuteArgz(channelId, req)
-        ' Removing first keeps the handler from being attached twice when Read runs again, which
-        ' would handle one reply twice.
-        RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         ' A pending read is cancelled before a new one starts, through CheckTimeOut.
         If IsNothing(Me.CheckTimer) = False Then
             CheckTimeOut(Nothing)
         End If
+        ' Removing first keeps the handler from being attached twice when Read runs again, which
+        ' would handle one reply twice.
+        RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
+        AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         ' One-shot timer: fires once after 8000 ms with no repeat. It runs CheckTimeOut on a
         ' thread-pool thread, not on the UI thread.
         Me.CheckTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf CheckTimeOut), Me, 8000, System.Threading.Timeout.Infinite)
