@@ -53,7 +53,13 @@ Public Partial Class frm_Lorrilor_Backup
     End Sub
 
     Public Sub AddControl(ByVal ctr As Control)
+        Dim oldControls(Me.pnl_Middle.Controls.Count - 1) As Control
+        Me.pnl_Middle.Controls.CopyTo(oldControls, 0)
         Me.pnl_Middle.Controls.Clear()
+        For Each old As Control In oldControls
+            If TypeOf old Is BackupLorrilorDataItemControl Then DirectCast(old, BackupLorrilorDataItemControl).DoDispose()
+            old.Dispose()
+        Next
         ctr.Dock = DockStyle.Fill
         Me.pnl_Middle.Controls.Add(ctr)
     End Sub
