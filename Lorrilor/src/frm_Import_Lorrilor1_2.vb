@@ -77,7 +77,13 @@ Public Class frm_Import_Lorrilor1_2
     ''' Controls.Item(0) and cast it to the type that matches _Step.
     ''' </summary>
     Public Sub AddControl(ByVal ctr As System.Windows.Forms.Control)
+        Dim oldControls(Me.pnl_Middle.Controls.Count - 1) As Control
+        Me.pnl_Middle.Controls.CopyTo(oldControls, 0)
         Me.pnl_Middle.Controls.Clear()
+        For Each old As Control In oldControls
+            If TypeOf old Is WriteToDatabaseOfImportFromLorrilorControl Then DirectCast(old, WriteToDatabaseOfImportFromLorrilorControl).DoDispose()
+            old.Dispose()
+        Next
         ctr.Dock = DockStyle.Fill
         Me.pnl_Middle.Controls.Add(ctr)
     End Sub
