@@ -102,6 +102,30 @@ Public Class UploadTests
     End Sub
 
     <Fact>
+    Public Sub PersonScreenAdd_OfATakenEmployeeID_LeavesThatPersonsFingerprints()
+        Store.AddPerson(Person("F1", 7, "33333", 1))
+        Store.UpdatePersonFingerImage(New DBData.PersonEntity With {.EmployeeID = "F1", .FPList = New List(Of Byte()) From {New Byte() {1}}})
+        Dim Messages As List(Of String) = CType(F.S.OnUi(Function()
+                                                             Using D As New Typist("", ""), Add As New frm_Person_Add With {.IsAdd = True}
+                                                                 Add.Show()
+                                                                 Add.Controls.Find("txt_EmployeeID", True)(0).Text = "F1"
+                                                                 ' As after enrolling a finger on the reader.
+                                                                 Dim Reader As FingerApp.NewDoubleFingersForm = Add.Controls.Find("Tab_Finger", True)(0).Controls.OfType(Of FingerApp.NewDoubleFingersForm)().First()
+                                                                 Dim Fingers As List(Of Byte()) = Enumerable.Repeat(Of Byte())(Nothing, 10).ToList()
+                                                                 Fingers(2) = New Byte() {2}
+                                                                 Reader.FPList = Fingers
+                                                                 Reader.IsChanged = True
+                                                                 CType(Add.Controls.Find("btn_OK", True)(0), Button).PerformClick()
+                                                                 Return D.Messages
+                                                             End Using
+                                                         End Function), List(Of String))
+        Assert.Contains(Messages, Function(M) M.Contains(Pub.Lang.GetString("Message_EmployeeID_Existed")))
+        Dim Stored As DBData.PersonEntity = Store.GetPerson_OnePersonEntity("F1")
+        Assert.Equal(New Byte() {1}, Stored.FPList(0))
+        Assert.Null(Stored.FPList(2))
+    End Sub
+
+    <Fact>
     Public Sub GroupScreenUpload_SendsTheTimeZoneOfEachDoor()
         Store.AddTimeSet(New DBData.TimeSetEntity With {.TimeSetID = 3, .Name = "All day", .StartTime = Date.Today, .EndTime = Date.Today.AddMinutes(1439), .Note = ""})
         Dim Zone As New DBData.TimeZoneEntity With {.TimeZoneID = 3, .Name = "All week"}
