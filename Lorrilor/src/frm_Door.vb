@@ -257,7 +257,7 @@ Public Class frm_Door
             Dim dgvRow As DataGridViewRow = DataGridView1.SelectedRows(0)
             frm.txt_DoorID.Text = dgvRow.Cells("DoorID").Value
             frm.txt_Name.Text = dgvRow.Cells("NameColumn").Value
-            frm.txt_Note.Text = dgvRow.Cells("Note").Value
+            frm.txt_Note.Text = Convert.ToString(dgvRow.Cells("Note").Value)
             frm.chk_IsTA.Checked = dgvRow.Cells("IsTA").Value
             Try
                 ' DoorIndex is 1-based and the combo index is 0-based, so door 1 selects item 0.

@@ -55,7 +55,7 @@ Public Class frm_FunctionKeyTrigger
             Dim frm As New frm_FunctionKeyTrigger_Add
             With frm
                 .IsAdd = False
-                .txtDefine.Text = dgrv.Cells("Note").Value
+                .txtDefine.Text = Convert.ToString(dgrv.Cells("Note").Value)
                 .SetFKey(dgrv.Cells("FKeyName").Value)
                 .dtpStartTime.Value = dgrv.Cells("StartTime").Value
                 .dtpEndTime.Value = dgrv.Cells("EndTime").Value

@@ -63,7 +63,7 @@ Public Class frm_Holiday
         frm.IsAdd = False
         frm.txt_HolidayID.Text = r.Cells("HolidayID").Value
         frm.txt_Name.Text = r.Cells("NameColumn").Value
-        frm.txt_Note.Text = r.Cells("Note").Value
+        frm.txt_Note.Text = Convert.ToString(r.Cells("Note").Value)
         ' NumericUpDown.Value throws if the stored month or day is outside the control's Minimum
         ' to Maximum range.
         frm.nup_Month.Value = r.Cells("Month").Value

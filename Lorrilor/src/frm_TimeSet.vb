@@ -70,7 +70,7 @@ Public Class frm_TimeSet
         frm.IsAdd = False
         frm.txt_TimeSetID.Text = rowSelected.Cells("TimeSetID").Value
         frm.txt_Name.Text = rowSelected.Cells("NameColumn").Value
-        frm.txt_Note.Text = rowSelected.Cells("Note").Value
+        frm.txt_Note.Text = Convert.ToString(rowSelected.Cells("Note").Value)
         frm.dtp_StartTime.Value = rowSelected.Cells("StartTime").Value
         frm.dtp_EndTime.Value = rowSelected.Cells("EndTime").Value
         frm.ShowDialog()

@@ -76,7 +76,7 @@ Public Class frm_TimeZone
                 Dim add As New frm_TimeZone_Add
                 add.IsAdd = False
                 add.txt_Name.Text = selectedRow.Cells("NameColumn").Value
-                add.txt_Note.Text = selectedRow.Cells("Note").Value
+                add.txt_Note.Text = Convert.ToString(selectedRow.Cells("Note").Value)
                 add.txt_TimeZoneID.Text = selectedRow.Cells("TimeZoneID").Value
                 add.ZoneData = selectedRow.Cells("ZoneData").Value
                 add.ShowDialog()

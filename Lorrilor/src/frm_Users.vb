@@ -58,7 +58,7 @@ Public Class frm_Users
             Dim frm As New frm_Users_Add
             frm.IsAdd = False
             frm.txt_UserName.Text = objRow.Cells("UserName").Value
-            frm.txt_Note.Text = objRow.Cells("Note").Value
+            frm.txt_Note.Text = Convert.ToString(objRow.Cells("Note").Value)
             frm.txt_Password.Text = Pub.Encrypt.DeEncryptString(objRow.Cells("Password").Value)
             frm.txt_PasswordConfirm.Text = frm.txt_Password.Text
             frm.txt_NickName.Text = objRow.Cells("NickName").Value
