@@ -20,8 +20,7 @@ Public Class frm_Door_EntrySettingD
     Private Sub frm_Door_EntrySetting_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' Closing with a read still pending unsubscribes and disposes the timer, so the
-            ' callback does not run against a closed form. This path also shows the time-out
-            ' message.
+            ' callback does not run against a closed form.
             If CheckTimer IsNot Nothing Then CheckTimeOut(Nothing)
         Catch ex As Exception
 
@@ -175,18 +174,17 @@ Public Class frm_Door_EntrySettingD
         ' CByte throws OverflowException if the door number is outside 0..255.
         Dim req As New TaldaLia.Request.GetDoorSettingForBFRequest(Me._TerminalID, CByte(Me._DoorNo))
         Dim dortavo_evt As New TaldaLia.Service.ExecuteArgz(channelId, req)
+        ' A pending read is cancelled before a new one starts, through CheckTimeOut.
+        If IsNothing(Me.CheckTimer) = False Then
+            CheckTimeOut(Nothing)
+        End If
         ' Removing first keeps the handler from being attached twice when Read runs again, which
         ' would handle one reply twice.
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
         AddHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        ' A pending read is cancelled before a new one starts. This goes through CheckTimeOut, so
-        ' the time-out message also shows.
-        If IsNothing(Me.CheckTimer) = False Then
-            CheckTimeOut(Nothing)
-        End If
         ' One-shot timer: fires once after 8000 ms with no repeat. It runs CheckTimeOut on a
         ' thread-pool thread, not on the UI thread.
-        Me.CheckTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf CheckTimeOut), Nothing, 8000, System.Threading.Timeout.Infinite)
+        Me.CheckTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf CheckTimeOut), Me, 8000, System.Threading.Timeout.Infinite)
 
         ' Sent only after the handler and timer are in place, so a fast reply is not missed.
         Host.SendingQueue.Send(dortavo_evt)
@@ -209,9 +207,9 @@ Public Class frm_Door_EntrySettingD
                 BeginInvoke(New EventHandler(AddressOf DisplayAsync), New Object() {Ea, EventArgs.Empty})
             End If
             ' Stops the pending time-out from firing after a reply has arrived.
-            If IsNothing(Me.CheckTimer) = False Then
-                Me.CheckTimer.Dispose()
-                Me.CheckTimer = Nothing
+            Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(Me.CheckTimer, Nothing)
+            If IsNothing(t) = False Then
+                t.Dispose()
             End If
         Catch ex As Exception
             MyBox.Show(ex.ToString, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -278,13 +276,15 @@ Public Class frm_Door_EntrySettingD
     End Sub
 
     ''' <summary>
-    ''' Also called directly to cancel a pending read. CheckTimer must not be Nothing here, because
-    ''' Dispose is called on it without a check.
+    ''' Also called directly to cancel a pending read. If the reply has already taken the timer,
+    ''' it does nothing more.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
-        CheckTimer.Dispose()
-        CheckTimer = Nothing
+        Dim t As System.Threading.Timer = System.Threading.Interlocked.Exchange(CheckTimer, Nothing)
+        If t Is Nothing Then Exit Sub
+        t.Dispose()
+        If obj Is Nothing Then Exit Sub
         MyBox.Show(Pub.Lang.GetString("Message_Request_TimeOut"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 

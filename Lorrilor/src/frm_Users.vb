@@ -45,6 +45,7 @@ Public Class frm_Users
         frm.IsAdd = True
         AddHandler frm.OnRefreshEvent, AddressOf LoadData
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btn_edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_edit.Click
@@ -57,7 +58,7 @@ Public Class frm_Users
             Dim frm As New frm_Users_Add
             frm.IsAdd = False
             frm.txt_UserName.Text = objRow.Cells("UserName").Value
-            frm.txt_Note.Text = objRow.Cells("Note").Value
+            frm.txt_Note.Text = Convert.ToString(objRow.Cells("Note").Value)
             frm.txt_Password.Text = Pub.Encrypt.DeEncryptString(objRow.Cells("Password").Value)
             frm.txt_PasswordConfirm.Text = frm.txt_Password.Text
             frm.txt_NickName.Text = objRow.Cells("NickName").Value
@@ -73,6 +74,7 @@ Public Class frm_Users
             If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                 LoadData()
             End If
+            frm.Dispose()
         Catch ex As Exception
             MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
