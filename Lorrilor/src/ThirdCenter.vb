@@ -322,7 +322,7 @@ Public Class ThirdCenter
                 ' These fixed values are the same as in OnRealtimeLog, so downloaded and live logs
                 ' have the same shape.
                 .LogIndex = 0
-                .DoorNo = 1
+                .DoorNo = Define.DoorNo.Door01
                 .EventAlarmCodeInt32 = 0
                 .InOutIndicationInt32 = 0
                 .VerificationSourceInt32 = 256
@@ -443,7 +443,7 @@ Public Class ThirdCenter
         .UserID = Log.UserID
         .EntryDate = Log.EntryDate
         .LogIndex = 0
-        .DoorNo = 1
+        .DoorNo = Define.DoorNo.Door01
         .EventAlarmCodeInt32 = 0
         .InOutIndicationInt32 = 0
         .VerificationSourceInt32 = 256
