@@ -250,7 +250,7 @@ Public Class ThirdCenter
 
           Dim lst As List(Of UserData) = ThirdAPI.DataCenter.GetAllEmployees(EP, Msg)
           If Not IsNothing(lst) Then
-            Dim lst2 As New List(Of IEntity)
+            Dim UserEntities As New List(Of IEntity)
             For Each Data As UserData In lst
               ' Users without face data are skipped and never reach SavePerson.
               If String.IsNullOrEmpty(Data.FaceDataString) Then
@@ -265,10 +265,10 @@ Public Class ThirdCenter
                   .Status = True
                   .Group01 = 1
                 End With
-                lst2.Add(n)
+                UserEntities.Add(n)
               End If
             Next
-            DBStore.SavePerson(lst2, PersonGroupID)
+            DBStore.SavePerson(UserEntities, PersonGroupID)
             Ea.IsCompleted = True
           Else
             Ea.IsCompleted = False
@@ -312,7 +312,7 @@ Public Class ThirdCenter
           Dim lst As List(Of RecordLog) = ThirdAPI.DataCenter.GetDoorLogs(EP, Msg)
           ' On Nothing, IsCompleted stays False from the reset on entry.
           If Not IsNothing(lst) Then
-            Dim lst2 As New List(Of IEntity)
+            Dim LogEntities As New List(Of IEntity)
             For Each RL As RecordLog In lst
               Dim n As New DoorLogEntity
               With n
@@ -328,10 +328,10 @@ Public Class ThirdCenter
                 .VerificationSourceInt32 = 256
               End With
 
-              lst2.Add(n)
+              LogEntities.Add(n)
             Next
             With Ea
-              .EntityList = lst2
+              .EntityList = LogEntities
               .IsCompleted = True
               .DeviceType = TypeOfDevice.Hanvon
             End With
