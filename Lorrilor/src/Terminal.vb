@@ -169,11 +169,11 @@ Public Class Terminal
             ' A second pass registers only TCP devices with ThirdCenter, each with a fresh entity.
             ' Port is set only when it is positive, otherwise the entity's default is kept.
             For Each dr As DataRow In dt.Rows
-                Dim Ter1 As TaldaLia.Define.TypeOfDevice = CType(dr("TerminalType"), TaldaLia.Define.TypeOfDevice)
-                Select Case Ter1
+                Dim DeviceType As TaldaLia.Define.TypeOfDevice = CType(dr("TerminalType"), TaldaLia.Define.TypeOfDevice)
+                Select Case DeviceType
                     Case TaldaLia.Define.TypeOfDevice.Hanvon
-                        Dim Ter2 As New TerminalEntity
-                        With Ter2
+                        Dim HanvonTerminal As New TerminalEntity
+                        With HanvonTerminal
                             .DeviceType = TaldaLia.Define.TypeOfDevice.Hanvon
                             .IPAddress = dr("IP")
                             .SerialNo = dr("SerialNo")
@@ -183,7 +183,7 @@ Public Class Terminal
                                 .Port = p
                             End If
                         End With
-                        ThirdCenter.AddTerminal(Ter2)
+                        ThirdCenter.AddTerminal(HanvonTerminal)
                     Case Else
                 End Select
             Next
