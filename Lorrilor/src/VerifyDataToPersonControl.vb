@@ -68,12 +68,12 @@ Public Class VerifyDataToPersonControl
                 PersonFieldAndOutFieldKVs.Add(row("PersonFeildName"), row("OutFeild"))
             Next
 
-            Dim T2 As DataTable = cls.LoadData(lsOutFieldNames, EmployeeID)
+            Dim SourceTable As DataTable = cls.LoadData(lsOutFieldNames, EmployeeID)
             For Each row As DataRow In dt.Rows
                 row("Note") = Lang.GetString("Form_ImportPerson_Label_Verifying")
             Next
             Dim r As DataRow
-            For Each row As DataRow In T2.Rows
+            For Each row As DataRow In SourceTable.Rows
                 For Each d As KeyValuePair(Of String, String) In PersonFieldAndOutFieldKVs
                     If Not lsOutFieldNames.Contains(d.Value) Then Continue For
                     r = dt.Rows.Find(d.Key)
