@@ -62,9 +62,7 @@ Public Class MailCenter
                 SMTPServer.Port = CInt(tempstring)
             End If
         End If
-        Dim EventList2 As List(Of String)
-        EventList2 = Pub.Func.GetNodeChildrenValues("LorrilorEmailAlarm/TerminalEvent")
-        For Each childvalue As String In EventList2
+        For Each childvalue As String In Pub.Func.GetNodeChildrenValues("LorrilorEmailAlarm/TerminalEvent")
             If IsNumeric(childvalue) Then
                 Dim i As Integer
                 i = CInt(childvalue)
