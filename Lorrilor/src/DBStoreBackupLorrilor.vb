@@ -27,15 +27,15 @@ Public Class DBStoreBackupLorrilor
         End If
         ' Month and day are padded to two digits, so month 3 becomes "03" and names sort by date.
         Dim BaseName As String = Now.Year.ToString & Now.Month.ToString.PadLeft(2, "0"c) & Now.Day.ToString.PadLeft(2, "0"c)
-        Dim str1 As String
+        Dim SuffixedPath As String
         myPath = BackPath & BaseName & Ext
         ' Names already taken get a suffix "(1)" to "(1000)", and the first free one is used.
         If File.Exists(myPath) Then
             Dim count As Integer
             For count = 1 To 1000
-                str1 = BackPath & BaseName & "(" & count & ")" & Ext
-                If (Not File.Exists(str1)) Then
-                    myPath = str1
+                SuffixedPath = BackPath & BaseName & "(" & count & ")" & Ext
+                If (Not File.Exists(SuffixedPath)) Then
+                    myPath = SuffixedPath
                     Exit For
                 End If
             Next
