@@ -419,9 +419,9 @@ Public Class AutoRegisterUserControl
                             ' "3|7" targets terminals 3 and 7. A non-numeric or unconnected entry
                             ' is logged and sets IsSomeTerminalOffLine.
                             Dim arr_strTargetTerminal() As String = strTargetTerminal.Split("|")
-                            For Each kvp_strTargetTerminal As String In arr_strTargetTerminal
-                                If IsNumeric(kvp_strTargetTerminal.Trim) Then
-                                    Dim intTerminalID As Integer = CInt(kvp_strTargetTerminal)
+                            For Each strTerminalID As String In arr_strTargetTerminal
+                                If IsNumeric(strTerminalID.Trim) Then
+                                    Dim intTerminalID As Integer = CInt(strTerminalID)
                                     If Not myDictionary.ContainsKey(intTerminalID) Then
                                         IsSomeTerminalOffLine = True
                                         WriteLog("Auto Register User", String.Concat("Not connected!TerminalID:" & intTerminalID.ToString & ",EmployeeID:", persEn.EmployeeID, ".Step:RegisterModifyUser"))
@@ -450,7 +450,7 @@ Public Class AutoRegisterUserControl
                                     End If
                                 Else
                                     IsSomeTerminalOffLine = True
-                                    WriteLog("Auto Register User", String.Concat("Not valid TerminalID!TerminalID:" & kvp_strTargetTerminal, ",EmployeeID:", persEn.EmployeeID, ".Step:RegisterModifyUser"))
+                                    WriteLog("Auto Register User", String.Concat("Not valid TerminalID!TerminalID:" & strTerminalID, ",EmployeeID:", persEn.EmployeeID, ".Step:RegisterModifyUser"))
                                 End If
                             Next
                         End If
@@ -516,9 +516,9 @@ Public Class AutoRegisterUserControl
                             Case False
                                 Dim strTargetTerminal As String = Row.Item("TargetTerminal")
                                 Dim arr_strTargetTerminal() As String = strTargetTerminal.Split("|")
-                                For Each kvp_strTargetTerminal As String In arr_strTargetTerminal
-                                    If IsNumeric(kvp_strTargetTerminal.Trim) Then
-                                        Dim intTerminalID As Integer = CInt(kvp_strTargetTerminal)
+                                For Each strTerminalID As String In arr_strTargetTerminal
+                                    If IsNumeric(strTerminalID.Trim) Then
+                                        Dim intTerminalID As Integer = CInt(strTerminalID)
                                         If Not myDictionary.ContainsKey(intTerminalID) Then
                                             IsSomeTerminalOffLine = True
                                             WriteLog("Auto Register User", String.Concat("Not connected!TerminalID:" & intTerminalID.ToString, ",EmployeeID:") & Row.Item("EmployeeID") & ".Step:User Deletion")
@@ -531,7 +531,7 @@ Public Class AutoRegisterUserControl
                                         End If
                                     Else
                                         IsSomeTerminalOffLine = True
-                                        WriteLog("Auto Register User", String.Concat("Not valid TerminalID!TerminalID:" & kvp_strTargetTerminal, ",EmployeeID:") & Row.Item("EmployeeID") & ".Step:User Deletion")
+                                        WriteLog("Auto Register User", String.Concat("Not valid TerminalID!TerminalID:" & strTerminalID, ",EmployeeID:") & Row.Item("EmployeeID") & ".Step:User Deletion")
                                     End If
                                 Next
 
