@@ -23,10 +23,10 @@ Public Class frm_EventControl_Config
         Formator.FormatForm(Me)
         Formator.FormatDatagridview(DataGridView1)
 
-        For Each Vr As Control In pnl_Bottom.Controls
+        For Each ctl As Control In pnl_Bottom.Controls
 
-            If TypeOf Vr Is Button Then
-                Formator.FormatButton(CType(Vr, Button))
+            If TypeOf ctl Is Button Then
+                Formator.FormatButton(CType(ctl, Button))
 
             End If
         Next

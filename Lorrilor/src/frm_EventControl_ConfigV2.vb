@@ -59,8 +59,8 @@ Public Class frm_EventControl_ConfigV2
             ' values in row 0 are never sent.
             Me.btn_Write.Enabled = False
             _ChannelID = Terminal.GetChannelID(TidList(0))
-            Dim mrt As TaldaLia.Request.CommonRequest = New CommonRequest(TidList(0), TaldaLia.Define.CommandType.GetAllAlarmLevelV2)
-            Dim Earg As New ExecuteArgz(_ChannelID, mrt)
+            Dim req As TaldaLia.Request.CommonRequest = New CommonRequest(TidList(0), TaldaLia.Define.CommandType.GetAllAlarmLevelV2)
+            Dim Earg As New ExecuteArgz(_ChannelID, req)
             Dim eoc As New ExecuteOneCommand(Earg)
             AddHandler eoc.OnExecuteArgzArrival, AddressOf HandleEntity
             eoc.Send()

@@ -32,8 +32,8 @@ Public Class frm_Lift_SetUserlistType
     Private Sub ReadOne()
         For Each item In Dic
             Dim req As New CommonRequest(item.Key, TaldaLia.Define.CommandType.GetLiftUserType)
-            Dim execuzrg As New ExecuteArgz(item.Value, req)
-            Dim executeSingleDevice As New ExecuteOneCommand(execuzrg)
+            Dim arg As New ExecuteArgz(item.Value, req)
+            Dim executeSingleDevice As New ExecuteOneCommand(arg)
             AddHandler executeSingleDevice.OnExecuteArgzArrival, AddressOf OnHandle
             executeSingleDevice.Send()
             ' Only the first controller is queried; its mode is shown as the starting choice for
@@ -99,8 +99,8 @@ Public Class frm_Lift_SetUserlistType
             ' The same mode goes to every entry, whatever mode each controller had.
             For Each item In Dic
                 Dim req As New SetLiftUserlistTypeRequest(item.Key, [type])
-                Dim execuzrg As New ExecuteArgz(item.Value, req)
-                list.Add(execuzrg)
+                Dim arg As New ExecuteArgz(item.Value, req)
+                list.Add(arg)
 
             Next
             Dim frmExecute = Executor.CreateForm(list, Nothing, "")

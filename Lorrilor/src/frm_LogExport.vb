@@ -419,7 +419,7 @@ Public Class frm_LogExport
 
             Dim Xlsapp As Object = CreateObject("Excel.Application")
             Dim XlsWbs As Object = Xlsapp.Workbooks.Add
-            Dim Xlsest As Object = XlsWbs.ActiveSheet
+            Dim XlsSheet As Object = XlsWbs.ActiveSheet
 
             If Not Me.IsBackground Then
                 Me.Show()
@@ -439,8 +439,8 @@ Public Class frm_LogExport
                 For j As Integer = 0 To FieldList.Count - 1
                     For i As Integer = 0 To myData.Columns.Count - 1
                         If myData.Columns(i).Name = FieldList(j) Then
-                            Xlsest.Cells(1, T).value = myData.Columns(i).HeaderText.ToString
-                            Xlsest.Cells(1, T).Font.Bold = True
+                            XlsSheet.Cells(1, T).value = myData.Columns(i).HeaderText.ToString
+                            XlsSheet.Cells(1, T).Font.Bold = True
                             Exit For
                         End If
                     Next
@@ -469,12 +469,12 @@ Public Class frm_LogExport
                                     ' Checkbox cells are written as Yes or No instead of their
                                     ' boolean value.
                                     If myData.Rows(i).Cells(j).Value = True Then
-                                        Xlsest.Cells(i + ColOffset, M + 1).value = "Yes"
+                                        XlsSheet.Cells(i + ColOffset, M + 1).value = "Yes"
                                     Else
-                                        Xlsest.Cells(i + ColOffset, M + 1).value = "No"
+                                        XlsSheet.Cells(i + ColOffset, M + 1).value = "No"
                                     End If
                                 Case Else
-                                    Xlsest.Cells(i + ColOffset, M + 1).value = myData.Rows(i).Cells(j).FormattedValue
+                                    XlsSheet.Cells(i + ColOffset, M + 1).value = myData.Rows(i).Cells(j).FormattedValue
                             End Select
                             Exit For
                         End If
@@ -496,7 +496,7 @@ Public Class frm_LogExport
 
             XlsWbs.SaveAs(myFile)
 
-            Xlsest = Nothing
+            XlsSheet = Nothing
             XlsWbs.Close()
             XlsWbs = Nothing
             Xlsapp = Nothing
