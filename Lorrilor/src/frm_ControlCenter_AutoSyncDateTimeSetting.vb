@@ -26,7 +26,7 @@ Public Class frm_ControlCenter_AutoSyncDateTimeSetting
         SetLang()
     End Sub
 
-    Private Sub frm_ControlCenter_DownloadSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_ControlCenter_AutoSyncDateTimeSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadData()
     End Sub
 
