@@ -399,7 +399,7 @@ Public Class frm_ControlCenter
                             If String.IsNullOrEmpty(Row.Cells("ChannelIDColumn").Value) Then Continue For
                     End Select
 
-                    Dim NewCmd As New CommonRequest(Row.Cells("TerminalIDColumn").Value, CType(cmdType, CommandType))
+                    Dim NewCmd As New CommonRequest(Row.Cells("TerminalIDColumn").Value, cmdType)
                     Dim arg As ExecuteArgz = New ExecuteArgz(Row.Cells("ChannelIDColumn").Value, NewCmd)
                     ' DeviceType is passed along so the executor can tell lift rows from door
                     ' terminals.
@@ -500,7 +500,7 @@ Public Class frm_ControlCenter
 
                     End Select
 
-                    Dim NewCmd As New CommonRequest(Row.Cells("TerminalIDColumn").Value, CType(cmdType, CommandType))
+                    Dim NewCmd As New CommonRequest(Row.Cells("TerminalIDColumn").Value, cmdType)
                     Dim NewArgz As New ExecuteArgz(Row.Cells("ChannelIDColumn").Value, NewCmd)
                     EaList.Add(NewArgz)
                 Next
