@@ -1,4 +1,4 @@
-Module Module1
+Module Globals
 
     Public DBFunction As iFunction = Nothing
 
