@@ -278,7 +278,7 @@ Norm:
                             CO.Command = CInt(exargz.CommandType)
                             Events.RaiseBytesData(CO)
                     End Select
-                Catch bytessp_Ex As Exception
+                Catch ex As Exception
                 End Try
                 Select Case exargz.CommandType
                     Case Define.CommandType.QueryThatAUserIDIsAlreadyAssigned
@@ -306,10 +306,10 @@ Norm:
                             If exargz.IsCompleted Then
                                 exargz.EntityList = GetEntity.GetEntityList(B)
                             End If
-                        Catch bytessp_Ex As Exception
+                        Catch ex As Exception
                             exargz.IsCompleted = False
                             exargz.EntityList = Nothing
-                            exargz.ErrorMessage = bytessp_Ex.Message
+                            exargz.ErrorMessage = ex.Message
                         End Try
                         Events.RaiseEntityListEvent(exargz)
                         Exit Sub
@@ -317,10 +317,10 @@ Norm:
                     Case Define.CommandType.RealtimeTransaction
                         Try
                             exargz.EntityList = GetEntity.GetEntityList(B)
-                        Catch bytessp_Ex As Exception
+                        Catch ex As Exception
                             exargz.IsCompleted = False
                             exargz.EntityList = Nothing
-                            exargz.ErrorMessage = bytessp_Ex.Message
+                            exargz.ErrorMessage = ex.Message
                         End Try
                         Events.RaiseRealtimeEvents(exargz)
                         If exargz.IsCompleted = True Then
@@ -330,11 +330,11 @@ Norm:
                     Case Define.CommandType.IPCameraCapturedinJPEG
                         Try
                             exargz.CallbackEntity = GetEntity.GetIPCameraCapturedInJPEGEntity(B, ModelType)
-                        Catch bytessp_Ex As Exception
+                        Catch ex As Exception
                             exargz.CallbackEntity = Nothing
                             exargz.IsCompleted = False
-                            exargz.ErrorMessage = bytessp_Ex.Message
-                            Func.WriteLog("Worker.GenerateEntity.0x52", bytessp_Ex.ToString)
+                            exargz.ErrorMessage = ex.Message
+                            Func.WriteLog("Worker.GenerateEntity.0x52", ex.ToString)
                         End Try
                         Events.RaiseIPCameraCapturedInJPEGEvent(exargz)
                         Exit Sub
@@ -353,10 +353,10 @@ Norm:
                     Case Define.CommandType.TerminalSysLog
                         Try
                             exargz.CallbackEntity = GetEntity.GetOneEntity(B, SysInfo)
-                        Catch bytessp_Ex As Exception
+                        Catch ex As Exception
                             exargz.IsCompleted = False
                             exargz.CallbackEntity = Nothing
-                            exargz.ErrorMessage = bytessp_Ex.Message
+                            exargz.ErrorMessage = ex.Message
                         End Try
                         If exargz.IsCompleted = False Then
                             Dim SS As UInt32 = Func.GetUInt32FromBytes(B, 18, 4)
@@ -370,10 +370,10 @@ Norm:
                     Case Define.CommandType.OffLineLogTransaction
                         Try
                             exargz.EntityList = GetEntity.GetEntityList(B)
-                        Catch bytessp_Ex As Exception
+                        Catch ex As Exception
                             exargz.IsCompleted = False
                             exargz.EntityList = Nothing
-                            exargz.ErrorMessage = bytessp_Ex.Message
+                            exargz.ErrorMessage = ex.Message
                         End Try
                         If exargz.IsCompleted = False Then
                             Dim SS As Int32 = Func.GetInt32FromBytes(B, 17, 4)
@@ -402,10 +402,10 @@ Norm:
                                 exargz.CallbackEntity = GetEntity.GetOneEntity(B, SysInfo)
                         End Select
 
-                    Catch bytessp_Ex As Exception
+                    Catch ex As Exception
                         exargz.CallbackEntity = Nothing
                         exargz.IsCompleted = False
-                        exargz.ErrorMessage = bytessp_Ex.Message
+                        exargz.ErrorMessage = ex.Message
                     End Try
                 End If
                 Events.RaiseCommonEvent(exargz)
@@ -428,7 +428,7 @@ Norm:
             Try
                 Dim b() As Byte = RequestObject.ByteData
                 WorkSocket.BeginSend(b, 0, b.Length, SocketFlags.None, AddressOf SendCallback, WorkSocket)
-            Catch se_ex As Exception
+            Catch ex As Exception
             End Try
         End Sub
         Private Sub SendCallback(ByVal ar As IAsyncResult)
