@@ -65,9 +65,9 @@ Partial Public Class DoorController
             Case Else : Count = 1
         End Select
         For I As Integer = 0 To 7
-            Sensor(I) = If(I < Count, CByte(2), CByte(0))
-            Security(I) = If(I < Count, CByte(2), CByte(3))
-            BF50(I) = If(I < Count, CByte(1), CByte(0))
+            Sensor(I) = If(I < Count, CByte(Entity.DoorStatusEntity.DoorSensorType.NormalClose), CByte(Entity.DoorStatusEntity.DoorSensorType.NotUsed))
+            Security(I) = If(I < Count, CByte(Entity.DoorStatusEntity.SecurityType.Normal), CByte(Entity.DoorStatusEntity.SecurityType.NotUsed))
+            BF50(I) = If(I < Count, CByte(Entity.DoorStatusEntity.BF50AliveType.BF50Alive), CByte(Entity.DoorStatusEntity.BF50AliveType.NotFound))
         Next
     End Sub
 

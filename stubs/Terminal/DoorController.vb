@@ -277,18 +277,18 @@ Partial Public Class DoorController
                     Return Describe(AddLog(Door, Code, InOut, 1, UserID, Card))
                 Case "held"
                     Dim Door As Integer = DoorArg(W)
-                    SetSensor(Door, 6)
+                    SetSensor(Door, Entity.DoorStatusEntity.DoorSensorType.OpenTooLong)
                     Return Describe(AddLog(Door, 1, 0, 0, 0, 0))
                 Case "close"
                     Dim Door As Integer = DoorArg(W)
-                    SetSensor(Door, 2)
+                    SetSensor(Door, Entity.DoorStatusEntity.DoorSensorType.NormalClose)
                     Return Describe(AddLog(Door, 2, 0, 0, 0, 0))
                 Case "fire"
                     Dim IsOn As Boolean = W.Length > 1 AndAlso W(1).ToLowerInvariant() = "on"
                     SyncLock Store
                         FireAlarm = IsOn
                     End SyncLock
-                    Return Describe(AddLog(1, If(IsOn, CByte(&H12), CByte(&H3C)), 0, 0, 0, 0))
+                    Return Describe(AddLog(1, If(IsOn, CByte(Define.OPEventLogtype.Fire), CByte(&H3C)), 0, 0, 0, 0))
                 Case "help"
                     Return Usage
             End Select
