@@ -160,7 +160,7 @@ BeginRead:      Array.Clear(state.Buffer, 0, state.Buffer.Length)
             Dim Ea As New ExecuteArgz
             Ea.RemoteIPEndPoint = Me.WorkSocket.RemoteEndPoint
             Ea.CommandType = Tools.GetCommandType(B)
-            If B(8) = 0 Then
+            If B(8) = defpub.Define.ResultCode.Success Then
                 Ea.IsCompleted = True
             Else
                 Ea.IsCompleted = False
