@@ -154,7 +154,7 @@ Partial Public Class DoorController
 
 #Region "Answers"
     Private Function Ok(ByVal Cmd As Byte) As Byte()
-        Return Reply(Cmd, 0, New Byte() {})
+        Return Reply(Cmd, Define.ResultCode.Success, New Byte() {})
     End Function
 
     Private Function Fail(ByVal Cmd As Byte, ByVal Result As Byte) As Byte()
@@ -168,7 +168,7 @@ Partial Public Class DoorController
 
     Private Function Found(ByVal Cmd As Byte, ByVal Table As IDictionary(Of Integer, Byte()), ByVal Key As Integer) As Byte()
         Dim V() As Byte = Nothing
-        If Table.TryGetValue(Key, V) Then Return Reply(Cmd, 0, V)
+        If Table.TryGetValue(Key, V) Then Return Reply(Cmd, Define.ResultCode.Success, V)
         Return Fail(Cmd, 1)
     End Function
 
@@ -184,12 +184,12 @@ Partial Public Class DoorController
 
     ''' <summary>16-19 the count, then one byte an ID from 20.</summary>
     Private Function IDList(ByVal Cmd As Byte, ByVal Keys As IEnumerable(Of Integer)) As Byte()
-        Return Reply(Cmd, 0, Join(Bytes(Keys.Count, 4), Keys.Select(Function(K) CByte(K)).ToArray()))
+        Return Reply(Cmd, Define.ResultCode.Success, Join(Bytes(Keys.Count, 4), Keys.Select(Function(K) CByte(K)).ToArray()))
     End Function
 
     ''' <summary>B16 the count, then the records.</summary>
     Private Function CountedList(ByVal Cmd As Byte, ByVal Records As IEnumerable(Of Byte())) As Byte()
-        Return Reply(Cmd, 0, Join(New Byte() {CByte(Records.Count)}, Records.SelectMany(Function(R) R).ToArray()))
+        Return Reply(Cmd, Define.ResultCode.Success, Join(New Byte() {CByte(Records.Count)}, Records.SelectMany(Function(R) R).ToArray()))
     End Function
 
     Private Function Answer(ByVal Cmd As Byte, ByVal P() As Byte) As Byte()
@@ -219,11 +219,11 @@ Partial Public Class DoorController
             Case CommandType.QueryThatAUserIDIsAlreadyAssigned
                 Return Outcome(Cmd, Users.ContainsKey(CUInt(Num(P, 0, 4))), 1)
             Case CommandType.QueryTheNumberOfAlreadyRegisteredUsers
-                Return Reply(Cmd, 0, Join(Bytes(Users.Count, 4), Bytes(UserCapacity - Users.Count, 4), Bytes(UserCapacity, 4)))
+                Return Reply(Cmd, Define.ResultCode.Success, Join(Bytes(Users.Count, 4), Bytes(UserCapacity - Users.Count, 4), Bytes(UserCapacity, 4)))
             Case CommandType.QueryThatACardNoIsAlreadyAssigned
                 Return Outcome(Cmd, FindCard(Num(P, 0, 8), UserID), 1)
             Case CommandType.RetrievingUserIDList
-                Return Reply(Cmd, 0, Join(Bytes(Users.Count, 4), Users.Keys.SelectMany(Function(K) Bytes(K, 4)).ToArray()))
+                Return Reply(Cmd, Define.ResultCode.Success, Join(Bytes(Users.Count, 4), Users.Keys.SelectMany(Function(K) Bytes(K, 4)).ToArray()))
             Case CommandType.RegisterModifyUserData
                 UserID = CUInt(Num(P, 0, 4))
                 If P.Length < 85 Then Return Fail(Cmd, 5)
@@ -236,7 +236,7 @@ Partial Public Class DoorController
                 Return Ok(Cmd)
             Case CommandType.GetUserData
                 Dim U() As Byte = Nothing
-                If Users.TryGetValue(CUInt(Num(P, 0, 4)), U) Then Return Reply(Cmd, 0, U)
+                If Users.TryGetValue(CUInt(Num(P, 0, 4)), U) Then Return Reply(Cmd, Define.ResultCode.Success, U)
                 Return Fail(Cmd, 3)
             Case CommandType.ChangeUserAntiPassBackLevel
                 AntiPassBackLevels(CUInt(Num(P, 0, 4))) = P(4)
@@ -244,7 +244,7 @@ Partial Public Class DoorController
             Case CommandType.GetCurrentUserAntiPassBackLevel
                 Dim Level As Byte = 0
                 AntiPassBackLevels.TryGetValue(CUInt(Num(P, 0, 4)), Level)
-                Return Reply(Cmd, 0, New Byte() {Level})
+                Return Reply(Cmd, Define.ResultCode.Success, New Byte() {Level})
             Case CommandType.ScanFingerprintTemplateFromTerminal
                 Return Fail(Cmd, &H15) ' no finger is put on this terminal's reader
             Case CommandType.SetBF50CardNo
@@ -255,17 +255,17 @@ Partial Public Class DoorController
                 While Count < 50 AndAlso Num(BF50Cards, Count * 8, 8) <> 0
                     Count += 1
                 End While
-                Return Reply(Cmd, 0, Join(New Byte() {CByte(Count)}, Slice(BF50Cards, 0, Count * 8)))
+                Return Reply(Cmd, Define.ResultCode.Success, Join(New Byte() {CByte(Count)}, Slice(BF50Cards, 0, Count * 8)))
             Case CommandType.SetFacilityCodeForDegradeModeUsage
                 FacilityCode = P
                 Return Ok(Cmd)
             Case CommandType.GetFacilityCodeForDegradeModeUsage
-                Return Reply(Cmd, 0, FacilityCode)
+                Return Reply(Cmd, Define.ResultCode.Success, FacilityCode)
 
             ' Clock, system
             Case CommandType.AskingCurrentTimeAndDate
                 Dim T As Date = Clock()
-                Return Reply(Cmd, 0, New Byte() {CByte(T.Second), CByte(T.Minute), CByte(T.Hour), CByte(T.DayOfWeek), CByte(T.Month), CByte(T.Day), CByte(T.Year - 2000)})
+                Return Reply(Cmd, Define.ResultCode.Success, New Byte() {CByte(T.Second), CByte(T.Minute), CByte(T.Hour), CByte(T.DayOfWeek), CByte(T.Month), CByte(T.Day), CByte(T.Year - 2000)})
             Case CommandType.SetNewTimeAndDate
                 Try
                     ClockOffset = New Date(2000 + P(6), P(4), P(5), P(2), P(1), P(0)) - Now
@@ -276,18 +276,18 @@ Partial Public Class DoorController
             Case CommandType.RebootSystem
                 Return Ok(Cmd)
             Case CommandType.GetSerialNumber
-                Return Reply(Cmd, 0, Bytes(Serial, 3))
+                Return Reply(Cmd, Define.ResultCode.Success, Bytes(Serial, 3))
             Case CommandType.GetSystemInformation
                 ' 16 model, 17-19 serial, 20-23 users, 24-27 capacity, 28-47 firmware, 48 defense,
                 ' 49 fire detection and 50 fire alarm input (0 = enabled / on).
-                Return Reply(Cmd, 0, Join(New Byte() {CByte(ModelID And &HFF)}, Bytes(Serial, 3), Bytes(Users.Count, 4), Bytes(UserCapacity, 4),
+                Return Reply(Cmd, Define.ResultCode.Success, Join(New Byte() {CByte(ModelID And &HFF)}, Bytes(Serial, 3), Bytes(Users.Count, 4), Bytes(UserCapacity, 4),
                     Slice(Text.Encoding.ASCII.GetBytes(Firmware), 0, 20), New Byte() {If(Defense, CByte(1), CByte(0)), If(FireDetection, CByte(0), CByte(1)), If(FireAlarm, CByte(0), CByte(1))}))
             Case CommandType.ChangeAlarmDefenseState
                 If P(0) = 0 Then Defense = P(1) = 1 Else FireDetection = P(1) = 1
                 Return Ok(Cmd)
             Case CommandType.AuthenticateMD5Passcode
                 Using Md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
-                    Return Reply(Cmd, 0, Md5.ComputeHash(Join(Slice(P, 0, 4), Text.Encoding.ASCII.GetBytes(Passcode))))
+                    Return Reply(Cmd, Define.ResultCode.Success, Md5.ComputeHash(Join(Slice(P, 0, 4), Text.Encoding.ASCII.GetBytes(Passcode))))
                 End Using
 
             ' Passwords and parameters
@@ -295,12 +295,12 @@ Partial Public Class DoorController
                 Passwords(P(0)) = Slice(P, 1, 8)
                 Return Ok(Cmd)
             Case CommandType.GetAdminCommonPassword
-                Return Reply(Cmd, 0, If(Passwords.ContainsKey(P(0)), Passwords(P(0)), New Byte(7) {}))
+                Return Reply(Cmd, Define.ResultCode.Success, If(Passwords.ContainsKey(P(0)), Passwords(P(0)), New Byte(7) {}))
             Case CommandType.SetWebLogonPassword
                 WebLogons(P(0)) = Slice(P, 1, 82)
                 Return Ok(Cmd)
             Case CommandType.GetWebLogonPassword
-                Return Reply(Cmd, 0, If(WebLogons.ContainsKey(P(0)), WebLogons(P(0)), New Byte(81) {}))
+                Return Reply(Cmd, Define.ResultCode.Success, If(WebLogons.ContainsKey(P(0)), WebLogons(P(0)), New Byte(81) {}))
             Case CommandType.ConfigureSystemParameter
                 If P(0) = 0 Then Return Ok(Cmd) ' save configuration: kept already
                 If Not ParameterSize.ContainsKey(P(0)) Then Return Fail(Cmd, 9)
@@ -321,7 +321,7 @@ Partial Public Class DoorController
                 ElseIf Not Parameters.TryGetValue(P(0), Value) Then
                     Value = If(P(0) = Request.ConfigureSystemParameterRequest.ParameterType.SEMACID, Bytes(TerminalID, 2), New Byte(ParameterSize(P(0)) - 1) {})
                 End If
-                Return Reply(Cmd, 0, Join(New Byte() {P(0)}, Value))
+                Return Reply(Cmd, Define.ResultCode.Success, Join(New Byte() {P(0)}, Value))
             Case CommandType.SetMultiBadgeID
                 Return AddRecords(Cmd, MultiBadges, P, 13)
             Case CommandType.GetMultiBadgeID
@@ -330,7 +330,7 @@ Partial Public Class DoorController
                 AlarmEmail = Slice(P, 0, 322)
                 Return Ok(Cmd)
             Case CommandType.GetAlarmEmailAddress
-                Return Reply(Cmd, 0, AlarmEmail)
+                Return Reply(Cmd, Define.ResultCode.Success, AlarmEmail)
             Case CommandType.SetAlarmLevel
                 Return AddRecords(Cmd, AlarmLevels, P, 6)
             Case CommandType.GetAllAlarmLevel
@@ -339,7 +339,7 @@ Partial Public Class DoorController
                 AlarmGroups(P(0)) = Slice(P, 0, 7)
                 Return Ok(Cmd)
             Case CommandType.GetAllAlarmLevelV2
-                Return Reply(Cmd, 0, AlarmGroups.Values.SelectMany(Function(R) R).ToArray())
+                Return Reply(Cmd, Define.ResultCode.Success, AlarmGroups.Values.SelectMany(Function(R) R).ToArray())
             Case CommandType.SetFunctionKeyDefinition
                 FunctionKeys(CInt(Num(P, 0, 2))) = Slice(P, 2, 32)
                 Return Ok(Cmd)
@@ -354,12 +354,12 @@ Partial Public Class DoorController
                 WebpassIP = Slice(P, 0, 32)
                 Return Ok(Cmd)
             Case CommandType.GetWebpassIP
-                Return Reply(Cmd, 0, WebpassIP)
+                Return Reply(Cmd, Define.ResultCode.Success, WebpassIP)
             Case CommandType.SetMifareKey
                 MifareKey = Slice(P, 0, 20)
                 Return Ok(Cmd)
             Case CommandType.GetMifareKey
-                Return Reply(Cmd, 0, MifareKey)
+                Return Reply(Cmd, Define.ResultCode.Success, MifareKey)
 
             ' Time sets, time zones, groups, holidays (the get-one commands name the ID at byte 9)
             Case CommandType.AddTimeSet
@@ -426,9 +426,9 @@ Partial Public Class DoorController
                 Next
                 Return Ok(Cmd)
             Case CommandType.GetDoorSetting
-                Return Reply(Cmd, 0, Slice(DoorSetting(P(0)), 0, 29))
+                Return Reply(Cmd, Define.ResultCode.Success, Slice(DoorSetting(P(0)), 0, 29))
             Case CommandType.GetDoorSettingForBF
-                Return Reply(Cmd, 0, DoorSetting(P(0)))
+                Return Reply(Cmd, Define.ResultCode.Success, DoorSetting(P(0)))
             Case CommandType.RelayRemoteControlForDoorLock
                 For I As Integer = 0 To 7
                     If (P(0) = &HFF OrElse P(0) = I + 1) AndAlso Security(I) <> 3 Then Security(I) = P(1)
@@ -436,15 +436,15 @@ Partial Public Class DoorController
                 Threading.ThreadPool.QueueUserWorkItem(AddressOf SendKeepAlive)
                 Return Ok(Cmd)
             Case CommandType.GetRelayStatusForDoorLock
-                Return Reply(Cmd, 0, Security)
+                Return Reply(Cmd, Define.ResultCode.Success, Security)
             Case CommandType.GetDoorSensorStatus
-                Return Reply(Cmd, 0, Sensor)
+                Return Reply(Cmd, Define.ResultCode.Success, Sensor)
             Case CommandType.AutoSearchBF50BF20, CommandType.GetBF50BF20Status, CommandType.GetBF333Status
-                Return Reply(Cmd, 0, BF50)
+                Return Reply(Cmd, Define.ResultCode.Success, BF50)
             Case CommandType.PulseOpenDoor, CommandType.PulseOpenDoorOut, CommandType.BF50RelayControlNo2No3, CommandType.Relay2Control, CommandType.RemotePulseOpenOneFloor
                 Return Ok(Cmd)
             Case CommandType.GetAllRingDefinition
-                Return Reply(Cmd, 0, Rings)
+                Return Reply(Cmd, Define.ResultCode.Success, Rings)
             Case CommandType.SetAllRingDefinition
                 Rings = Slice(P, 0, 488)
                 Return Ok(Cmd)
@@ -457,7 +457,7 @@ Partial Public Class DoorController
                 LiftUserType = P(0)
                 Return Ok(Cmd)
             Case CommandType.GetLiftUserType
-                Return Reply(Cmd, 0, New Byte() {LiftUserType})
+                Return Reply(Cmd, Define.ResultCode.Success, New Byte() {LiftUserType})
             Case CommandType.SetStartFloor
                 StartFloor = P(0)
                 Return Ok(Cmd)
@@ -471,7 +471,7 @@ Partial Public Class DoorController
 
             ' Logs
             Case CommandType.QueryingTheNumberOfLog
-                Return Reply(Cmd, 0, Join(Bytes(Logs.Count, 4), Bytes(LogCapacity, 4)))
+                Return Reply(Cmd, Define.ResultCode.Success, Join(Bytes(Logs.Count, 4), Bytes(LogCapacity, 4)))
             Case CommandType.RetrievingAllEntryExitLog
                 Return Retrieve(Cmd, Logs.ToList(), True)
             Case CommandType.RetrievingAllLatestLogsOnTheDORTAVO

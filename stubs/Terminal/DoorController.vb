@@ -235,7 +235,7 @@ Partial Public Class DoorController
             Security.CopyTo(P, 36)
             BF50.CopyTo(P, 44)
         End SyncLock
-        Return Reply(Define.CommandType.KeepAliveCheck, 0, P)
+        Return Reply(Define.CommandType.KeepAliveCheck, Define.ResultCode.Success, P)
     End Function
 
     ''' <summary>
@@ -252,7 +252,7 @@ Partial Public Class DoorController
         P(&H89) = If(Short_, 0, 1) ' user data with employee ID
         P(&H8B) = If(Short_, 0, 1) ' door setting for BF
         P(&H8C) = If(Short_, 0, 2) ' fingerprint templates of 384 bytes
-        Return Reply(Define.CommandType.SystemInfo, 0, P)
+        Return Reply(Define.CommandType.SystemInfo, Define.ResultCode.Success, P)
     End Function
 #End Region
 
@@ -418,7 +418,7 @@ Partial Public Class DoorController
             If Logs.Count >= LogCapacity Then Logs.RemoveAt(0)
             Logs.Add(L)
         End SyncLock
-        If Connected Then Send(Reply(Define.CommandType.RealtimeTransaction, 0, LogList(New List(Of LogRecord) From {L})))
+        If Connected Then Send(Reply(Define.CommandType.RealtimeTransaction, Define.ResultCode.Success, LogList(New List(Of LogRecord) From {L})))
         Return L
     End Function
 
@@ -441,7 +441,7 @@ Partial Public Class DoorController
         Dim I As Integer = 0
         Do
             Dim Part As List(Of LogRecord) = L.Skip(I).Take(255).ToList()
-            All.AddRange(Reply(Cmd, 0, LogList(Part)))
+            All.AddRange(Reply(Cmd, Define.ResultCode.Success, LogList(Part)))
             I += 255
         Loop While I < L.Count
         Return All.ToArray()
