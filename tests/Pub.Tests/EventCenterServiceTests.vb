@@ -39,7 +39,7 @@ Public Class EventCenterServiceTests
             AddHandler Pub.EventCenter.OnRealtimeTransaction, Handler
 
             ' The way the server link hands a realtime log to the client.
-            Dim Log As New DoorLogEntity With {.TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .UserID = 5, .InOutIndicationInt32 = 1, .EventAlarmCodeInt32 = 0}
+            Dim Log As New DoorLogEntity With {.TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door02, .UserID = 5, .InOutIndicationInt32 = 1, .EventAlarmCodeInt32 = 0}
             TaldaLia.Service.Events.RaiseDoorlogRealtimeTransaction(Log)
 
             Assert.NotNull(Raised)
@@ -54,7 +54,7 @@ Public Class EventCenterServiceTests
             Assert.Equal(Pub.DortavoDefine.GetInOutIndicationString(1), Log.InOutIndication)
 
             ' A log from a door the database does not know is raised with a placeholder name.
-            Dim Unknown As New DoorLogEntity With {.TerminalID = 9, .DoorNo = CType(1, TaldaLia.Define.DoorNo)}
+            Dim Unknown As New DoorLogEntity With {.TerminalID = 9, .DoorNo = TaldaLia.Define.DoorNo.Door01}
             TaldaLia.Service.Events.RaiseDoorlogRealtimeTransaction(Unknown)
             Assert.Same(Unknown, Raised.EntityList(0))
             Assert.Equal("[TID:9,DoorNo:1]", Unknown.DoorName)

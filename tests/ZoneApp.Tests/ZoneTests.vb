@@ -95,9 +95,9 @@ Public Class ZoneTests
             ' the way the server link hands realtime logs to the client: E3 (in since 12:00) leaves,
             ' E1 (out) leaves again, E4 enters
             For Each En As DoorLogEntity In {
-                    New DoorLogEntity With {.EmployeeID = "E3", .TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 2},
-                    New DoorLogEntity With {.EmployeeID = "E1", .TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 2},
-                    New DoorLogEntity With {.EmployeeID = "E4", .TerminalID = 1, .DoorNo = CType(1, TaldaLia.Define.DoorNo), .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 1}}
+                    New DoorLogEntity With {.EmployeeID = "E3", .TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door02, .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 2},
+                    New DoorLogEntity With {.EmployeeID = "E1", .TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door02, .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 2},
+                    New DoorLogEntity With {.EmployeeID = "E4", .TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door01, .EntryDate = Day.AddHours(13), .InOutIndicationInt32 = 1}}
                 TaldaLia.Service.Events.RaiseDoorlogRealtimeTransaction(En)
             Next
             Assert.Equal("North:E3:False,North:E4:True", String.Join(",", Raised))
