@@ -9,8 +9,8 @@ Public Class NetUtil
             pingOptions.DontFragment = True
             Dim data As String = "Test"
             Dim sendBuff As Byte() = Encoding.ASCII.GetBytes(data)     '将字符串转成Byte()
-            Dim timeout1 As Integer = 1000
-            Dim reply As PingReply = ping.Send(IP, timeout1, sendBuff, pingOptions)
+            Dim timeout As Integer = 1000
+            Dim reply As PingReply = ping.Send(IP, timeout, sendBuff, pingOptions)
             If reply.Status = IPStatus.Success Then
                 Return True
             Else
