@@ -151,7 +151,7 @@ Class SingleFingerControl
                     ' Copies whatever is visible there, so an overlapping window ends up in the
                     ' image.
                     g.CopyFromScreen(origin.X, origin.Y, 0, 0, New Size(pic_Finger.Width, pic_Finger.Height))
-                    Dim Hdc2 As IntPtr = g.GetHdc()
+                    g.GetHdc()
                     g.ReleaseHdc()
                     g.Dispose()
 
