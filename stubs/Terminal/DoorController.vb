@@ -235,7 +235,7 @@ Partial Public Class DoorController
             Security.CopyTo(P, 36)
             BF50.CopyTo(P, 44)
         End SyncLock
-        Return Reply(Define.CommandType.KeepAliveCheck, 0, P)
+        Return Reply(Define.CommandType.KeepAliveCheck, Define.ResultCode.Success, P)
     End Function
 
     ''' <summary>
@@ -252,7 +252,7 @@ Partial Public Class DoorController
         P(&H89) = If(Short_, 0, 1) ' user data with employee ID
         P(&H8B) = If(Short_, 0, 1) ' door setting for BF
         P(&H8C) = If(Short_, 0, 2) ' fingerprint templates of 384 bytes
-        Return Reply(Define.CommandType.SystemInfo, 0, P)
+        Return Reply(Define.CommandType.SystemInfo, Define.ResultCode.Success, P)
     End Function
 #End Region
 
@@ -277,18 +277,18 @@ Partial Public Class DoorController
                     Return Describe(AddLog(Door, Code, InOut, 1, UserID, Card))
                 Case "held"
                     Dim Door As Integer = DoorArg(W)
-                    SetSensor(Door, 6)
+                    SetSensor(Door, Entity.DoorStatusEntity.DoorSensorType.OpenTooLong)
                     Return Describe(AddLog(Door, 1, 0, 0, 0, 0))
                 Case "close"
                     Dim Door As Integer = DoorArg(W)
-                    SetSensor(Door, 2)
+                    SetSensor(Door, Entity.DoorStatusEntity.DoorSensorType.NormalClose)
                     Return Describe(AddLog(Door, 2, 0, 0, 0, 0))
                 Case "fire"
                     Dim IsOn As Boolean = W.Length > 1 AndAlso W(1).ToLowerInvariant() = "on"
                     SyncLock Store
                         FireAlarm = IsOn
                     End SyncLock
-                    Return Describe(AddLog(1, If(IsOn, CByte(&H12), CByte(&H3C)), 0, 0, 0, 0))
+                    Return Describe(AddLog(1, If(IsOn, CByte(Define.OPEventLogtype.Fire), CByte(&H3C)), 0, 0, 0, 0))
                 Case "help"
                     Return Usage
             End Select
@@ -418,7 +418,7 @@ Partial Public Class DoorController
             If Logs.Count >= LogCapacity Then Logs.RemoveAt(0)
             Logs.Add(L)
         End SyncLock
-        If Connected Then Send(Reply(Define.CommandType.RealtimeTransaction, 0, LogList(New List(Of LogRecord) From {L})))
+        If Connected Then Send(Reply(Define.CommandType.RealtimeTransaction, Define.ResultCode.Success, LogList(New List(Of LogRecord) From {L})))
         Return L
     End Function
 
@@ -441,7 +441,7 @@ Partial Public Class DoorController
         Dim I As Integer = 0
         Do
             Dim Part As List(Of LogRecord) = L.Skip(I).Take(255).ToList()
-            All.AddRange(Reply(Cmd, 0, LogList(Part)))
+            All.AddRange(Reply(Cmd, Define.ResultCode.Success, LogList(Part)))
             I += 255
         Loop While I < L.Count
         Return All.ToArray()
