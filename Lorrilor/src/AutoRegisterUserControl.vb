@@ -196,54 +196,54 @@ Public Class AutoRegisterUserControl
 
     Public Sub HandleEntityData(ByVal Ea As Service.ExecuteArgz)
         SyncLock SyncRoot
-        ' Waiting means no run is active, so arrivals from other commands are ignored.
-        If CurrentStep = DoWorkType.Waiting Then Exit Sub
-        Select Case Ea.CommandType
-            Case Define.CommandType.RegisterModifyUserData, Define.CommandType.UserDeletion
-                Try
-                    Select Case CurrentStep
-                        Case DoWorkType.RegisterOrModifyUser
-                            ' Only the response type of the current step advances the sequence.
-                            ' Any other arrival is ignored, and the timeout keeps running.
-                            If Ea.CommandType <> Define.CommandType.RegisterModifyUserData Then Exit Sub
-                            If Ea.IsCompleted Then
-                                OKList.Add(EmployeeIDList(_CurrentCount))
-                                WriteLog("Auto Register User", "Success." & "Step:RegisterOrModifyUser. " & DesList(_CurrentCount))
-                            Else
-                                WriteLog("Auto Register User", "Fail. Step:RegisterOrModifyUser." & DesList(_CurrentCount) & ".Error message:" & Ea.ErrorMessage)
-                                ErrorList.Add(EmployeeIDList(_CurrentCount))
-                                DBStore.UpdateAutoRegisterUserNote(EmployeeIDList(_CurrentCount), Ea.ErrorMessage)
-                            End If
-                            _CurrentCount += 1
-                            SendRequest()
-                        Case DoWorkType.UserDeletion
-                            If Ea.CommandType <> Define.CommandType.UserDeletion Then Exit Sub
-                            If Ea.IsCompleted Then
-                                OKList.Add(EmployeeIDList(_CurrentCount))
-                                WriteLog("Auto Register User", "Success." & "Step:UserDeletion. " & DesList(_CurrentCount))
-                            Else
-                                Dim strErrMsg As String = Ea.ErrorMessage
-                                ' A user already missing from the terminal counts as deleted, so
-                                ' the staging row is not blocked by it.
-                                If strErrMsg = "Not a registered user" Then
+            ' Waiting means no run is active, so arrivals from other commands are ignored.
+            If CurrentStep = DoWorkType.Waiting Then Exit Sub
+            Select Case Ea.CommandType
+                Case Define.CommandType.RegisterModifyUserData, Define.CommandType.UserDeletion
+                    Try
+                        Select Case CurrentStep
+                            Case DoWorkType.RegisterOrModifyUser
+                                ' Only the response type of the current step advances the sequence.
+                                ' Any other arrival is ignored, and the timeout keeps running.
+                                If Ea.CommandType <> Define.CommandType.RegisterModifyUserData Then Exit Sub
+                                If Ea.IsCompleted Then
                                     OKList.Add(EmployeeIDList(_CurrentCount))
-                                    WriteLog("Auto Register User", "Success." & "Step:UserDeletion. " & DesList(_CurrentCount) & "." & Ea.ErrorMessage)
+                                    WriteLog("Auto Register User", "Success." & "Step:RegisterOrModifyUser. " & DesList(_CurrentCount))
                                 Else
+                                    WriteLog("Auto Register User", "Fail. Step:RegisterOrModifyUser." & DesList(_CurrentCount) & ".Error message:" & Ea.ErrorMessage)
                                     ErrorList.Add(EmployeeIDList(_CurrentCount))
                                     DBStore.UpdateAutoRegisterUserNote(EmployeeIDList(_CurrentCount), Ea.ErrorMessage)
-                                    WriteLog("Auto Register User", "Fail. Step:UserDeletion." & DesList(_CurrentCount) & ". Error message:" & Ea.ErrorMessage)
                                 End If
+                                _CurrentCount += 1
+                                SendRequest()
+                            Case DoWorkType.UserDeletion
+                                If Ea.CommandType <> Define.CommandType.UserDeletion Then Exit Sub
+                                If Ea.IsCompleted Then
+                                    OKList.Add(EmployeeIDList(_CurrentCount))
+                                    WriteLog("Auto Register User", "Success." & "Step:UserDeletion. " & DesList(_CurrentCount))
+                                Else
+                                    Dim strErrMsg As String = Ea.ErrorMessage
+                                    ' A user already missing from the terminal counts as deleted, so
+                                    ' the staging row is not blocked by it.
+                                    If strErrMsg = "Not a registered user" Then
+                                        OKList.Add(EmployeeIDList(_CurrentCount))
+                                        WriteLog("Auto Register User", "Success." & "Step:UserDeletion. " & DesList(_CurrentCount) & "." & Ea.ErrorMessage)
+                                    Else
+                                        ErrorList.Add(EmployeeIDList(_CurrentCount))
+                                        DBStore.UpdateAutoRegisterUserNote(EmployeeIDList(_CurrentCount), Ea.ErrorMessage)
+                                        WriteLog("Auto Register User", "Fail. Step:UserDeletion." & DesList(_CurrentCount) & ". Error message:" & Ea.ErrorMessage)
+                                    End If
 
-                            End If
-                            _CurrentCount += 1
-                            SendRequest()
-                    End Select
-                Catch ex As Exception
-                    WriteLog("Auto Register User(HandleEntityData)", "Error! " & ex.Message)
-                    _CurrentCount += 1
-                    SendRequest()
-                End Try
-        End Select
+                                End If
+                                _CurrentCount += 1
+                                SendRequest()
+                        End Select
+                    Catch ex As Exception
+                        WriteLog("Auto Register User(HandleEntityData)", "Error! " & ex.Message)
+                        _CurrentCount += 1
+                        SendRequest()
+                    End Try
+            End Select
         End SyncLock
     End Sub
 

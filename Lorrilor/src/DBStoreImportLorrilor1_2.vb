@@ -196,47 +196,47 @@ Public Class DBStoreImportLorrilor1_2
             Conn.Open()
         End If
         Try
-        Dim Cmd As New System.Data.SqlClient.SqlCommand
-        Cmd.Connection = Conn
-        For Each dr As System.Data.DataRow In dt.Rows
-            ep = New List(Of DBData.MapPointEntity)
-            e = New DBData.MapEntity
-            e.Name = dr("Name")
-            e.Note = dr("Description")
-            If Not dr("PhotoImage") Is System.DBNull.Value Then
-                e.Photo = dr("PhotoImage")
-            End If
-            e.MapID = dr("MapZoneId")
-            ' A zone is dropped only when it has neither a name nor a photo. A zone with a
-            ' name but no photo is still imported.
-            If String.IsNullOrEmpty(e.Name) AndAlso e.Photo Is Nothing Then
-                Continue For
-            End If
-            Cmd.CommandText = "Select * from MapPoint where MapZoneId=@MapZoneId"
-            ' The one command is reused for every map. Without clearing, AddWithValue would
-            ' add a second @MapZoneId parameter on the next pass.
-            Cmd.Parameters.Clear()
-            Cmd.Parameters.AddWithValue("@MapZoneId", dr("MapZoneId"))
-            dr1 = Cmd.ExecuteReader
-            Do While dr1.Read = True
-                mp = New DBData.MapPointEntity
-                mp.X = dr1("X")
-                mp.Y = dr1("Y")
-                mp.MapID = e.MapID
-                mp.DoorID = dr1("DoorId")
-                ' Every point in ep carries this map's MapID, so this inner loop dedupes by
-                ' DoorID. For example, reader rows for doors 5, 5 and 7 yield two points.
-                For Each mpe As DBData.MapPointEntity In ep
-                    If mpe.DoorID = mp.DoorID AndAlso mpe.MapID = mp.MapID Then
-                        Continue Do
-                    End If
-                Next
-                ep.Add(mp)
-            Loop
-            ' The reader must be closed before the next ExecuteReader on the same connection.
-            dr1.Close()
-            DBStore.AddMap(e, ep)
-        Next
+            Dim Cmd As New System.Data.SqlClient.SqlCommand
+            Cmd.Connection = Conn
+            For Each dr As System.Data.DataRow In dt.Rows
+                ep = New List(Of DBData.MapPointEntity)
+                e = New DBData.MapEntity
+                e.Name = dr("Name")
+                e.Note = dr("Description")
+                If Not dr("PhotoImage") Is System.DBNull.Value Then
+                    e.Photo = dr("PhotoImage")
+                End If
+                e.MapID = dr("MapZoneId")
+                ' A zone is dropped only when it has neither a name nor a photo. A zone with a
+                ' name but no photo is still imported.
+                If String.IsNullOrEmpty(e.Name) AndAlso e.Photo Is Nothing Then
+                    Continue For
+                End If
+                Cmd.CommandText = "Select * from MapPoint where MapZoneId=@MapZoneId"
+                ' The one command is reused for every map. Without clearing, AddWithValue would
+                ' add a second @MapZoneId parameter on the next pass.
+                Cmd.Parameters.Clear()
+                Cmd.Parameters.AddWithValue("@MapZoneId", dr("MapZoneId"))
+                dr1 = Cmd.ExecuteReader
+                Do While dr1.Read = True
+                    mp = New DBData.MapPointEntity
+                    mp.X = dr1("X")
+                    mp.Y = dr1("Y")
+                    mp.MapID = e.MapID
+                    mp.DoorID = dr1("DoorId")
+                    ' Every point in ep carries this map's MapID, so this inner loop dedupes by
+                    ' DoorID. For example, reader rows for doors 5, 5 and 7 yield two points.
+                    For Each mpe As DBData.MapPointEntity In ep
+                        If mpe.DoorID = mp.DoorID AndAlso mpe.MapID = mp.MapID Then
+                            Continue Do
+                        End If
+                    Next
+                    ep.Add(mp)
+                Loop
+                ' The reader must be closed before the next ExecuteReader on the same connection.
+                dr1.Close()
+                DBStore.AddMap(e, ep)
+            Next
         Finally
             If dr1 IsNot Nothing Then
                 dr1.Close()

@@ -110,49 +110,49 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
             Exit Sub
         End If
         SyncLock objLock
-        ' The watchdog is paused while the batch is stored; SendRequest re-arms it.
-        CheckOutTimer.Change(Timeout.Infinite, Timeout.Infinite)
+            ' The watchdog is paused while the batch is stored; SendRequest re-arms it.
+            CheckOutTimer.Change(Timeout.Infinite, Timeout.Infinite)
 
-        Try
-            If Not IsNothing(TopEa.EntityList) Then
-                Dim DoorEventList As List(Of IEntity)
-                DoorEventList = TopEa.EntityList
-                If DoorEventList.Count > 0 Then
-                    LorrilorEventCenter.UpdateLogInfo(DoorEventList)
-                    DBStore.SaveDoorLog(TopEa)
-                    intLogCount += DoorEventList.Count
-                    Dim logarray As New List(Of Integer)
-                    For Each entitytemp As TaldaLia.Entity.DoorLogEntity In DoorEventList
+            Try
+                If Not IsNothing(TopEa.EntityList) Then
+                    Dim DoorEventList As List(Of IEntity)
+                    DoorEventList = TopEa.EntityList
+                    If DoorEventList.Count > 0 Then
+                        LorrilorEventCenter.UpdateLogInfo(DoorEventList)
+                        DBStore.SaveDoorLog(TopEa)
+                        intLogCount += DoorEventList.Count
+                        Dim logarray As New List(Of Integer)
+                        For Each entitytemp As TaldaLia.Entity.DoorLogEntity In DoorEventList
 
-                        logarray.Add(entitytemp.LogIndex)
-                    Next
-                    ' Runs only after the save succeeds. If SaveDoorLog throws, the catch moves on
-                    ' without deleting, so the logs stay on the device for the next run.
-                    Dim tempreq As New DeleteSpecifiedNonRetrievedLogsOnTheDORTAVORequest(TerminalList(_CurrentCount), logarray)
-                    Dim tempea As New ExecuteArgz(Terminal.GetChannelID(TerminalList(_CurrentCount)), tempreq)
-                    Host.SendingQueue.Send(tempea)
-                    Thread.Sleep(10)
+                            logarray.Add(entitytemp.LogIndex)
+                        Next
+                        ' Runs only after the save succeeds. If SaveDoorLog throws, the catch moves on
+                        ' without deleting, so the logs stay on the device for the next run.
+                        Dim tempreq As New DeleteSpecifiedNonRetrievedLogsOnTheDORTAVORequest(TerminalList(_CurrentCount), logarray)
+                        Dim tempea As New ExecuteArgz(Terminal.GetChannelID(TerminalList(_CurrentCount)), tempreq)
+                        Host.SendingQueue.Send(tempea)
+                        Thread.Sleep(10)
+                    Else
+                        ' An empty batch means the device has no more unread logs, so the terminal is
+                        ' finished.
+                        MyFunc.WriteLog("Auto Download Logs From Terminal", "Success.TerminalID:" & TerminalList(_CurrentCount) & ",Amount:" & intLogCount)
+                        intLogCount = 0
+                        _CurrentCount += 1
+                    End If
                 Else
-                    ' An empty batch means the device has no more unread logs, so the terminal is
-                    ' finished.
-                    MyFunc.WriteLog("Auto Download Logs From Terminal", "Success.TerminalID:" & TerminalList(_CurrentCount) & ",Amount:" & intLogCount)
+                    MyFunc.WriteLog("Auto Download Logs From Terminal", "Error.TerminalID:" & TerminalList(_CurrentCount))
                     intLogCount = 0
                     _CurrentCount += 1
                 End If
-            Else
-                MyFunc.WriteLog("Auto Download Logs From Terminal", "Error.TerminalID:" & TerminalList(_CurrentCount))
+
+            Catch ex As Exception
+                MyFunc.WriteLog("Auto Download Logs From Terminal(HandleEntityList)", "Error! TerminalID:" & TerminalList(_CurrentCount) & "," & ex.Message)
                 intLogCount = 0
                 _CurrentCount += 1
-            End If
-
-        Catch ex As Exception
-            MyFunc.WriteLog("Auto Download Logs From Terminal(HandleEntityList)", "Error! TerminalID:" & TerminalList(_CurrentCount) & "," & ex.Message)
-            intLogCount = 0
-            _CurrentCount += 1
-        End Try
-        ' Every path ends here. After a non-empty batch this asks the same terminal again;
-        ' otherwise it asks the next one.
-        SendRequest()
+            End Try
+            ' Every path ends here. After a non-empty batch this asks the same terminal again;
+            ' otherwise it asks the next one.
+            SendRequest()
         End SyncLock
     End Sub
 

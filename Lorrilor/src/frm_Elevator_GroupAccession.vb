@@ -102,12 +102,12 @@ Public Class frm_Elevator_GroupAccession
             ' start of 1.
             If iStartFoolNumer.ToString <> lstBox(1).Text Then
 
-            For i As Integer = 1 To lstBox.Length - 1
-                ' Floor 0 is skipped, so a start of -2 labels boxes -2, -1, 1, 2 and so on.
-                If iStartFoolNumer = 0 Then iStartFoolNumer += 1
-                lstBox(i).Text = iStartFoolNumer.ToString
-                iStartFoolNumer += 1
-            Next
+                For i As Integer = 1 To lstBox.Length - 1
+                    ' Floor 0 is skipped, so a start of -2 labels boxes -2, -1, 1, 2 and so on.
+                    If iStartFoolNumer = 0 Then iStartFoolNumer += 1
+                    lstBox(i).Text = iStartFoolNumer.ToString
+                    iStartFoolNumer += 1
+                Next
             End If
             iStartFoolNumer = Para.StartFloorNumber
 

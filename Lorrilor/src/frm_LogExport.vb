@@ -560,60 +560,60 @@ Public Class frm_LogExport
         comm.Connection = conn
         Try
 
-        '开始导入
-        If Not Me.IsBackground Then
-            Me.Show()
-            Me.pro_myPro.Maximum = dgv.RowCount
-            Me.pro_myPro.Minimum = 0
-            Application.DoEvents()
-        End If
-
-        ' Names are bracketed so columns with spaces or reserved words still work:
-        ' {"CardNo","Name"} gives INSERT INTO Entrylog([CardNo],[Name]).
-        Dim comm_str As String = "INSERT INTO Entrylog(["
-
-        For i As Integer = 0 To ColumnList.Count - 1
-            If i = ColumnList.Count - 1 Then
-                comm_str += ColumnList(i) & "])"
-            Else
-                comm_str += ColumnList(i) & "],["
+            '开始导入
+            If Not Me.IsBackground Then
+                Me.Show()
+                Me.pro_myPro.Maximum = dgv.RowCount
+                Me.pro_myPro.Minimum = 0
+                Application.DoEvents()
             End If
-        Next
 
-        Dim n As Integer = 0
+            ' Names are bracketed so columns with spaces or reserved words still work:
+            ' {"CardNo","Name"} gives INSERT INTO Entrylog([CardNo],[Name]).
+            Dim comm_str As String = "INSERT INTO Entrylog(["
 
-        For Each rows As DataGridViewRow In dgv.Rows
-
-            Dim v_str As String = " VALUES("
-            comm.Parameters.Clear()
             For i As Integer = 0 To ColumnList.Count - 1
                 If i = ColumnList.Count - 1 Then
-                    v_str += "?)"
+                    comm_str += ColumnList(i) & "])"
                 Else
-                    v_str += "?,"
+                    comm_str += ColumnList(i) & "],["
                 End If
-                ' OLE DB binds ? placeholders by position, so parameters must be added in column
-                ' order. The @p names only label them. Every value is stored as its formatted
-                ' text.
-                comm.Parameters.AddWithValue("@p" & i, Convert.ToString(rows.Cells(ColumnList(i)).FormattedValue))
             Next
 
-            comm.CommandText = comm_str + v_str
-            comm.ExecuteNonQuery()
-            n += 1
+            Dim n As Integer = 0
 
-            ' n counts rows already inserted, so the bar ends exactly at RowCount.
-            If Not Me.IsBackground Then
-                Application.DoEvents()
-                Dim percent As Integer = Round(n / dgv.RowCount * 100, 0)
-                lbl_status.Text = percent.ToString + "%"
-                pro_myPro.Value = n
-            End If
+            For Each rows As DataGridViewRow In dgv.Rows
 
-        Next
+                Dim v_str As String = " VALUES("
+                comm.Parameters.Clear()
+                For i As Integer = 0 To ColumnList.Count - 1
+                    If i = ColumnList.Count - 1 Then
+                        v_str += "?)"
+                    Else
+                        v_str += "?,"
+                    End If
+                    ' OLE DB binds ? placeholders by position, so parameters must be added in column
+                    ' order. The @p names only label them. Every value is stored as its formatted
+                    ' text.
+                    comm.Parameters.AddWithValue("@p" & i, Convert.ToString(rows.Cells(ColumnList(i)).FormattedValue))
+                Next
+
+                comm.CommandText = comm_str + v_str
+                comm.ExecuteNonQuery()
+                n += 1
+
+                ' n counts rows already inserted, so the bar ends exactly at RowCount.
+                If Not Me.IsBackground Then
+                    Application.DoEvents()
+                    Dim percent As Integer = Round(n / dgv.RowCount * 100, 0)
+                    lbl_status.Text = percent.ToString + "%"
+                    pro_myPro.Value = n
+                End If
+
+            Next
         Finally
-        comm.Dispose()
-        conn.Close()
+            comm.Dispose()
+            conn.Close()
         End Try
         conn = Nothing
         Return True

@@ -246,43 +246,43 @@ Public Class frm_PersonGroupAdd
     Private Sub btnImportPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImportPerson.Click
         Using frm As New frmChoosePerson
 
-        If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-            For Each row As DataGridViewRow In frm.SelectedDatagridview.Rows
+            If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                For Each row As DataGridViewRow In frm.SelectedDatagridview.Rows
 
-                Dim empid As String = row.Cells("EID").Value
+                    Dim empid As String = row.Cells("EID").Value
 
-                Dim exist As Boolean = False
+                    Dim exist As Boolean = False
 
-                ' Persons are matched by EmployeeID, so importing the same person again is
-                ' skipped.
-                For Each r As DataRow In UserTbl.Rows
-                    If r.RowState = DataRowState.Deleted Then
+                    ' Persons are matched by EmployeeID, so importing the same person again is
+                    ' skipped.
+                    For Each r As DataRow In UserTbl.Rows
+                        If r.RowState = DataRowState.Deleted Then
+                            Continue For
+                        End If
+                        If r("EmployeeID") = empid Then
+                            exist = True
+                            Exit For
+                        End If
+                    Next
+
+                    If exist Then
                         Continue For
                     End If
-                    If r("EmployeeID") = empid Then
-                        exist = True
-                        Exit For
-                    End If
+
+                    Dim newrow As DataRow = UserTbl.NewRow
+
+                    With row
+                        newrow("Name") = .Cells("UName").Value
+                        newrow("UserID") = .Cells("UID").Value
+                        newrow("EmployeeID") = empid
+                        newrow("Department") = .Cells("Dep").Value
+                    End With
+
+                    UserTbl.Rows.Add(newrow)
                 Next
 
-                If exist Then
-                    Continue For
-                End If
 
-                Dim newrow As DataRow = UserTbl.NewRow
-
-                With row
-                    newrow("Name") = .Cells("UName").Value
-                    newrow("UserID") = .Cells("UID").Value
-                    newrow("EmployeeID") = empid
-                    newrow("Department") = .Cells("Dep").Value
-                End With
-
-                UserTbl.Rows.Add(newrow)
-            Next
-
-
-        End If
+            End If
         End Using
 
     End Sub

@@ -302,28 +302,28 @@ Partial Public Class frm_Person_Add
                         If ConfigValue = "1" Then
                             If MyBox.Show(Pub.Lang.GetString("Message_PersonModifySuccess_DeleteFromTerminalConfirm"), Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                                 Using frm As New frm_ChooseTerminal()
-                                If frm.ShowDialog() = DialogResult.OK Then
-                                    Dim terminals As Dictionary(Of Int32, String)
-                                    terminals = frm.SelectedTerminalList
-                                    Dim args As List(Of Service.ExecuteArgz)
-                                    args = New List(Of Service.ExecuteArgz)
-                                    ' One deletion request is built per chosen terminal. The key
-                                    ' gives the terminal ID and the value is passed to
-                                    ' ExecuteArgz.
-                                    For Each kvp As KeyValuePair(Of Int32, String) In terminals
-                                        Dim arg As Service.ExecuteArgz
-                                        ' entity.LastUserID was set from UserID above, since the
-                                        ' status changed away from working. CUInt holds because
-                                        ' user IDs are limited to 1..4294967295.
-                                        Dim dlreq As New Request.UserDeletionRequest(kvp.Key, CUInt(entity.LastUserID))
-                                        arg = New Service.ExecuteArgz(kvp.Value, dlreq)
-                                        args.Add(arg)
-                                    Next
-                                    Dim newform As Form
-                                    newform = Executor.CreateForm(args, Nothing, "")
-                                    newform.ShowDialog()
-                                    newform.Dispose()
-                                End If
+                                    If frm.ShowDialog() = DialogResult.OK Then
+                                        Dim terminals As Dictionary(Of Int32, String)
+                                        terminals = frm.SelectedTerminalList
+                                        Dim args As List(Of Service.ExecuteArgz)
+                                        args = New List(Of Service.ExecuteArgz)
+                                        ' One deletion request is built per chosen terminal. The key
+                                        ' gives the terminal ID and the value is passed to
+                                        ' ExecuteArgz.
+                                        For Each kvp As KeyValuePair(Of Int32, String) In terminals
+                                            Dim arg As Service.ExecuteArgz
+                                            ' entity.LastUserID was set from UserID above, since the
+                                            ' status changed away from working. CUInt holds because
+                                            ' user IDs are limited to 1..4294967295.
+                                            Dim dlreq As New Request.UserDeletionRequest(kvp.Key, CUInt(entity.LastUserID))
+                                            arg = New Service.ExecuteArgz(kvp.Value, dlreq)
+                                            args.Add(arg)
+                                        Next
+                                        Dim newform As Form
+                                        newform = Executor.CreateForm(args, Nothing, "")
+                                        newform.ShowDialog()
+                                        newform.Dispose()
+                                    End If
                                 End Using
                             End If
                         Else
