@@ -60,23 +60,23 @@ Friend Class PrintImageList
             printDoc.DefaultPageSettings.Landscape = False
             'create a print preview dialog
             Using PrintPreview As New System.Windows.Forms.PrintPreviewDialog()
-            PrintPreview.ShowIcon = False
-            PrintPreview.Document = printDoc
-            ' The handlers are removed on every exit because printDoc is Shared. Left attached,
-            ' the next Print call would add a second set and every page would be drawn twice.
-            AddHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
-            AddHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
+                PrintPreview.ShowIcon = False
+                PrintPreview.Document = printDoc
+                ' The handlers are removed on every exit because printDoc is Shared. Left attached,
+                ' the next Print call would add a second set and every page would be drawn twice.
+                AddHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
+                AddHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
 
-            ' The preview renders the whole document through the same handlers. Only an OK result
-            ' goes on to printDoc.Print; any other result returns with nothing printed.
-            If PrintPreview.ShowDialog() <> DialogResult.OK Then
+                ' The preview renders the whole document through the same handlers. Only an OK result
+                ' goes on to printDoc.Print; any other result returns with nothing printed.
+                If PrintPreview.ShowDialog() <> DialogResult.OK Then
+                    RemoveHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
+                    RemoveHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
+                    Exit Sub
+                End If
+                printDoc.Print()
                 RemoveHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
                 RemoveHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
-                Exit Sub
-            End If
-            printDoc.Print()
-            RemoveHandler printDoc.BeginPrint, AddressOf PrintDoc_BeginPrint
-            RemoveHandler printDoc.PrintPage, AddressOf PrintDoc_PrintPage
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message,

@@ -113,29 +113,29 @@ Public Class SoftVerify
     Public Shared Sub LoadTimeSet()
         Try
             Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
-            conn.Open()
-            _timesetDic.Clear()
-            cmd.CommandText = "select * from TimeSet where TimeSetID>=2" 'timset 0 and 1是预定义的
-            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
-            While dr.Read
-                Dim TimeSetID As Integer = dr("TimeSetID")
-                Dim BeginTime As Date = dr("StartTime")
-                Dim EndTime As Date = dr("EndTime")
-                ' On a duplicate ID, the first row wins.
-                If Not _timesetDic.ContainsKey(TimeSetID) Then
-                    Dim item As New TimesetItem
-                    item.BeginTime = BeginTime
-                    item.EndTime = EndTime
-                    item.Reset()
-                    _timesetDic.Add(TimeSetID, item)
-                End If
-            End While
-            dr.Close()
-            cmd.Dispose()
-            conn.Dispose()
-            End Using
-            End Using
+                Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
+                    conn.Open()
+                    _timesetDic.Clear()
+                    cmd.CommandText = "select * from TimeSet where TimeSetID>=2" 'timset 0 and 1是预定义的
+                    Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+                        While dr.Read
+                            Dim TimeSetID As Integer = dr("TimeSetID")
+                            Dim BeginTime As Date = dr("StartTime")
+                            Dim EndTime As Date = dr("EndTime")
+                            ' On a duplicate ID, the first row wins.
+                            If Not _timesetDic.ContainsKey(TimeSetID) Then
+                                Dim item As New TimesetItem
+                                item.BeginTime = BeginTime
+                                item.EndTime = EndTime
+                                item.Reset()
+                                _timesetDic.Add(TimeSetID, item)
+                            End If
+                        End While
+                        dr.Close()
+                        cmd.Dispose()
+                        conn.Dispose()
+                    End Using
+                End Using
             End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadTimeSet", ex.Message)
@@ -144,54 +144,54 @@ Public Class SoftVerify
     Public Shared Sub LoadTimeZone()
         Try
             Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
-            conn.Open()
-            _timezoneDic.Clear()
-            cmd.CommandText = "select * from TimeZone where TimeZoneID>=2"
-            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
-            While dr.Read
-                If dr("ZoneData") Is DBNull.Value Then Continue While
-                Dim TimezoneID As Integer = dr("TimeZoneID")
-                Dim zData() As Byte = dr("ZoneData")
-                ' Padded with zero bytes to 8 blocks of 16 time slot IDs. Zeros are skipped below,
-                ' so padding adds no slots.
-                If zData.Length < 128 Then
-                    ReDim Preserve zData(127)
-                End If
-                If Not _timezoneDic.ContainsKey(TimezoneID) Then
-                    Dim item As New TimeZoneItem
-                    item.TimezoneID = TimezoneID
-                    item.WeekDic = New Dictionary(Of Integer, List(Of Integer))
-                    Dim iDayofWeek As Integer
-                    For d As Integer = 0 To 7
-                        Select Case d
-                            Case 0, 1, 2, 3, 4, 5
-                                ' Blocks 0 to 5 become Monday to Saturday and block 6 becomes
-                                ' Sunday. Block 7 is stored under key 7, which DayOfWeek never
-                                ' produces.
-                                iDayofWeek = d + 1
-                            Case 6
-                                iDayofWeek = 0
-                            Case 7
-                                iDayofWeek = 7
-                        End Select
-                        Dim l As New List(Of Integer)
-                        Dim iTimesetID As Integer
-                        For i As Integer = 0 To 15
-                            ' Each byte is one time slot ID from 0 to 255.
-                            iTimesetID = zData(i + d * 16)
-                            If iTimesetID > 0 Then l.Add(iTimesetID)
-                        Next
-                        item.WeekDic.Add(iDayofWeek, l)
-                    Next
-                    _timezoneDic.Add(TimezoneID, item)
-                End If
-            End While
-            dr.Close()
-            cmd.Dispose()
-            conn.Dispose()
-            End Using
-            End Using
+                Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
+                    conn.Open()
+                    _timezoneDic.Clear()
+                    cmd.CommandText = "select * from TimeZone where TimeZoneID>=2"
+                    Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+                        While dr.Read
+                            If dr("ZoneData") Is DBNull.Value Then Continue While
+                            Dim TimezoneID As Integer = dr("TimeZoneID")
+                            Dim zData() As Byte = dr("ZoneData")
+                            ' Padded with zero bytes to 8 blocks of 16 time slot IDs. Zeros are skipped below,
+                            ' so padding adds no slots.
+                            If zData.Length < 128 Then
+                                ReDim Preserve zData(127)
+                            End If
+                            If Not _timezoneDic.ContainsKey(TimezoneID) Then
+                                Dim item As New TimeZoneItem
+                                item.TimezoneID = TimezoneID
+                                item.WeekDic = New Dictionary(Of Integer, List(Of Integer))
+                                Dim iDayofWeek As Integer
+                                For d As Integer = 0 To 7
+                                    Select Case d
+                                        Case 0, 1, 2, 3, 4, 5
+                                            ' Blocks 0 to 5 become Monday to Saturday and block 6 becomes
+                                            ' Sunday. Block 7 is stored under key 7, which DayOfWeek never
+                                            ' produces.
+                                            iDayofWeek = d + 1
+                                        Case 6
+                                            iDayofWeek = 0
+                                        Case 7
+                                            iDayofWeek = 7
+                                    End Select
+                                    Dim l As New List(Of Integer)
+                                    Dim iTimesetID As Integer
+                                    For i As Integer = 0 To 15
+                                        ' Each byte is one time slot ID from 0 to 255.
+                                        iTimesetID = zData(i + d * 16)
+                                        If iTimesetID > 0 Then l.Add(iTimesetID)
+                                    Next
+                                    item.WeekDic.Add(iDayofWeek, l)
+                                Next
+                                _timezoneDic.Add(TimezoneID, item)
+                            End If
+                        End While
+                        dr.Close()
+                        cmd.Dispose()
+                        conn.Dispose()
+                    End Using
+                End Using
             End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadTimeZone", ex.Message)
@@ -200,38 +200,38 @@ Public Class SoftVerify
     Public Shared Sub LoadGroup()
         Try
             Using conn As System.Data.Common.DbConnection = DBFactory.CreateConnection()
-            Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
-            conn.Open()
-            _groupDic.Clear()
-            cmd.CommandText = "select * from [GroupAccession] where Accessible=1"
-            Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
-            While dr.Read
-                Dim DoorID As Integer, TimezoneID As Integer, GroupID As Integer
-                GroupID = dr("GroupID")
-                DoorID = dr("DoorID")
-                TimezoneID = dr("TimeZoneID")
-                If Not _groupDic.ContainsKey(GroupID) Then
-                    Dim item As New GroupItem
-                    item.GroupID = GroupID
-                    item.doorList = New List(Of Integer)
-                    item.timezoneList = New List(Of Integer)
-                    item.doorList.Add(DoorID)
-                    item.timezoneList.Add(TimezoneID)
-                    _groupDic.Add(GroupID, item)
-                Else
-                    ' GroupItem is a structure, so this works on a copy. The lists are references
-                    ' shared with the stored item, so the Adds still reach the cache.
-                    With _groupDic(GroupID)
-                        .doorList.Add(DoorID)
-                        .timezoneList.Add(TimezoneID)
-                    End With
-                End If
-            End While
-            dr.Close()
-            cmd.Dispose()
-            conn.Dispose()
-            End Using
-            End Using
+                Using cmd As System.Data.Common.DbCommand = conn.CreateCommand
+                    conn.Open()
+                    _groupDic.Clear()
+                    cmd.CommandText = "select * from [GroupAccession] where Accessible=1"
+                    Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
+                        While dr.Read
+                            Dim DoorID As Integer, TimezoneID As Integer, GroupID As Integer
+                            GroupID = dr("GroupID")
+                            DoorID = dr("DoorID")
+                            TimezoneID = dr("TimeZoneID")
+                            If Not _groupDic.ContainsKey(GroupID) Then
+                                Dim item As New GroupItem
+                                item.GroupID = GroupID
+                                item.doorList = New List(Of Integer)
+                                item.timezoneList = New List(Of Integer)
+                                item.doorList.Add(DoorID)
+                                item.timezoneList.Add(TimezoneID)
+                                _groupDic.Add(GroupID, item)
+                            Else
+                                ' GroupItem is a structure, so this works on a copy. The lists are references
+                                ' shared with the stored item, so the Adds still reach the cache.
+                                With _groupDic(GroupID)
+                                    .doorList.Add(DoorID)
+                                    .timezoneList.Add(TimezoneID)
+                                End With
+                            End If
+                        End While
+                        dr.Close()
+                        cmd.Dispose()
+                        conn.Dispose()
+                    End Using
+                End Using
             End Using
         Catch ex As Exception
             Func.WriteLog("SoftwareVerify.LoadGroup", ex.Message)
@@ -258,32 +258,32 @@ Public Class SoftVerify
             Dim bCanAccess As Boolean = True
             Dim hasEmp As Boolean = False
             Using dr As System.Data.Common.DbDataReader = cmd.ExecuteReader()
-            While dr.Read
-                hasEmp = True
-                ' A disabled user leaves all four groups at 0.
-                If dr("UserEnabled") = False Then
-                    Log.EventAlarmCodeInt32 = 8
-                    bCanAccess = False
-                    Exit While
-                Else
-                    iGroup1 = dr("Group01")
-                    iGroup2 = dr("Group02")
-                    iGroup3 = dr("Group03")
-                    iGroup4 = dr("Group04")
-                    If dr("CheckExpire") = True Then
-                        Dim ExpireFrom As Date = dr("ExpireFrom")
-                        Dim ExpireTo As Date = dr("ExpireTo")
-                        ' Both bounds are inclusive.
-                        If ExpireFrom <= Now AndAlso ExpireTo >= Now Then
-                        Else '超出有效期
-                            bCanAccess = False
-                            Log.EventAlarmCodeInt32 = 9
+                While dr.Read
+                    hasEmp = True
+                    ' A disabled user leaves all four groups at 0.
+                    If dr("UserEnabled") = False Then
+                        Log.EventAlarmCodeInt32 = 8
+                        bCanAccess = False
+                        Exit While
+                    Else
+                        iGroup1 = dr("Group01")
+                        iGroup2 = dr("Group02")
+                        iGroup3 = dr("Group03")
+                        iGroup4 = dr("Group04")
+                        If dr("CheckExpire") = True Then
+                            Dim ExpireFrom As Date = dr("ExpireFrom")
+                            Dim ExpireTo As Date = dr("ExpireTo")
+                            ' Both bounds are inclusive.
+                            If ExpireFrom <= Now AndAlso ExpireTo >= Now Then
+                            Else '超出有效期
+                                bCanAccess = False
+                                Log.EventAlarmCodeInt32 = 9
+                            End If
                         End If
+                        Exit While
                     End If
-                    Exit While
-                End If
-            End While
-            dr.Close()
+                End While
+                dr.Close()
             End Using
             If Not (hasEmp) Then
                 bCanAccess = False
