@@ -54,8 +54,6 @@ Public Class frm_IPCameraConfig
             _ChannelID = Terminal.GetChannelID(TIDList(i))
             If String.IsNullOrEmpty(_ChannelID) Then
                 TIDList.RemoveAt(i)
-            Else
-                Continue For
             End If
         Next
         If TIDList.Count = 0 Then
