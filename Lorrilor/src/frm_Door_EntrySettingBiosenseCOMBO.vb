@@ -236,8 +236,9 @@ Public Class frm_Door_EntrySettingBiosenseCOMBO
 
     ''' <summary>
     ''' Runs on a thread-pool thread when the 8-second timer fires, and on the UI thread when called
-    ''' from Read. Either way it unhooks the reply handler, disposes the timer and shows the
-    ''' timeout message on the UI thread; if the timer was already released it does nothing more.
+    ''' from Read. Either way it unhooks the reply handler and disposes the timer; only the timer's
+    ''' call shows the timeout message, on the UI thread. If the timer was already released it does
+    ''' nothing more.
     ''' </summary>
     Public Sub CheckTimeOut(ByVal obj As Object)
         RemoveHandler TaldaLia.Service.Events.OnEntityDataArrivalEvent, AddressOf HandleGetDataEntity
