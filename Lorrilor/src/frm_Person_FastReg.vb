@@ -143,9 +143,9 @@ Public Class frm_Person_FastReg
 
     Private Sub cmbDevice_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDevice.SelectedIndexChanged
         Select Case cmbDevice.SelectedIndex
-            Case 0
+            Case Devices.MR303U
                 pnlTerminal.Visible = False
-            Case 1
+            Case Devices.Terminal
                 pnlTerminal.Visible = True
         End Select
         CurrentDevice = cmbDevice.SelectedIndex
