@@ -77,8 +77,7 @@ Public Class frm_WebPassConfig
             Dim Ea As TaldaLia.Service.ExecuteArgz = sender
             If Ea.CommandType = CommandType.GetWebpassIP AndAlso Ea.TerminalID <> _ReadArgz.TerminalID Then Exit Sub
             If Ea.IsCompleted = False AndAlso Ea.CommandType = CommandType.GetWebpassIP Then
-                Dim msg As String = Ea.ErrorMessage
-                MyBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MyBox.Show(Ea.ErrorMessage, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
 
@@ -103,14 +102,12 @@ Public Class frm_WebPassConfig
                     If Ea.IsCompleted Then
                         Close()
                     Else
-                        Dim msg As String = Ea.ErrorMessage
-                        MyBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        MyBox.Show(Ea.ErrorMessage, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
 
             End Select
         Catch ex As Exception
-            Dim msg As String = ex.Message
-            MyBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -158,8 +155,7 @@ Public Class frm_WebPassConfig
             Close()
 
         Catch ex As Exception
-            Dim msg As String = ex.Message
-            MyBox.Show(msg, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MyBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
