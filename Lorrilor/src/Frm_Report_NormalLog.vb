@@ -84,11 +84,11 @@ Public Class frm_Report_NormalLog
                 ' the query covers all doors.
                 Dim TerminalID As Integer = -1
                 Dim DoorNom As Integer = 0
-                Dim testRow As DataRow
-                For Each testRow In DoorTable.Rows
-                    If testRow("DoorID") = DoorID Then
-                        TerminalID = CInt(testRow("TerminalID"))
-                        DoorNom = CInt(testRow("DoorIndex"))
+                Dim DoorRow As DataRow
+                For Each DoorRow In DoorTable.Rows
+                    If DoorRow("DoorID") = DoorID Then
+                        TerminalID = CInt(DoorRow("TerminalID"))
+                        DoorNom = CInt(DoorRow("DoorIndex"))
                         Exit For
                     End If
                 Next
