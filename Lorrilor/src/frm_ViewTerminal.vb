@@ -2,7 +2,7 @@ Imports Pub
 
 Public Class frm_ViewTerminal
     Private Delegate Sub AddToTable(ByVal Ea As TaldaLia.Service.ExecuteArgz, ByVal TID As Integer)
-    Private Delegate Sub ShowRecEntity(ByVal IEn As TaldaLia.Service.ExecuteArgz)
+    Private Delegate Sub ShowRecEntity(ByVal Ea As TaldaLia.Service.ExecuteArgz)
     Private _TerminalList As Dictionary(Of Integer, String)
     Private _TIDList As New List(Of Integer)
     Private cmdType As ViewType
