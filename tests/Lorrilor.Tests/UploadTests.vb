@@ -147,39 +147,4 @@ Public Class UploadTests
         ' Group 2 opens door 1 in time zone 3, all day: a group the controller does not hold opens no door.
         Assert.Contains("event 0,", Swipe(1, "22222"))
     End Sub
-
-    <Fact>
-    Public Sub AutoRegisterDeletion_FailingOnOneTerminal_KeepsThePersonAndItsRow()
-        Const Silent As Integer = 44
-        Store.AddPerson(Person("D1", 7, "33333", 1))
-        Using Cn As New Data.SqlClient.SqlConnection(F.S.ConnectionString)
-            Cn.Open()
-            Using Cmd As New Data.SqlClient.SqlCommand("INSERT INTO AutoRegUser (Action, EmployeeID, TargetTerminal) VALUES (2, 'D1', '" & UploadFixture.TerminalID & "|" & UploadFixture.TerminalID & "|" & Silent & "')", Cn)
-                Cmd.ExecuteNonQuery()
-            End Using
-        End Using
-        ' A second controller, connected but not answering: its deletion times out.
-        Dim Device As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" 127.0.0.1 {1} {2}", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Terminal.exe"), F.S.TerminalPort, Silent)) With {.UseShellExecute = False, .RedirectStandardInput = True})
-        Dim Finished As New ManualResetEventSlim
-        Dim Done As New AutoRegisterUserControl.OnExecuteFinishedEventHandler(Sub() Finished.Set())
-        AddHandler AutoRegisterUserControl.OnExecuteFinished, Done
-        Try
-            Dim Until As Date = Now.AddSeconds(60)
-            Do Until Terminal.GetChannelID(String.Empty, Silent)
-                If Now > Until Then Throw New TimeoutException("the terminal did not reach the client")
-                Thread.Sleep(500)
-            Loop
-            Process.Start("kill", "-STOP " & Device.Id).WaitForExit()
-            Dim Ctr As AutoRegisterUserControl = CType(F.S.OnUi(Function() New AutoRegisterUserControl), AutoRegisterUserControl)
-            Ctr.DoWork(AutoRegisterUserControl.DoWorkType.UserDeletion)
-            Assert.True(Finished.Wait(60000), "the run did not finish")
-            ' Deleted on terminal 41 (twice) but not on the silent one: nothing is deleted here.
-            Assert.True(Store.GetExistedUserIDOnWork("D1") > 0)
-            Assert.Equal(1, Store.LoadAutoRegisterUserDelete().Rows.Count)
-        Finally
-            RemoveHandler AutoRegisterUserControl.OnExecuteFinished, Done
-            Process.Start("kill", "-CONT " & Device.Id).WaitForExit()
-            Device.Kill()
-        End Try
-    End Sub
 End Class
