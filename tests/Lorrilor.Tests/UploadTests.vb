@@ -57,8 +57,8 @@ Public Class UploadTests
 
     ''' <summary>
     ''' Shows the screen in the main window, selects the row whose Column holds Value, clicks Upload
-    ''' and answers what it opens as a user does: the terminal choice (the online terminals, ticked)
-    ''' with OK, the run window closed once finished. Returns the run window's result line.
+    ''' and answers what it opens as a user does: the terminal choice with OK once its Load has listed
+    ''' and ticked the online terminals, the run window closed once finished. Returns the run window's result line.
     ''' </summary>
     Private Function Upload(ByVal Screen As Form, ByVal Column As String, ByVal Value As Object) As String
         Return CStr(F.S.OnUi(Function()
@@ -73,7 +73,7 @@ Public Class UploadTests
                                      AddHandler Tick.Tick,
                                          Sub()
                                              For Each D As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                                 If TypeOf D Is frm_ChooseTerminal AndAlso D.Visible Then
+                                                 If TypeOf D Is frm_ChooseTerminal AndAlso D.Visible AndAlso CType(D.Controls.Find("DataGridView1", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().Any(Function(R) CBool(R.Cells("IsChoosed").Value)) Then
                                                      CType(D.Controls.Find("btn_OK", True)(0), Button).PerformClick()
                                                  ElseIf TypeOf D Is frm_ExecuteCommandSync AndAlso D.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished") Then
                                                      Result = D.Controls.Find("lbl_Result", True)(0).Text
