@@ -131,9 +131,6 @@ Public Class SoftVerify
                                 _timesetDic.Add(TimeSetID, item)
                             End If
                         End While
-                        dr.Close()
-                        cmd.Dispose()
-                        conn.Dispose()
                     End Using
                 End Using
             End Using
@@ -187,9 +184,6 @@ Public Class SoftVerify
                                 _timezoneDic.Add(TimezoneID, item)
                             End If
                         End While
-                        dr.Close()
-                        cmd.Dispose()
-                        conn.Dispose()
                     End Using
                 End Using
             End Using
@@ -227,9 +221,6 @@ Public Class SoftVerify
                                 End With
                             End If
                         End While
-                        dr.Close()
-                        cmd.Dispose()
-                        conn.Dispose()
                     End Using
                 End Using
             End Using
@@ -283,7 +274,6 @@ Public Class SoftVerify
                         Exit While
                     End If
                 End While
-                dr.Close()
             End Using
             If Not (hasEmp) Then
                 bCanAccess = False
