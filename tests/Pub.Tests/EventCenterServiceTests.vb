@@ -80,8 +80,8 @@ Public Class EventCenterServiceTests
             Exec("INSERT INTO Door (DoorID,Name,TerminalID,DoorIndex) VALUES (@p0,@p1,@p2,@p3)", 3, "Front", 1, 2)
             Pub.ini.DoIni()
 
-            Dim Checked As New DoorLogEntity With {.TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .UserID = 5, .RelayType = TaldaLia.Define.RelayMode.Software}
-            Dim NextLog As New DoorLogEntity With {.TerminalID = 1, .DoorNo = CType(2, TaldaLia.Define.DoorNo), .UserID = 5}
+            Dim Checked As New DoorLogEntity With {.TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door02, .UserID = 5, .RelayType = TaldaLia.Define.RelayMode.Software}
+            Dim NextLog As New DoorLogEntity With {.TerminalID = 1, .DoorNo = TaldaLia.Define.DoorNo.Door02, .UserID = 5}
             Dim Ea As New TaldaLia.Service.ExecuteArgz(String.Empty, Nothing) With {.CommandType = TaldaLia.Define.CommandType.RealtimeTransaction}
             Ea.EntityList = New List(Of TaldaLia.IEntity) From {Checked, NextLog}
             Pub.EventCenter.RaiseRealtimeDoorlog(Ea)
