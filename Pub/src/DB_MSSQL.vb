@@ -120,7 +120,8 @@ Friend Class DB_MSSQL
         While R.Read()
             Dim mdata() As Byte = R(0)
             Dim mstream As System.IO.MemoryStream = New System.IO.MemoryStream(mdata)
-            En.Photo = System.Drawing.Image.FromStream(mstream)
+            ' A Bitmap copy: an Image made by FromStream needs its stream, which is disposed next.
+            En.Photo = New System.Drawing.Bitmap(System.Drawing.Image.FromStream(mstream))
             mstream.Dispose()
             ' PhotoBytes keeps the raw bytes alongside the decoded Photo.
             En.PhotoBytes = mdata
