@@ -68,8 +68,9 @@ Class Wavecom
     Public Shared Function Open(ByVal ComPort As Int16, ByRef Msg As String) As Boolean
 
 
-        Dim ConnectionStr As String = ""
-        Dim TypeStr As String = ""
+        ' sms.dll writes the model and operator names into these, so each needs room for them.
+        Dim ConnectionStr As String = Space(256)
+        Dim TypeStr As String = Space(256)
         Dim CopyStr As String = "//上海迅赛信息技术有限公司,网址www.xunsai.com//"
         If Sms_Connection(CopyStr, ComPort, 9600, ConnectionStr, TypeStr) = 1 Then
             Open = True
