@@ -330,4 +330,26 @@ Public Class ReplyTests
         Short17(15) = CByte(Short17.Take(15).Sum(Function(x) CInt(x)) Mod 256)
         Assert.Null(Arrive(Short17))
     End Sub
+
+    <Fact>
+    Public Sub OpeningOnAPortInUseRaisesServiceClosed()
+        Dim Taken As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Taken.Start()
+        Dim Port As Integer = CType(Taken.LocalEndpoint, Net.IPEndPoint).Port
+        Dim Closed As New Threading.ManualResetEventSlim
+        Dim ClosedEP As Net.IPEndPoint = Nothing
+        Dim OnClosed As ServiceModel.OnServiceClosedEventEventHandler = Sub(EP)
+                                                                            ClosedEP = EP
+                                                                            Closed.Set()
+                                                                        End Sub
+        AddHandler ServiceModel.OnServiceClosedEvent, OnClosed
+        Try
+            ServiceModel.Open("127.0.0.1", CUShort(Port))
+            Assert.True(Closed.Wait(5000), "OnServiceClosedEvent was not raised")
+            Assert.Equal(Port, ClosedEP.Port)
+        Finally
+            RemoveHandler ServiceModel.OnServiceClosedEvent, OnClosed
+            Taken.Stop()
+        End Try
+    End Sub
 End Class

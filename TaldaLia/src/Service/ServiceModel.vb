@@ -153,6 +153,7 @@ Public Class ServiceModel
         listenThread.Start()
     End Sub
     Private Shared Sub BeginTo(ByVal ob)
+        Dim ServerEP As IPEndPoint = Nothing
         Try
             If Not ListenSocket Is Nothing Then
                 If ListenSocket.IsBound Then
@@ -160,7 +161,6 @@ Public Class ServiceModel
                     ListenSocket = Nothing
                 End If
             End If
-            Dim ServerEP As IPEndPoint = Nothing
             '开始开放Listen
             If String.IsNullOrEmpty(_IPAddress) Then
                 ServerEP = New IPEndPoint(IPAddress.Parse("0.0.0.0"), _listenPort)
@@ -174,6 +174,8 @@ Public Class ServiceModel
             RaiseEvent OnServiceStartedEvent(ServerEP)
             ListenSocket.BeginAccept(New AsyncCallback(AddressOf OnSocketAccepted), ListenSocket)
         Catch ex As Exception
+            ' A bad address (ServerEP Nothing) or a port in use: the service is not listening.
+            RaiseEvent OnServiceClosedEvent(ServerEP)
         End Try
     End Sub
     Private Shared Sub OnSocketAccepted(ByVal ia As IAsyncResult)
