@@ -73,6 +73,9 @@ Public Class NewDoubleFingersForm
                 Case Settings.FRType.AD
                     Ctr(i) = New SingleADST2200Control(i + 1, False)
             End Select
+            ' Lists set before Load reach the controls here.
+            Ctr(i).FingerBytes = _FPList(i)
+            Ctr(i).ImageBytes = _ImageList(i)
             End If
 
             With Ctr(i)
@@ -215,7 +218,7 @@ Public Class NewDoubleFingersForm
             Me._FPList = value
 
             For i As Integer = 0 To 1
-                Me.Ctr(i).FingerBytes = Me.FPList(i)
+                If Not IsNothing(Me.Ctr(i)) Then Me.Ctr(i).FingerBytes = Me.FPList(i)
             Next
 
         End Set
@@ -238,7 +241,7 @@ Public Class NewDoubleFingersForm
             Me._ImageList = value
 
             For i As Integer = 0 To 1
-                Me.Ctr(i).ImageBytes = Me.ImageList(i)
+                If Not IsNothing(Me.Ctr(i)) Then Me.Ctr(i).ImageBytes = Me.ImageList(i)
             Next
 
         End Set

@@ -95,4 +95,25 @@ Public Class FingerTests
         Assert.Equal(Frm.CaptureFailedString, Frm.Controls("lbl_Status").Text)
     End Sub
 
+    <Fact>
+    Public Sub PrintsSetBeforeTheFormIsShownReachItsPanels()
+        Dim FPs As New List(Of Byte())(New Byte(9)() {}), Images As New List(Of Byte())(New Byte(9)() {})
+        FPs(0) = New Byte() {1, 2, 3}
+        Using Bmp As New Bitmap(20, 20), Ms As New IO.MemoryStream
+            Bmp.Save(Ms, Imaging.ImageFormat.Png)
+            Images(0) = Ms.ToArray()
+        End Using
+        Using F As New NewDoubleFingersForm(2)
+            F.FPList = FPs
+            F.ImageList = Images
+            F.Show()
+            Dim Panel As Control = F.Controls("Panel1").Controls(0)
+            Assert.True(WaitFor(Function() Panel.Controls("btn_GetFinger").Enabled), "reader never reported")
+            Assert.True(Panel.Controls("btn_ClearFinger").Enabled)
+            Assert.NotNull(CType(Panel.Controls("pic_Finger"), PictureBox).Image)
+            Assert.Same(FPs, F.FPList)
+            F.CloseDevice()
+        End Using
+    End Sub
+
 End Class
