@@ -308,8 +308,8 @@ Public Class Terminal
             IniTerminalTable()
         End If
         ' When the user is limited to a terminal list, a connection from any other terminal is
-        ' dropped with no row and no event.
-        If Para.LogonUser.IsTerminalEnabled Then
+        ' dropped with no row and no event. With no logged-on user, every terminal is accepted.
+        If Para.LogonUser IsNot Nothing AndAlso Para.LogonUser.IsTerminalEnabled Then
             If Not Para.LogonUser.TerminalList.Contains(Ter.TerminalID) Then
                 Exit Sub
             End If

@@ -98,6 +98,27 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub ConnectingTerminal_WhileNoUserIsLoggedOn_IsListed()
+        S.Main()
+        Dim Administrator As DBData.UserEntity = Para.LogonUser
+        ' As between the server link coming up and frm_Logon's logon setting the user.
+        Para.LogonUser = Nothing
+        Dim Controller As New Global.Terminal.DoorController("127.0.0.1", S.TerminalPort, 45, 0)
+        Controller.Start()
+        Try
+            ' The server reports a terminal 10 s after its first keep-alive.
+            Dim Until As Date = Now.AddSeconds(40)
+            Do Until Terminal.GetChannelID(String.Empty, 45) OrElse Now > Until
+                Threading.Thread.Sleep(500)
+            Loop
+            Assert.NotEqual(String.Empty, Terminal.GetChannelID(45))
+        Finally
+            Controller.Stop()
+            Para.LogonUser = Administrator
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EditedTimeZone_WhoseTimeSetWasDeleted_IsSaved()
         S.Main()
         Dim Store As New MSSQLDBStore()
