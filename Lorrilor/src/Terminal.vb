@@ -111,7 +111,9 @@ Public Class Terminal
                 IniTerminalTable()
             End If
             ' Callers get a copy, so changes to it never reach the shared table.
-            Return _TerminalTable.Copy
+            SyncLock _TerminalTable
+                Return _TerminalTable.Copy
+            End SyncLock
         End Get
     End Property
 
