@@ -111,7 +111,9 @@ Public Class Terminal
                 IniTerminalTable()
             End If
             ' Callers get a copy, so changes to it never reach the shared table.
-            Return _TerminalTable.Copy
+            SyncLock _TerminalTable
+                Return _TerminalTable.Copy
+            End SyncLock
         End Get
     End Property
 
@@ -308,8 +310,8 @@ Public Class Terminal
             IniTerminalTable()
         End If
         ' When the user is limited to a terminal list, a connection from any other terminal is
-        ' dropped with no row and no event.
-        If Para.LogonUser.IsTerminalEnabled Then
+        ' dropped with no row and no event. With no logged-on user, every terminal is accepted.
+        If Para.LogonUser IsNot Nothing AndAlso Para.LogonUser.IsTerminalEnabled Then
             If Not Para.LogonUser.TerminalList.Contains(Ter.TerminalID) Then
                 Exit Sub
             End If
