@@ -138,38 +138,39 @@ Public Class TerminalListControl
         End If
 
         Try
+            ' Rows of the bound table are changed only on the UI thread, as in OnNewConnected.
             If Me.InvokeRequired Then
                 Me.BeginInvoke(New TerminalHandler(AddressOf OnOldConnected), New Object() {Ter})
-            Else
-                Dim dt As DataTable = dgv1.DataSource
-                If IsNothing(dt) Then Return
-
-                ' Matches on TerminalID as text and updates only the first match.
-                For i As Integer = 0 To dt.Rows.Count - 1
-                    Dim dr As DataRow = dt.Rows(i)
-                    If dr("TerminalID").ToString = Ter.TerminalID.ToString Then
-                        dr.Item("ChannelID") = Ter.ChannelID.ToString
-                        dr.Item("Status") = Ter.Status
-                        dr.Item("Protocol") = Ter.ProtocolType.ToString
-                        dr.Item("MacAddress") = Ter.MacAddress
-                        ' Address, serial number and port change only for TypeOfDevice.Undefined.
-                        If Ter.DeviceType = TypeOfDevice.Undefined Then
-                            dr.Item("IPAddress") = Ter.IPAddress
-                            dr.Item("SerialNo") = Ter.SerialNo
-                            dr.Item("Port") = Ter.Port
-                        End If
-                        dr.Item("ModelName") = Ter.ModelName
-                        dr.Item("FirmwareVersion") = Ter.FirmwareVersion
-                        dr.Item("ModelID") = Ter.ModelID
-                        dr.Item("FPSize") = Ter.FPSize
-
-                        Exit For
-                    End If
-                Next
-
-                ' The count is posted to the UI thread.
-                Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
+                Return
             End If
+            Dim dt As DataTable = dgv1.DataSource
+            If IsNothing(dt) Then Return
+
+            ' Matches on TerminalID as text and updates only the first match.
+            For i As Integer = 0 To dt.Rows.Count - 1
+                Dim dr As DataRow = dt.Rows(i)
+                If dr("TerminalID").ToString = Ter.TerminalID.ToString Then
+                    dr.Item("ChannelID") = Ter.ChannelID.ToString
+                    dr.Item("Status") = Ter.Status
+                    dr.Item("Protocol") = Ter.ProtocolType.ToString
+                    dr.Item("MacAddress") = Ter.MacAddress
+                    ' Address, serial number and port change only for TypeOfDevice.Undefined.
+                    If Ter.DeviceType = TypeOfDevice.Undefined Then
+                        dr.Item("IPAddress") = Ter.IPAddress
+                        dr.Item("SerialNo") = Ter.SerialNo
+                        dr.Item("Port") = Ter.Port
+                    End If
+                    dr.Item("ModelName") = Ter.ModelName
+                    dr.Item("FirmwareVersion") = Ter.FirmwareVersion
+                    dr.Item("ModelID") = Ter.ModelID
+                    dr.Item("FPSize") = Ter.FPSize
+
+                    Exit For
+                End If
+            Next
+
+            ' The count is posted to the UI thread.
+            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
         Catch ex As Exception
         End Try
     End Sub
@@ -184,21 +185,21 @@ Public Class TerminalListControl
         Try
             If Me.InvokeRequired Then
                 Me.BeginInvoke(New ChannelHandler(AddressOf OnDisconnected), New Object() {ChannelID})
-            Else
-                Dim dt As DataTable = dgv1.DataSource
-                If IsNothing(dt) Then Return
-
-                For i As Integer = dt.Rows.Count - 1 To 0 Step -1
-                    If dt.Rows(i).Item("ChannelID") = ChannelID Then
-                        ' The row stays in the list. An empty ChannelID is what marks a terminal
-                        ' offline for ReCount.
-                        dt.Rows(i).Item("ChannelID") = String.Empty
-                        dt.Rows(i).Item("Status") = strOffLine
-                        Exit For
-                    End If
-                Next
-                Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
+                Return
             End If
+            Dim dt As DataTable = dgv1.DataSource
+            If IsNothing(dt) Then Return
+
+            For i As Integer = dt.Rows.Count - 1 To 0 Step -1
+                If dt.Rows(i).Item("ChannelID") = ChannelID Then
+                    ' The row stays in the list. An empty ChannelID is what marks a terminal
+                    ' offline for ReCount.
+                    dt.Rows(i).Item("ChannelID") = String.Empty
+                    dt.Rows(i).Item("Status") = strOffLine
+                    Exit For
+                End If
+            Next
+            Me.BeginInvoke(New EventHandler(AddressOf ReCount), New Object() {"", EventArgs.Empty})
         Catch ex As Exception
         End Try
     End Sub
