@@ -315,7 +315,9 @@ Public Class AsyncExecuteControlOfHanvon
     Private Sub AsyncExecuteControl_ParentChanged(sender As Object, e As EventArgs) Handles Me.ParentChanged
         If Not IsNothing(Me.Parent) Then
             ' Joining a parent starts the queue on a pool thread; leaving the parent releases the
-            ' handlers.
+            ' handlers. The handle is made first: a result that came back before it would be
+            ' dropped by HandleEntityList, and the row would never finish.
+            If Not Me.IsHandleCreated Then Me.CreateHandle()
             ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf SendAsync), Nothing)
         Else
             Me.DoRelease()

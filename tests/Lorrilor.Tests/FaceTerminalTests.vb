@@ -75,9 +75,9 @@ Public Class FaceTerminalStandIns
 End Class
 
 ''' <summary>
-''' Face terminals run from the program: seen online, the control center's download of records, persons
-''' sent and deleted, persons downloaded into the database, the person screen's face download and a
-''' pushed record.
+''' Face terminals run from the program: seen online, the control center's download of records (also by
+''' a row whose records come back before its handle), persons sent and deleted, persons downloaded into
+''' the database, the person screen's face download and a pushed record.
 ''' </summary>
 Public Class FaceTerminalTests
     Implements IClassFixture(Of FaceTerminalStandIns)
@@ -121,6 +121,38 @@ Public Class FaceTerminalTests
         Finally
             S.OnUi(Function()
                        F.Close()
+                       Return Nothing
+                   End Function)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DownloadRow_WhoseRecordsComeBeforeItsHandle_StoresThemAndFinishes()
+        Const Logs As String = "SELECT COUNT(*) FROM DoorLog WHERE TerminalID=2 AND UserID=26"
+        S.Type("employee 26 Fay")
+        S.Type("record 26")
+        Assert.Equal(1, S.CountOf(Logs, 1))
+        S.Scalar("DELETE FROM DoorLog WHERE TerminalID=2 AND UserID=26")
+        Dim Finished As New ManualResetEventSlim
+        Dim Handler As New AsyncExecuteControlOfHanvon.OnExecuteFinishedEventEventHandler(Sub(T) If T = 2 Then Finished.Set())
+        AddHandler AsyncExecuteControlOfHanvon.OnExecuteFinishedEvent, Handler
+        Dim Holder As Panel = Nothing
+        Try
+            ' The row joins a parent whose window is not made yet: its records come back before the row
+            ' has a handle, as they can in the moment between frm_AsyncExecuteCommand adding the row and
+            ' the row's handle being made.
+            S.OnUi(Function()
+                       Holder = New Panel
+                       Dim Req As New TaldaLia.Request.CommonRequest(2, TaldaLia.Define.CommandType.RetrievingAllEntryExitLog)
+                       Holder.Controls.Add(New AsyncExecuteControlOfHanvon(New List(Of ExecuteArgz) From {New ExecuteArgz(S.Row(2)("ChannelID").ToString, Req)}, 2))
+                       Return Nothing
+                   End Function)
+            Assert.Equal(1, S.CountOf(Logs, 1))
+            Assert.True(Finished.Wait(20000), "the row did not finish")
+        Finally
+            RemoveHandler AsyncExecuteControlOfHanvon.OnExecuteFinishedEvent, Handler
+            S.OnUi(Function()
+                       Holder.Dispose()
                        Return Nothing
                    End Function)
         End Try
