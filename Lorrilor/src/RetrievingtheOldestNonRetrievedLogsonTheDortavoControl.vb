@@ -110,6 +110,9 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
             Exit Sub
         End If
         SyncLock objLock
+            ' An empty or failed batch from a terminal the watchdog has already passed is no news of
+            ' the terminal being asked now, so it leaves the walk (and the watchdog) as it is.
+            If TopEa.TerminalID <> TerminalList(_CurrentCount) AndAlso (IsNothing(TopEa.EntityList) OrElse TopEa.EntityList.Count = 0) Then Exit Sub
             ' The watchdog is paused while the batch is stored; SendRequest re-arms it.
             CheckOutTimer.Change(Timeout.Infinite, Timeout.Infinite)
 
@@ -127,9 +130,11 @@ Public Class RetrievingtheOldestNonRetrievedLogsonTheDortavoControl
                             logarray.Add(entitytemp.LogIndex)
                         Next
                         ' Runs only after the save succeeds. If SaveDoorLog throws, the catch moves on
-                        ' without deleting, so the logs stay on the device for the next run.
-                        Dim tempreq As New DeleteSpecifiedNonRetrievedLogsOnTheDORTAVORequest(TerminalList(_CurrentCount), logarray)
-                        Dim tempea As New ExecuteArgz(Terminal.GetChannelID(TerminalList(_CurrentCount)), tempreq)
+                        ' without deleting, so the logs stay on the device for the next run. The
+                        ' delete goes to the terminal that sent the batch: a late batch comes from one
+                        ' the watchdog has already passed.
+                        Dim tempreq As New DeleteSpecifiedNonRetrievedLogsOnTheDORTAVORequest(TopEa.TerminalID, logarray)
+                        Dim tempea As New ExecuteArgz(Terminal.GetChannelID(TopEa.TerminalID), tempreq)
                         Host.SendingQueue.Send(tempea)
                         Thread.Sleep(10)
                     Else
