@@ -310,6 +310,9 @@ Public Class AsyncExecuteControl
     ''' </summary>
     Private Sub AsyncExecuteControl_ParentChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ParentChanged
         If Not IsNothing(Me.Parent) Then
+            ' The handle is made first: HandleCommand and HandleEntityList drop a reply that comes
+            ' back before it, and the row would end as timed out with the result unsaved.
+            If Not Me.IsHandleCreated Then Me.CreateHandle()
             DoSend()
         Else
             DoRelease()
