@@ -83,6 +83,11 @@ Public Class frm_Door
             ' state.
             ApplyAllDoorStatus(myTable)
             DataGridView1.DataSource = myTable
+            ' The grid has its rows only now, so they are colored again, under the lock the status
+            ' handlers hold.
+            SyncLock Me
+                RefreshBackColor()
+            End SyncLock
             MyFunc.SetStatusBarOfMainForm(DataGridView1.RowCount, frmMain.StatusItemType.ItemCount)
 
         Catch ex As Exception

@@ -11,9 +11,11 @@ Public Class DoorTests
     Implements IClassFixture(Of UploadFixture)
 
     Private ReadOnly S As StandIns
+    Private ReadOnly F As UploadFixture
 
     Public Sub New(ByVal F As UploadFixture)
         S = F.S
+        Me.F = F
     End Sub
 
     <Fact>
@@ -101,5 +103,33 @@ Public Class DoorTests
             Defense = CStr(S.OnUi(Function() Info.Items.Cast(Of ListViewItem)().Where(Function(I) I.Text = Pub.Lang.GetString("Form_Terminal_DefenseState")).Select(Function(I) I.SubItems(1).Text).FirstOrDefault()))
         Loop
         Assert.Equal(Pub.Lang.GetString("Form_Terminal_Disable"), Defense)
+    End Sub
+
+    <Fact>
+    Public Sub DoorList_OfADoorInAlarm_ShowsItsRowRed()
+        Dim Main As frmMain = S.Main()
+        ' The door's alarm reaches the client (Doors' own handler runs first) before the list loads.
+        Using Pushed As New Threading.ManualResetEventSlim
+            Dim Handler As New sckClient.Events.OnDoorStatusChangedEventHandler(
+                Sub(L As Dictionary(Of Integer, List(Of Defpub.Entity.DoorStatus)))
+                    If L.ContainsKey(UploadFixture.TerminalID) AndAlso L(UploadFixture.TerminalID).Any(Function(D) D.DoorNo = 2 AndAlso D.DoorSensorStatus = TaldaLia.Entity.DoorStatusEntity.DoorSensorType.OpenTooLong) Then Pushed.Set()
+                End Sub)
+            AddHandler sckClient.Events.OnDoorStatusChanged, Handler
+            F.Controller.TypeLine("held 2")
+            Dim Arrived As Boolean = Pushed.Wait(20000)
+            RemoveHandler sckClient.Events.OnDoorStatusChanged, Handler
+            Assert.True(Arrived, "the door's alarm did not reach the client")
+        End Using
+        Try
+            Dim Back As Drawing.Color = CType(S.OnUi(Function()
+                                                          Dim Screen As New frm_Door
+                                                          Main.AttachControl(Screen)
+                                                          Dim Grid As DataGridView = CType(Screen.Controls.Find("DataGridView1", True)(0), DataGridView)
+                                                          Return Grid.Rows.Cast(Of DataGridViewRow)().First(Function(R) CInt(R.Cells("TerminalID").Value) = UploadFixture.TerminalID AndAlso CInt(R.Cells("DoorIndex").Value) = 2).DefaultCellStyle.BackColor
+                                                      End Function), Drawing.Color)
+            Assert.Equal(Drawing.Color.Red, Back)
+        Finally
+            F.Controller.TypeLine("close 2")
+        End Try
     End Sub
 End Class
