@@ -5,7 +5,9 @@ Imports Lorrilor
 ''' System > Door related > Door: a door edited in frm_Door_Add, which frm_Door's Modify opens as a
 ''' modal dialog over the main window. The door and its terminal are the rows the server stand-in
 ''' writes for the connected controller, as after a first start. Door related > Control center: its
-''' remote-control menu against that controller, read back in the terminal information panel.
+''' remote-control menu against that controller, read back in the terminal information panel. Door
+''' configure's dialog for the DortavoD models (frm_Door_EntrySettingD) on that controller's doors,
+''' read back from it.
 ''' </summary>
 Public Class DoorTests
     Implements IClassFixture(Of UploadFixture)
@@ -131,5 +133,78 @@ Public Class DoorTests
         Finally
             F.Controller.TypeLine("close 2")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Time zones 2 and 3, and no 1: each zone's ID differs from its place in the dialog's boxes.
+    ''' </summary>
+    Private Shared Sub AddTimeZones()
+        Dim Store As New MSSQLDBStore()
+        For Each ID As Integer In {2, 3}
+            Dim Zone As New DBData.TimeZoneEntity With {.TimeZoneID = ID, .Name = "Zone " & ID}
+            If Not Store.IsExistTimeZoneID(Zone) Then Store.AddTimeZone(Zone)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens frm_Door_EntrySettingD on a door of the controller, waits until it shows what the
+    ''' controller holds, picks the first time zone in each box left blank (out of the box the
+    ''' controller holds zone 0, none), lets Change (if any) do what the user does, clicks OK,
+    ''' closes the run window once finished, and returns the door's settings as the controller then
+    ''' holds them.
+    ''' </summary>
+    Private Function WriteEntrySettingD(ByVal Door As Integer, ByVal Change As Action(Of Form)) As TaldaLia.Entity.GetDoorSettingForBFEntity
+        S.Main()
+        AddTimeZones()
+        Dim Dialog As Form = CType(S.OnUi(Function()
+                                              Dim D As New frm_Door_EntrySettingD(UploadFixture.TerminalID, Door)
+                                              D.Show()
+                                              Return D
+                                          End Function), Form)
+        ' The last box the reply fills.
+        Dim Last As ComboBox = CType(S.OnUi(Function() Dialog.Controls.Find("cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out", True)(0)), ComboBox)
+        Dim Until As Date = Now.AddSeconds(10)
+        Do Until CInt(S.OnUi(Function() Last.SelectedIndex)) >= 0 OrElse Now > Until
+            Threading.Thread.Sleep(200)
+        Loop
+        S.OnUi(Function()
+                   ' The boxes are on the dialog and on its exit-side panel.
+                   For Each Box As ComboBox In Dialog.Controls.OfType(Of ComboBox)().Concat(Dialog.Controls("pnlOut").Controls.OfType(Of ComboBox)())
+                       If Box.SelectedIndex < 0 AndAlso Box.Items.Count > 0 Then Box.SelectedIndex = 0
+                   Next
+                   If Change IsNot Nothing Then Change(Dialog)
+                   Dim Ends As Date = Now.AddSeconds(30)
+                   Using Tick As New Windows.Forms.Timer With {.Interval = 100}
+                       AddHandler Tick.Tick,
+                           Sub()
+                               For Each D As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If D.Modal AndAlso (D.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished") OrElse Now > Ends) Then D.Close()
+                               Next
+                           End Sub
+                       Tick.Start()
+                       CType(Dialog.Controls.Find("btn_Write", True)(0), Button).PerformClick()
+                   End Using
+                   If Not Dialog.IsDisposed Then Dialog.Close()
+                   Return Nothing
+               End Function)
+        Dim Got As TaldaLia.Service.ExecuteArgz = Nothing
+        Using Done As New Threading.ManualResetEventSlim
+            Dim Read As New ExecuteOneCommand(New TaldaLia.Service.ExecuteArgz(Terminal.GetChannelID(UploadFixture.TerminalID), New TaldaLia.Request.GetDoorSettingForBFRequest(UploadFixture.TerminalID, Door)))
+            AddHandler Read.OnExecuteArgzArrival, Sub(Ea As TaldaLia.Service.ExecuteArgz)
+                                                      Got = Ea
+                                                      Done.Set()
+                                                  End Sub
+            Read.Send()
+            Done.Wait(10000)
+        End Using
+        Assert.True(Got IsNot Nothing AndAlso Got.IsCompleted, "the controller did not answer")
+        Return CType(Got.CallbackEntity, TaldaLia.Entity.GetDoorSettingForBFEntity)
+    End Function
+
+    <Fact>
+    Public Sub EntrySettingD_ExitZoneOfMultiCardAndAdminPassword_IsSentAsTheZonesID()
+        ' The user picks time zone 3, second in the box, for that entry mode's exit side.
+        Dim Held As TaldaLia.Entity.GetDoorSettingForBFEntity = WriteEntrySettingD(1, Sub(D) CType(D.Controls.Find("cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out", True)(0), ComboBox).SelectedIndex = 1)
+        Assert.Equal(3, Held.MultipleBadgeAndAdminPasswordTimeZoneIndex_Out)
     End Sub
 End Class
