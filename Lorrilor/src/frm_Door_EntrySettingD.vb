@@ -254,11 +254,13 @@ Public Class frm_Door_EntrySettingD
                 Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex = item.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple
                 Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex = item.LockReleaseTimeZoneIndex_AfterFirstCardNeeded
                 ' NumericUpDown throws if the value is outside Minimum..Maximum: 0..255 here, and
-                ' 1..65535 for the two times below.
+                ' 1..65535 for the four times below.
                 nup_AntiPassBackINLevel.Value = item.AntiPassBackINLevel
                 nup_AntiPassBackOutLevel.Value = item.AntiPassBackOutLevel
                 nup_LockReleaseTime.Value = item.LockReleaseTime
                 nup_DoorOpenDelayTime.Value = item.DoorOpenDelayTime
+                nup_LockReleaseTime_Out.Value = item.LockReleaseTime_Out
+                nup_DoorOpenDelayTime_Out.Value = item.DoorOpenDelayTime_Out
                 Me.cbo_AccessLogRecord.SelectedIndex = item.AccessLogRecord
                 Me.cbo_DoorSensorMode.SelectedIndex = item.DoorSensorMode
                 Me.cbo_RemoteGrantNeeded.SelectedIndex = item.RemoteGrantNeeded

@@ -207,4 +207,12 @@ Public Class DoorTests
         Dim Held As TaldaLia.Entity.GetDoorSettingForBFEntity = WriteEntrySettingD(1, Sub(D) CType(D.Controls.Find("cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out", True)(0), ComboBox).SelectedIndex = 1)
         Assert.Equal(3, Held.MultipleBadgeAndAdminPasswordTimeZoneIndex_Out)
     End Sub
+
+    <Fact>
+    Public Sub EntrySettingD_OKWithTheExitTimesUntouched_KeepsTheControllersExitTimes()
+        ' Out of the box the controller releases the lock for 5 s and lets the door stand open 10 s.
+        Dim Held As TaldaLia.Entity.GetDoorSettingForBFEntity = WriteEntrySettingD(2, Nothing)
+        Assert.Equal(5, Held.LockReleaseTime_Out)
+        Assert.Equal(10, Held.DoorOpenDelayTime_Out)
+    End Sub
 End Class
