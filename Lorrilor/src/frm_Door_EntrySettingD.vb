@@ -254,11 +254,13 @@ Public Class frm_Door_EntrySettingD
                 Me.cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex = item.MultipleBadgeAndPersonalPasswordTimeZoneIndex_DoubleTriple
                 Me.cbo_LockReleaseTimeZoneIndex_AfterFirstCardNeeded.SelectedIndex = item.LockReleaseTimeZoneIndex_AfterFirstCardNeeded
                 ' NumericUpDown throws if the value is outside Minimum..Maximum: 0..255 here, and
-                ' 1..65535 for the two times below.
+                ' 1..65535 for the four times below.
                 nup_AntiPassBackINLevel.Value = item.AntiPassBackINLevel
                 nup_AntiPassBackOutLevel.Value = item.AntiPassBackOutLevel
                 nup_LockReleaseTime.Value = item.LockReleaseTime
                 nup_DoorOpenDelayTime.Value = item.DoorOpenDelayTime
+                nup_LockReleaseTime_Out.Value = item.LockReleaseTime_Out
+                nup_DoorOpenDelayTime_Out.Value = item.DoorOpenDelayTime_Out
                 Me.cbo_AccessLogRecord.SelectedIndex = item.AccessLogRecord
                 Me.cbo_DoorSensorMode.SelectedIndex = item.DoorSensorMode
                 Me.cbo_RemoteGrantNeeded.SelectedIndex = item.RemoteGrantNeeded
@@ -304,7 +306,7 @@ Public Class frm_Door_EntrySettingD
             ' Catch below shows the message without sending anything.
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.FirstSpecifiedCardINTimeZoneIndex, Zonelst(cbo_FirstSpecifiedCardINTimeZoneIndex.SelectedIndex), 0, 0, 0))
             ' The arguments are entry zone, entry card count, exit zone, exit card count.
-            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndAdminPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out.SelectedIndex, cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type_Out.SelectedIndex))
+            PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndAdminPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndAdminPasswordTimeZoneIndex_Type_Out.SelectedIndex))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeAndPersonalPasswordTimeZoneIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeAndPersonalPasswordTimeZoneIndex_Type_Out.SelectedIndex))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.MultipleBadgeTimeZoneIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type.SelectedIndex, Zonelst(cbo_MultipleBadgeTimeZoneIndex_Out.SelectedIndex), cbo_MultipleBadgeTimeZoneIndex_Type_Out.SelectedIndex))
             PL.Add(New TaldaLia.Request.DoorSettingForBFRequest.DoorPara(TaldaLia.Request.DoorSettingForBFRequest.ParameterType.CardAndAdminPasswordTimeZoneIndex, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex.SelectedIndex), 0, Zonelst(cbo_CardAndAdminPasswordTimeZoneIndex_Out.SelectedIndex), 0))
