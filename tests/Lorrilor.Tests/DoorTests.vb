@@ -84,17 +84,7 @@ Public Class DoorTests
                    For Each Row As DataGridViewRow In Grid.Rows
                        Row.Selected = (CInt(Row.Cells("TerminalIDColumn").Value) = UploadFixture.TerminalID)
                    Next
-                   Dim Until As Date = Now.AddSeconds(30)
-                   Using Tick As New Windows.Forms.Timer With {.Interval = 100}
-                       AddHandler Tick.Tick,
-                           Sub()
-                               For Each D As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If D.Modal AndAlso (D.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished") OrElse Now > Until) Then D.Close()
-                               Next
-                           End Sub
-                       Tick.Start()
-                       CType(Tools.Items("btn_RemoteControl"), ToolStripDropDownItem).DropDownItems("btn_AlarmStop").PerformClick()
-                   End Using
+                   ClickClosingTheFinishedWindow(AddressOf CType(Tools.Items("btn_RemoteControl"), ToolStripDropDownItem).DropDownItems("btn_AlarmStop").PerformClick)
                    InfoItem.PerformClick()
                    Return Nothing
                End Function)
@@ -173,17 +163,7 @@ Public Class DoorTests
                        If Box.SelectedIndex < 0 AndAlso Box.Items.Count > 0 Then Box.SelectedIndex = 0
                    Next
                    If Change IsNot Nothing Then Change(Dialog)
-                   Dim Ends As Date = Now.AddSeconds(30)
-                   Using Tick As New Windows.Forms.Timer With {.Interval = 100}
-                       AddHandler Tick.Tick,
-                           Sub()
-                               For Each D As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If D.Modal AndAlso (D.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished") OrElse Now > Ends) Then D.Close()
-                               Next
-                           End Sub
-                       Tick.Start()
-                       CType(Dialog.Controls.Find("btn_Write", True)(0), Button).PerformClick()
-                   End Using
+                   ClickClosingTheFinishedWindow(AddressOf CType(Dialog.Controls.Find("btn_Write", True)(0), Button).PerformClick)
                    If Not Dialog.IsDisposed Then Dialog.Close()
                    Return Nothing
                End Function)
@@ -214,5 +194,23 @@ Public Class DoorTests
         Dim Held As TaldaLia.Entity.GetDoorSettingForBFEntity = WriteEntrySettingD(2, Nothing)
         Assert.Equal(5, Held.LockReleaseTime_Out)
         Assert.Equal(10, Held.DoorOpenDelayTime_Out)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks (Click) an item whose command runs in a modal progress window, and closes that window once it
+    ''' shows it has finished (or after 30 s). Runs on the UI thread.
+    ''' </summary>
+    Private Shared Sub ClickClosingTheFinishedWindow(ByVal Click As Action)
+        Dim Until As Date = Now.AddSeconds(30)
+        Using Tick As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler Tick.Tick,
+                Sub()
+                    For Each D As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If D.Modal AndAlso (D.Text = Pub.Lang.GetString("Form_ExecuteCommand_ExecuteStatus_Finished") OrElse Now > Until) Then D.Close()
+                    Next
+                End Sub
+            Tick.Start()
+            Click()
+        End Using
     End Sub
 End Class
